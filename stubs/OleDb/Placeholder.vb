@@ -1,0 +1,1 @@
+' Placeholder until the OleDb replacement's own files are written.

@@ -1,0 +1,1 @@
+' Placeholder until the ServiceController replacement's own files are written.
