@@ -179,7 +179,7 @@ Partial Public Class frmAgent
 
     End Function
 
-    Private Sub cmdRefresh_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdRefresh_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRefresh.Click
         Try
             fp_FiltersDate()
             fp_GetVacSicBill()

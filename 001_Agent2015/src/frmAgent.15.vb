@@ -148,6 +148,7 @@ Partial Public Class frmAgent
                 chkAutoUpdateLoc.CheckState = CheckState.Unchecked
             End If
             txtAutoUpdatefolder.Text = gf_GetRegSetting("AG2015", "GENERAL", "UPDATE_FOLDER", "")
+            gs_AutoUpdateFolder = txtAutoUpdatefolder.Text
             Me.TabMain.SelectedTab = Me.TabMain.Tabs("Time Card Monitoring")
             Application.DoEvents()
             tmrTC.Enabled = False

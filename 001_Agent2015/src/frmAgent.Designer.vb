@@ -2428,7 +2428,7 @@ Partial Class frmAgent
         ButtonTool2.InstanceProps.IsFirstInGroup = True
         ButtonTool4.InstanceProps.IsFirstInGroup = True
         ButtonTool5.InstanceProps.IsFirstInGroup = True
-        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, PopupMenuTool6, ButtonTool2, ButtonTool3, ButtonTool4, ButtonTool5, ButtonTool6, ButtonTool7})
+        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, PopupMenuTool6, ButtonTool2, ButtonTool3, ButtonTool4, ButtonTool5, New Infragistics.Win.UltraWinToolbars.ButtonTool("kDelete"), ButtonTool6, ButtonTool7})
         UltraToolbar2.Settings.CaptionPlacement = Infragistics.Win.TextPlacement.Left
         UltraToolbar2.Settings.FillEntireRow = Infragistics.Win.DefaultableBoolean.[True]
         UltraToolbar2.Text = "Toolbar"

@@ -110,7 +110,7 @@ Partial Public Class frmAgent
     Friend WithEvents chksendAutoEmailEL As System.Windows.Forms.CheckBox
     Friend WithEvents bt_AgentDB As System.Windows.Forms.Button
     Friend WithEvents txt_AgentDB As System.Windows.Forms.TextBox
-    Private WithEvents cmbEmp As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbEmp As Infragistics.Win.UltraWinGrid.UltraCombo
 
     Private WithEvents lblLine As System.Windows.Forms.Label
 
