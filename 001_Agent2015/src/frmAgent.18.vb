@@ -19,6 +19,13 @@ Partial Public Class frmAgent
     End Function
 
     ''' <summary>
+    ''' A flag column is set when it holds a non-zero number or True.
+    ''' </summary>
+    Private Function ff_IsSet(ByVal pv_Value As Object) As Boolean
+        Return Not IsDBNull(pv_Value) AndAlso IsNumeric(pv_Value) AndAlso CDbl(pv_Value) <> 0
+    End Function
+
+    ''' <summary>
     ''' Shows the time-card rules (Agent) and expense-log rules (ExpenseMonitor) saved for one
     ''' employee. The defaults are shown first, so an employee without a saved row shows them.
     ''' </summary>
@@ -36,9 +43,9 @@ Partial Public Class frmAgent
             lcmd.Parameters.AddWithValue("@EmployeeID", ps_EmpID)
             ldr = lcmd.ExecuteReader()
             If ldr.Read() Then
-                chkEmpID.CheckState = IIf(Val(ldr("chkEmployee") & "") <> 0, CheckState.Checked, CheckState.Unchecked)
+                chkEmpID.Checked = ff_IsSet(ldr("chkEmployee"))
                 ' A null RequiresSubmission counts as required, as in the time-card check.
-                chkRequiresSubmission.CheckState = IIf(IsDBNull(ldr("RequiresSubmission")) OrElse Val(ldr("RequiresSubmission") & "") <> 0, CheckState.Checked, CheckState.Unchecked)
+                chkRequiresSubmission.Checked = IsDBNull(ldr("RequiresSubmission")) OrElse ff_IsSet(ldr("RequiresSubmission"))
                 Select Case ldr("Frequency") & ""
                     Case "1"
                         chkDaily.Checked = True
@@ -53,7 +60,7 @@ Partial Public Class frmAgent
                 txtDailyGrace.Text = ldr("DailyGrace") & ""
                 txtWeeklyGrace.Text = ldr("WeeklyGrace") & ""
                 For li = 0 To 6
-                    ff_DayChecks()(li).CheckState = IIf(Val(ldr("wd" & fs_DayNames(li)) & "") <> 0, CheckState.Checked, CheckState.Unchecked)
+                    ff_DayChecks()(li).Checked = ff_IsSet(ldr("wd" & fs_DayNames(li)))
                     ff_DayHours()(li).Text = ldr("HrsOn" & fs_DayNames(li).Substring(0, 3)) & ""
                 Next
             End If
@@ -62,11 +69,11 @@ Partial Public Class frmAgent
             lcmd.CommandText = "SELECT * FROM ExpenseMonitor WHERE EmployeeID=?"
             ldr = lcmd.ExecuteReader()
             If ldr.Read() Then
-                chkEnblExpMonitoring.Checked = Val(ldr("chkEmployee") & "") <> 0
-                cmbFreq.Text = ldr("MonitorFrequency") & ""
+                chkEnblExpMonitoring.Checked = ff_IsSet(ldr("chkEmployee"))
+                cmbFreq.Value = ldr("MonitorFrequency") & ""
                 If IsNumeric(ldr("MinimumAmt")) Then txtminAmt.Text = FormatCurrency(CDbl(ldr("MinimumAmt")), 2)
                 txtExpGraceHrs.Text = ldr("Gracetime") & ""
-                chkIncludeRemb.Checked = Not IsDBNull(ldr("IncludeRemb")) AndAlso CBool(ldr("IncludeRemb"))
+                chkIncludeRemb.Checked = ff_IsSet(ldr("IncludeRemb"))
             End If
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, My.Resources.ApplicationName, True)
