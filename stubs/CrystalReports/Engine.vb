@@ -58,7 +58,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         ''' <summary>Keeps the rows to write out: a DataSet, a DataTable or any IEnumerable of rows.</summary>
         Public Sub SetDataSource(ByVal dataSource As Object)
-            If Not (TypeOf dataSource Is DataSet OrElse TypeOf dataSource Is IEnumerable) Then
+            If Not (TypeOf dataSource Is DataSet OrElse TypeOf dataSource Is DataTable OrElse TypeOf dataSource Is IEnumerable) Then
                 Throw New ArgumentException("A data source must be a DataSet, a DataTable or an IEnumerable.")
             End If
             m_DataSource = dataSource

@@ -108,7 +108,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Function
 
         Friend Sub WriteFile(ByVal path As String, ByVal text As String)
-            File.WriteAllText(path, text, Encoding.UTF8)
+            File.WriteAllText(path, text, New UTF8Encoding(False))
         End Sub
 
         ''' <summary>A printed copy: a file in AGENT_PRINT_DIR named after the report and the time.</summary>
@@ -125,7 +125,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Friend Sub WriteMail(ByVal report As ReportDocument, ByVal mail As MicrosoftMailDestinationOptions)
             Dim folder As String = SettingFolder("AGENT_MAPI_DIR", "Agent2015Mapi")
             Dim messageFile As String = NewFile(folder, "message", ".txt")
-            Dim attachment As String = NewFile(folder, Path.GetFileNameWithoutExtension(messageFile) & "-" & ReportBaseName(report), ".txt")
+            Dim attachment As String = Path.Combine(folder, Path.GetFileNameWithoutExtension(messageFile) & "-" & ReportBaseName(report) & ".txt")
             WriteFile(attachment, Build(report, ""))
             Dim text As New StringBuilder
             text.Append("To: ").Append(OneLine(mail.MailToList)).Append(vbCrLf)

@@ -139,7 +139,7 @@ Namespace AxMSMAPI
                 n += 1
                 file = stem & "-" & n & ".txt"
             End While
-            IO.File.WriteAllText(file, text.ToString, Encoding.UTF8)
+            IO.File.WriteAllText(file, text.ToString, New UTF8Encoding(False))
         End Sub
 
         Private ReadOnly Property Current As Recipient
