@@ -240,9 +240,9 @@ Partial Public Class FrmStartUp
                 loSetUpForm.gs_ProdCode = "AG"
                 ' These help IDs are shared fields, so they are set on the type before the dialog
                 ' is shown.
-                BQUserManagment2015.frmUserManagment.gi_SetupBillQuickUsersHelpID = 5
+                BQUserManagment2015.frmUserManagment.gi_SetupVelroVioUsersHelpID = 5
 
-                BQUserManagment2015.frmUserManagment.gi_ActivateBillQuickHelpID = 5
+                BQUserManagment2015.frmUserManagment.gi_ActivateVelroVioHelpID = 5
 
                 BQUserManagment2015.frmUserManagment.gi_EmployeeGroupHelpID = 6
 
