@@ -1,1 +1,0 @@
-' Placeholder until the OleDb replacement's own files are written.
