@@ -272,7 +272,7 @@ Namespace Global.System.Data.OleDb
             Dim oneTable As Boolean = OleDbSql.IsSingleTableSelect(_sql)
             Dim table As String = Nothing
             For Each row As DataRow In schema.Rows
-                Dim baseTable As String = If(IsDBNull(row("BaseTableName")), "", CStr(row("BaseTableName")))
+                Dim baseTable As String = If(Convert.IsDBNull(row("BaseTableName")), "", CStr(row("BaseTableName")))
                 If baseTable = "" Then
                     oneTable = False
                 ElseIf table Is Nothing Then
@@ -289,21 +289,21 @@ Namespace Global.System.Data.OleDb
             Next
             For Each row As DataRow In schema.Rows
                 Dim entry As Object() = Nothing
-                If Not IsDBNull(row("BaseColumnName")) AndAlso info.TryGetValue(CStr(row("BaseColumnName")), entry) AndAlso CBool(entry(1)) Then keysPresent += 1
+                If Not Convert.IsDBNull(row("BaseColumnName")) AndAlso info.TryGetValue(CStr(row("BaseColumnName")), entry) AndAlso CBool(entry(1)) Then keysPresent += 1
             Next
             Dim keyed As Boolean = oneTable AndAlso keyCount > 0 AndAlso keysPresent = keyCount
             For i As Integer = 0 To schema.Rows.Count - 1
                 Dim row As DataRow = schema.Rows(i)
                 row("DataType") = GetFieldType(i)
                 Dim entry As Object() = Nothing
-                Dim known As Boolean = Not IsDBNull(row("BaseColumnName")) AndAlso Not IsDBNull(row("BaseTableName")) AndAlso
+                Dim known As Boolean = Not Convert.IsDBNull(row("BaseColumnName")) AndAlso Not Convert.IsDBNull(row("BaseTableName")) AndAlso
                                        String.Equals(CStr(row("BaseTableName")), table, StringComparison.OrdinalIgnoreCase) AndAlso
                                        info.TryGetValue(CStr(row("BaseColumnName")), entry)
                 row("IsKey") = keyed AndAlso known AndAlso CBool(entry(1))
                 row("IsUnique") = keyed AndAlso known AndAlso CBool(entry(1)) AndAlso keyCount = 1
                 row("IsAutoIncrement") = known AndAlso CBool(entry(2))
                 row("AllowDBNull") = Not known OrElse Not CBool(entry(0))
-                row("IsLong") = GetFieldType(i) Is GetType(String) AndAlso Not IsDBNull(row("ColumnSize")) AndAlso CInt(row("ColumnSize")) > 8000
+                row("IsLong") = GetFieldType(i) Is GetType(String) AndAlso Not Convert.IsDBNull(row("ColumnSize")) AndAlso CInt(row("ColumnSize")) > 8000
             Next
             Return schema
         End Function
@@ -316,7 +316,7 @@ Namespace Global.System.Data.OleDb
                 cmd.CommandText = "SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @t COLLATE NOCASE"
                 cmd.Parameters.Add(New SqliteParameter("@t", table))
                 Dim createSql As Object = cmd.ExecuteScalar()
-                autoIncrement = createSql IsNot Nothing AndAlso Not IsDBNull(createSql) AndAlso CStr(createSql).ToUpperInvariant().Contains("AUTOINCREMENT")
+                autoIncrement = createSql IsNot Nothing AndAlso Not Convert.IsDBNull(createSql) AndAlso CStr(createSql).ToUpperInvariant().Contains("AUTOINCREMENT")
                 cmd.Parameters.Clear()
                 cmd.CommandText = "PRAGMA table_info([" & table & "])"
                 Using rd As SqliteDataReader = cmd.ExecuteReader()
