@@ -1,1 +1,0 @@
-' Placeholder until the ServiceController replacement's own files are written.
