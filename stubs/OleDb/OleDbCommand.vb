@@ -130,7 +130,7 @@ Namespace Global.System.Data.OleDb
         Public Shadows Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
             Dim cmd As SqliteCommand = Prepared("ExecuteReader")
             Try
-                Return New OleDbDataReader(cmd.ExecuteReader(), _connection, behavior, cmd.CommandText)
+                Return New OleDbDataReader(cmd, _connection, behavior)
             Catch ex As Exception
                 Throw OleDbException.FromSqlite(ex, _connection)
             End Try

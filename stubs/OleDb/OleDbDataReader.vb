@@ -14,20 +14,22 @@ Namespace Global.System.Data.OleDb
         Inherits DbDataReader
 
         Private ReadOnly _reader As SqliteDataReader
+        Private ReadOnly _command As SqliteCommand
         Private ReadOnly _connection As OleDbConnection
         Private ReadOnly _behavior As CommandBehavior
         Private ReadOnly _sql As String
         Private ReadOnly _types() As Type
         Private _closed As Boolean
 
-        Friend Sub New(ByVal reader As SqliteDataReader, ByVal connection As OleDbConnection, ByVal behavior As CommandBehavior, ByVal sql As String)
-            _reader = reader
+        Friend Sub New(ByVal command As SqliteCommand, ByVal connection As OleDbConnection, ByVal behavior As CommandBehavior)
+            _command = command
+            _reader = command.ExecuteReader()
             _connection = connection
             _behavior = behavior
-            _sql = sql
-            ReDim _types(reader.FieldCount - 1)
-            For i As Integer = 0 To reader.FieldCount - 1
-                _types(i) = DeclaredType(reader.GetDataTypeName(i))
+            _sql = command.CommandText
+            ReDim _types(_reader.FieldCount - 1)
+            For i As Integer = 0 To _reader.FieldCount - 1
+                _types(i) = DeclaredType(_reader.GetDataTypeName(i))
             Next
         End Sub
 
@@ -61,6 +63,7 @@ Namespace Global.System.Data.OleDb
             If _closed Then Return
             _closed = True
             _reader.Close()
+            _command.Dispose()
             If (_behavior And CommandBehavior.CloseConnection) <> 0 AndAlso _connection IsNot Nothing Then _connection.Close()
         End Sub
 

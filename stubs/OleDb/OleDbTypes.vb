@@ -22,7 +22,7 @@ Namespace Global.System.Data.OleDb
         Public Shared ReadOnly Tables As New Guid("a3c4bd1e-6f0e-4c53-9d3e-2f4c3b8f0a02")
     End Class
 
-    ' Carries the wording and error code the code tests (ex.Message, ex.ErrorCode, Err.Number).
+    ' Carries the wording and error code the code tests (ex.Message, ex.ErrorCode).
     Public Class OleDbException
         Inherits DbException
 
