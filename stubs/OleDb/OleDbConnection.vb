@@ -75,7 +75,7 @@ Namespace Global.System.Data.OleDb
                 If Not IO.File.Exists(file) Then
                     Dim folder As String = Path.GetDirectoryName(file)
                     If folder <> "" AndAlso Not Directory.Exists(folder) Then
-                        Throw New OleDbException("'" & Path.GetDirectoryName(_dataSource) & "' is not a valid path.  Make sure that the path name is spelled correctly and that you are connected to the server on which the file resides.", -2147467259)
+                        Throw New OleDbException("'" & _dataSource & "' is not a valid path.  Make sure that the path name is spelled correctly and that you are connected to the server on which the file resides.", -2147467259)
                     End If
                     Throw New OleDbException("Could not find file '" & _dataSource & "'.", -2147467259)
                 End If
