@@ -68,7 +68,7 @@ Namespace Global.System.Data.OleDb
             If _state = ConnectionState.Open Then Throw New InvalidOperationException("The connection was not closed. The connection's current state is open.")
             Dim provider As String = Settings("Provider").ToUpperInvariant()
             Dim file As String
-            If provider.StartsWith("MICROSOFT.JET") OrElse provider.StartsWith("MICROSOFT.ACE") Then
+            If provider.StartsWith("MICROSOFT.JET") Then
                 IsSqlServer = False
                 _dataSource = Settings("Data Source")
                 file = LocalPath(_dataSource)
@@ -79,11 +79,10 @@ Namespace Global.System.Data.OleDb
                     End If
                     Throw New OleDbException("Could not find file '" & _dataSource & "'.", -2147467259)
                 End If
-            ElseIf provider.StartsWith("SQLOLEDB") OrElse provider.StartsWith("SQLNCLI") Then
+            ElseIf provider = "SQLOLEDB" Then
                 IsSqlServer = True
                 If Not Directory.Exists(CatalogFolder()) Then Throw New OleDbException("[DBNETLIB][ConnectionOpen (Connect()).]SQL Server does not exist or access denied.", -2147467259)
                 _catalog = Settings("Initial Catalog")
-                If _catalog = "" Then _catalog = Settings("Database")
                 If _catalog = "" Then
                     file = ":memory:"
                 Else
@@ -136,7 +135,6 @@ Namespace Global.System.Data.OleDb
             If schema = OleDbSchemaGuid.Catalogs Then
                 Dim dt As New DataTable("Catalogs")
                 dt.Columns.Add("CATALOG_NAME", GetType(String))
-                dt.Columns.Add("DESCRIPTION", GetType(String))
                 If IsSqlServer Then
                     Dim names As New List(Of String)
                     For Each f As String In Directory.GetFiles(CatalogFolder(), "*.db")
@@ -144,7 +142,7 @@ Namespace Global.System.Data.OleDb
                     Next
                     names.Sort(StringComparer.OrdinalIgnoreCase)
                     For Each name As String In names
-                        If r(0) Is Nothing OrElse String.Equals(r(0), name, StringComparison.OrdinalIgnoreCase) Then dt.Rows.Add(name, DBNull.Value)
+                        If r(0) Is Nothing OrElse String.Equals(r(0), name, StringComparison.OrdinalIgnoreCase) Then dt.Rows.Add(name)
                     Next
                 End If
                 Return dt

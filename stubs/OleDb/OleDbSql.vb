@@ -190,7 +190,6 @@ Namespace Global.System.Data.OleDb
                     Return sb.Append(" END)").ToString()
                 Case "ISNULL"
                     If a.Count = 1 Then Return "(-((" & a(0) & ") IS NULL))"
-                    If a.Count = 2 Then Return "IFNULL(" & a(0) & "," & a(1) & ")"
                 Case "INSTR"
                     ' Jet compares text without regard to case here too.
                     If a.Count = 2 Then Return "INSTR(LOWER(" & a(0) & "),LOWER(" & a(1) & "))"
