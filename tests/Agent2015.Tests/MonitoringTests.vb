@@ -1,0 +1,459 @@
+' The main window's jobs (time-card and expense-log rules, the check, the reminders, employee hours,
+' settings, login and licensing), run through the program's own code behind the login, against the
+' billing database stand-in, an Agent database made by the program, the registry and a local SMTP
+' server. Message boxes and dialogs the code opens are closed unanswered and their titles kept.
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports Xunit
+Imports Agent2015
+Imports AgentAlertDll2015
+
+Public Class MonitoringTests
+    Implements IDisposable
+
+    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "monitoringtests-" & Guid.NewGuid().ToString("N"))
+    Private _smtp As Process
+    Private ReadOnly _form As frmAgent
+    Private ReadOnly _closer As New DialogCloser()
+
+    ''' <summary>
+    ''' What a login leaves: the billing database as the company, a new Agent database, the user;
+    ''' then the main window as the program opens it (its login dialog, opened from the menu's
+    ''' path, is closed unanswered), with its timer stopped.
+    ''' </summary>
+    Public Sub New()
+        Directory.CreateDirectory(_folder)
+        Dim ls_Bill As String = MakeBillingDB()
+        GenDeclerations.gs_DataProvider = "JET"
+        GenDeclerations.gs_DBDir = ls_Bill
+        GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
+        GenDeclerations.gs_AgentDir = _folder & "\Agent.mdb"
+        Assert.True(GenDeclerations.gf_CreateNewFile())
+        GenDeclerations.gp_cnGlobal(True, "")
+        GenDeclerations.gs_UserID = "SUPERVISOR"
+        GenDeclerations.gb_AgentMsgLoad = False
+        mdlMain.gb_ClickedFromLoginMenu = True
+        For Each ls_Name As String In New String() {"SendAutoEmail", "SendAutoEmailEL", "CCManager", "CCManagerEL"}
+            regDeclarations.gp_WritetoReg(ls_Name, "0")
+        Next
+        regDeclarations.gp_WritetoReg("NotifyMinutes", "60")
+        regDeclarations.gp_WritetoReg("EmailUsing", "SMTP")
+
+        _form = Agent2015.My.MyProject.Forms.frmAgent
+        _form.Show()
+        Pump(Function() _form.tmrTC.Enabled)
+        _form.tmrTC.Enabled = False
+        Assert.Contains(GetType(frmLogin), _closer.Types)
+        _closer.Clear()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _smtp IsNot Nothing AndAlso Not _smtp.HasExited Then _smtp.Kill()
+        _closer.Dispose()
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            lForm.Dispose()
+        Next
+        Agent2015.My.MyProject.Forms.frmAgent = Nothing
+        GenDeclerations.gb_AgentMsgLoad = False
+        If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
+        If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
+        Directory.Delete(_folder, True)
+    End Sub
+
+    Private Shared Function RepoRoot() As String
+        Dim ls_Dir As String = AppContext.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(ls_Dir, "stubs", "billing"))
+            ls_Dir = Path.GetDirectoryName(ls_Dir.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return ls_Dir
+    End Function
+
+    Private Function MakeBillingDB() As String
+        Dim ls_Bill As String = Path.Combine(_folder, "bill")
+        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
+        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
+        Process.Start(lpsi).WaitForExit()
+        Return Path.Combine(ls_Bill, "Sample.mdb")
+    End Function
+
+    Private Shared Sub Pump(ByVal pDone As Func(Of Boolean))
+        Dim ld_Until As Date = Now.AddSeconds(20)
+        Do Until pDone() OrElse Now > ld_Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Shared Function Scalar(ByVal pSQL As String) As Object
+        Return GenDeclerations.gf_ExecuteQueryScalar(pSQL, GenDeclerations.ConAG)
+    End Function
+
+    ''' <summary>Enters an employee's time-card rules on the Time Card Monitoring tab and saves them with kSave.</summary>
+    Private Function SaveRules(ByVal pEmpID As String, ByVal pDaily As Boolean, ByVal pWeekly As Boolean, ByVal pDailyGrace As String, ByVal pWeeklyGrace As String,
+                               Optional ByVal pHours As String = "8", Optional ByVal pRequiresSubmission As Boolean = True) As Boolean
+        _form.TabMain.SelectedTab = _form.TabMain.Tabs("Time Card Monitoring")
+        _form.cmbEmp.Value = pEmpID
+        _form.fp_AgentDisplay(pEmpID)
+        _form.chkEmpID.Checked = True
+        _form.chkRequiresSubmission.Checked = pRequiresSubmission
+        _form.chkDaily.Checked = pDaily
+        _form.chkWeekly.Checked = pWeekly
+        _form.txtDailyGrace.Text = pDailyGrace
+        _form.txtWeeklyGrace.Text = pWeeklyGrace
+        For Each lBox As TextBox In New TextBox() {_form.txtMonHrs, _form.txtTueHrs, _form.txtWedHrs, _form.txtThuHrs, _form.txtFriHrs}
+            lBox.Text = pHours
+        Next
+        If Not _form.ff_CheckData() Then Return False
+        _form.fp_UpdateData()
+        Return True
+    End Function
+
+    ''' <summary>Enters an employee's expense-log rules and saves them with kSave.</summary>
+    Private Sub SaveExpenseRules(ByVal pEmpID As String, ByVal pFrequency As String, ByVal pMinimum As Double, ByVal pIncludeRemb As Boolean)
+        Assert.True(SaveRules(pEmpID, False, True, "0", "0"))
+        _form.chkEnblExpMonitoring.Checked = True
+        _form.cmbFreq.Value = pFrequency
+        _form.txtminAmt.Text = CStr(pMinimum)
+        _form.txtExpGraceHrs.Text = "0"
+        _form.chkIncludeRemb.Checked = pIncludeRemb
+        Assert.True(_form.ff_CheckData())
+        _form.fp_UpdateData()
+    End Sub
+
+    ''' <summary>The top-level toolbar item that shows a tool (a tool not placed on a toolbar has none).</summary>
+    Private Function ToolbarItem(ByVal pKey As String) As ToolStripItem
+        Dim lControls As New List(Of Control) From {_form}
+        Dim li As Integer = 0
+        Do While li < lControls.Count
+            lControls.AddRange(lControls(li).Controls.Cast(Of Control)())
+            li += 1
+        Loop
+        Return lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Name = pKey)
+    End Function
+
+    Private Shared Function Listed(ByVal pTable As DataTable, ByVal pEmpID As String) As Boolean
+        Return pTable IsNot Nothing AndAlso pTable.Select("EmployeeID = '" & pEmpID & "'").Length > 0
+    End Function
+
+    ''' <summary>Runs the check now (Reminders > Time and Expense Notification).</summary>
+    Private Sub RunCheck()
+        _form.fp_TimeCardNotify()
+    End Sub
+
+    ' Picking an employee shows that employee's saved rules; one without rules shows the defaults;
+    ' Show Vendors lists the vendors too.
+    <Fact>
+    Public Sub PickingAnEmployeeShowsItsRules()
+        Assert.True(SaveRules("EMP03", True, False, "5", "30", "7.5", False))
+        _form.cmbEmp.Value = "EMP02"
+        _form.fp_AgentDisplay("EMP02")
+        Assert.False(_form.chkEmpID.Checked)
+        Assert.Equal("24", _form.txtWeeklyGrace.Text)
+        _form.fp_AgentDisplay("EMP03")
+        Assert.True(_form.chkEmpID.Checked)
+        Assert.True(_form.chkDaily.Checked)
+        Assert.False(_form.chkWeekly.Checked)
+        Assert.False(_form.chkRequiresSubmission.Checked)
+        Assert.Equal("5", _form.txtDailyGrace.Text)
+        Assert.Equal("7.5", _form.txtMonHrs.Text)
+
+        Assert.Empty(GenDeclerations.gtb_AgentUser.Select("EmployeeID = 'VEN01'"))
+        CType(_form.Controls.Find("chkShowVendor", True)(0), CheckBox).Checked = True
+        Assert.Single(GenDeclerations.gtb_AgentUser.Select("EmployeeID = 'VEN01'"))
+    End Sub
+
+    ' The Save tool writes the rules into the Agent table (an update the second time); an empty
+    ' grace is refused and nothing is written.
+    <Fact>
+    Public Sub SavedRulesReachTheAgentTable()
+        Assert.True(SaveRules("EMP02", True, True, "2", "24"))
+        Assert.True(SaveRules("EMP02", True, True, "3", "24"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Agent WHERE EmployeeID = 'EMP02'")))
+        Assert.Equal(3, CInt(Scalar("SELECT Frequency FROM Agent WHERE EmployeeID = 'EMP02'")))
+        Assert.Equal(3.0, CDbl(Scalar("SELECT DailyGrace FROM Agent WHERE EmployeeID = 'EMP02'")))
+        Assert.Equal(1, CInt(Scalar("SELECT wdMonday FROM Agent WHERE EmployeeID = 'EMP02'")))
+        Assert.Equal(0, CInt(Scalar("SELECT wdSunday FROM Agent WHERE EmployeeID = 'EMP02'")))
+
+        Assert.False(SaveRules("EMP04", True, False, "", "24"))
+        Assert.Contains("Please enter the daily grace hours.", _closer.Texts)
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Agent WHERE EmployeeID = 'EMP04'")))
+    End Sub
+
+    ' Expense-log monitoring is saved into ExpenseMonitor and shown again.
+    <Fact>
+    Public Sub ExpenseRulesAreSavedAndShown()
+        SaveExpenseRules("EMP01", "Monthly", 50, True)
+        Assert.Equal("Monthly", CStr(Scalar("SELECT MonitorFrequency FROM ExpenseMonitor WHERE EmployeeID = 'EMP01'")))
+        Assert.Equal(50.0, CDbl(Scalar("SELECT MinimumAmt FROM ExpenseMonitor WHERE EmployeeID = 'EMP01'")))
+        _form.fp_AgentDisplay("EMP02")
+        Assert.False(_form.chkEnblExpMonitoring.Checked)
+        _form.fp_AgentDisplay("EMP01")
+        Assert.True(_form.chkEnblExpMonitoring.Checked)
+        Assert.Equal("Monthly", _form.cmbFreq.Text)
+        Assert.True(_form.chkIncludeRemb.Checked)
+    End Sub
+
+    ' Copy to: with no saved rules the code explains why; with some, the copy window opens. The
+    ' Delete tool is on the toolbar and opens the delete window.
+    <Fact>
+    Public Sub CopyAndDeleteOpenTheirWindows()
+        _form.fp_SaveSettings()
+        Assert.True(SaveRules("EMP01", False, True, "0", "24"))
+        _form.fp_SaveSettings()
+        _form.TB.Tools("kDelete").SharedProps.Enabled = True
+        ToolbarItem("kDelete").PerformClick()
+        Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Please save the setting of at least one employee"))
+        Assert.Contains(GetType(frmEmpRules), _closer.Types)
+        Assert.Contains(GetType(frmDelete), _closer.Types)
+    End Sub
+
+    ' The check now: the employee whose last working day is short (daily rule, no grace) is listed,
+    ' one with full days is not; the reminders window opens.
+    <Fact>
+    Public Sub CheckListsWhoFallsShort()
+        Assert.True(SaveRules("EMP01", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP01"))
+        Assert.True(frmAgentMsg.DefInstance.Visible)
+    End Sub
+
+    ' Daily grace: the day is judged only once the grace hours of today have passed.
+    <Fact>
+    Public Sub DailyGraceDelaysTheDailyCheck()
+        Assert.True(SaveRules("EMP02", True, False, "48", "24"))
+        RunCheck()
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+    End Sub
+
+    ' Weekly grace: last week is judged only once the grace hours after its end have passed; a week
+    ' with a missing day and a short day falls short.
+    <Fact>
+    Public Sub WeeklyGraceDelaysTheWeeklyCheck()
+        Assert.True(SaveRules("EMP03", False, True, "0", "200"))
+        RunCheck()
+        Assert.False(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
+        Assert.True(SaveRules("EMP03", False, True, "0", "0"))
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
+    End Sub
+
+    ' Working hours: six hours a day fall short of eight, not of six.
+    <Fact>
+    Public Sub WorkingHoursDecideTheDay()
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "8", False))
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "6", False))
+        RunCheck()
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
+    End Sub
+
+    ' Requires submission: time never submitted nor posted counts only when submission is not required.
+    <Fact>
+    Public Sub RequiresSubmissionCountsOnlySubmittedTime()
+        Assert.True(SaveRules("VEN01", True, False, "0", "24", "8", True))
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "VEN01"))
+        Assert.True(SaveRules("VEN01", True, False, "0", "24", "8", False))
+        RunCheck()
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "VEN01"))
+    End Sub
+
+    ' Expense minimum and frequency: last week's expenses below the minimum fall short, above do
+    ' not; reimbursable expenses count only when included.
+    <Fact>
+    Public Sub ExpenseMinimumAndFrequencyDecide()
+        SaveExpenseRules("EMP03", "Weekly", 50, True)
+        SaveExpenseRules("EMP02", "Weekly", 50, False)
+        SaveExpenseRules("EMP01", "Weekly", 50, True)
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.ExpMonitor_Msg, "EMP03"))
+        Assert.False(Listed(GenDeclerations.ExpMonitor_Msg, "EMP02"))
+        Assert.False(Listed(GenDeclerations.ExpMonitor_Msg, "EMP01"))
+        SaveExpenseRules("EMP01", "Weekly", 50, False)
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.ExpMonitor_Msg, "EMP01"))
+    End Sub
+
+    ''' <summary>The SMTP settings point at aiosmtpd on a free local port, writing a maildir.</summary>
+    Private Function StartSmtp(ByVal pMailDir As String) As Integer
+        Dim lListener As New TcpListener(Net.IPAddress.Loopback, 0)
+        lListener.Start()
+        Dim li_Port As Integer = CType(lListener.LocalEndpoint, Net.IPEndPoint).Port
+        lListener.Stop()
+        _smtp = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & li_Port & " -c aiosmtpd.handlers.Mailbox " & pMailDir) With {.UseShellExecute = False})
+        For li_Try As Integer = 1 To 50
+            Try
+                Using lClient As New TcpClient("127.0.0.1", li_Port)
+                    Exit For
+                End Using
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Dim lSettings As New frmEmailSettings
+        lSettings.Show()
+        lSettings.txtEmailFrom.Text = "agent@example.com"
+        lSettings.txtSMTPServer.Text = "127.0.0.1"
+        lSettings.txtSMTPPort.Text = CStr(li_Port)
+        lSettings.chkAuthenticate.Checked = False
+        lSettings.cmdOK.PerformClick()
+        Return li_Port
+    End Function
+
+    Private Shared Function MailCount(ByVal pMailDir As String) As Integer
+        Dim ls_New As String = Path.Combine(pMailDir, "new")
+        Return If(Directory.Exists(ls_New), Directory.GetFiles(ls_New).Length, 0)
+    End Function
+
+    ' Sending the reminders by SMTP: each listed employee gets one (the manager in copy where
+    ' chosen), counted in EmailTracking; the daily cap stops the automatic sending.
+    <Fact>
+    Public Sub RemindersGoBySmtpWithinTheDailyCap()
+        Dim ls_Mail As String = Path.Combine(_folder, "mail")
+        StartSmtp(ls_Mail)
+        Assert.Equal("127.0.0.1", regDeclarations.gf_GetRegSetting("SMTPServer", ""))
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "8", False))
+
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "0")
+        _form.chkSendAutoEmail.Checked = True
+        RunCheck()
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+        Assert.Equal(0, MailCount(ls_Mail))
+
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "5")
+        _form.chkCC.Checked = True
+        RunCheck()
+        Pump(Function() MailCount(ls_Mail) >= 2)
+        Assert.Equal(2, MailCount(ls_Mail))
+        Dim ls_Text As String = String.Join(vbLf, Directory.GetFiles(Path.Combine(ls_Mail, "new")).Select(Function(f) File.ReadAllText(f)))
+        Assert.Contains("brian.baker@example.com", ls_Text)
+        Assert.Contains("Cc: alice.adams@example.com", ls_Text)
+        Assert.True(CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP02'")) >= 1)
+    End Sub
+
+    ' Employee hours and leave balances, with and without the date filter.
+    <Fact>
+    Public Sub EmployeeHoursAndBalances()
+        _form.TabMain.SelectedTab = _form.TabMain.Tabs("Employee Hours")
+        _form.cmbEmp.Value = "EMP04"
+        _form.chkDateFilter.Checked = False
+        _form.fp_Refresh()
+        Assert.Equal("GEN:SICK", GenDeclerations.gs_DefaultGENSICK)
+        Dim ld_All As Double = CDbl(_form.txtBillHrs.Text)
+        Assert.True(ld_All > 0)
+        Assert.True(CDbl(_form.txtASic.Text) < 40)
+        _form.chkDateFilter.Checked = True
+        _form.datefrom.Value = Today.AddDays(-3)
+        _form.dateto.Value = Today
+        _form.fp_Refresh()
+        Assert.True(CDbl(_form.txtBillHrs.Text) < ld_All)
+    End Sub
+
+    ' Global settings reach the registry on close and are read back by the next window.
+    <Fact>
+    Public Sub GlobalSettingsAreSavedAndReadBack()
+        _form.txtNotifyMinutes.Text = "17"
+        _form.chkRun.Checked = True
+        _form.chkAppendTStamp.Checked = True
+        _form.txtTCMaxEmail.Text = "9"
+        _form.txtTCMaxEmail.Focus()
+        _form.txtNotifyMinutes.Focus()
+        _form.Close()
+        Assert.Equal("17", regDeclarations.gf_GetRegSetting("NotifyMinutes", ""))
+        Assert.Equal("1", regDeclarations.gf_GetRegSetting("RunAt", ""))
+        Assert.Equal("1", regDeclarations.gf_GetRegSetting("AppendTimeStampToReports", ""))
+        Dim lNext As New frmAgent
+        lNext.frmAgent_Load(lNext, EventArgs.Empty)
+        Assert.Equal("17", lNext.txtNotifyMinutes.Text)
+        Assert.True(lNext.chkRun.Checked)
+        Assert.True(lNext.chkAppendTStamp.Checked)
+        lNext.Dispose()
+    End Sub
+
+    ' Licensing and user management: the supervisor gets the user-management window, another user
+    ' is told why not.
+    <Fact>
+    Public Sub LicensingIsForTheSupervisorOnly()
+        GenDeclerations.gs_UserID = "EMP01"
+        _form.fp_CheckIsValidSupervisor()
+        GenDeclerations.gs_UserID = "SUPERVISOR"
+        _form.fp_CheckIsValidSupervisor()
+        Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Only the SUPERVISOR"))
+        Assert.Contains(GetType(BQUserManagment2015.frmUserManagment), _closer.Types)
+    End Sub
+
+    ' Check for updates from the update folder: a newer version there is copied in as AgentUpdate.exe
+    ' and set to run at the next start.
+    <Fact>
+    Public Sub UpdateIsCopiedFromTheUpdateFolder()
+        Dim ls_Updates As String = Path.Combine(_folder, "updates")
+        Directory.CreateDirectory(ls_Updates)
+        File.WriteAllText(Path.Combine(ls_Updates, "AgentUpdate.exe"), "update")
+        Dim ls_Lines As String() = {"Major", "99", "Minor", "99", "Build", "99", "URL", "", "Download", "0", "Critical", "0", "Name", "", "List", "", "Detail", "", "New1", "", "New2", "", "New3", ""}
+        File.WriteAllText(Path.Combine(ls_Updates, Agent2015.My.Resources.CompactProductCode & "Updates.txt"), String.Join(vbCrLf, ls_Lines))
+        regDeclarations.gf_SaveRegSetting("AG2015", "GENERAL", "RunUpdate", "0")
+        mdlMain.gs_AutoUpdateFolder = ls_Updates
+        Dim ls_Target As String = Path.Combine(Path.GetDirectoryName(GetType(frmAgent).Assembly.Location), "AgentUpdate.exe")
+        If File.Exists(ls_Target) Then File.Delete(ls_Target)
+        mdlMain.gp_GetUpdates(False)
+        Assert.True(File.Exists(ls_Target))
+        Assert.Equal("1", regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "RunUpdate", ""))
+        File.Delete(ls_Target)
+    End Sub
+
+    ''' <summary>
+    ''' Closes the modal windows (message boxes, dialogs) the code opens while it is in use and keeps
+    ''' their text and type.
+    ''' </summary>
+    Private Class DialogCloser
+        Implements IDisposable
+        Private ReadOnly _timer As New Timer With {.Interval = 200}
+        Public ReadOnly Texts As New List(Of String)
+        Public ReadOnly Types As New List(Of Type)
+
+        Public Sub New()
+            AddHandler _timer.Tick, AddressOf CloseDialogs
+            _timer.Start()
+        End Sub
+
+        Private Sub CloseDialogs(ByVal sender As Object, ByVal e As EventArgs)
+            For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If lForm.Modal Then
+                    Types.Add(lForm.GetType())
+                    Texts.AddRange(AllText(lForm))
+                    lForm.Close()
+                End If
+            Next
+        End Sub
+
+        ''' <summary>The window's caption and texts; a message box keeps its message in a field.</summary>
+        Private Shared Function AllText(ByVal pControl As Control) As List(Of String)
+            Dim lTexts As New List(Of String) From {pControl.Text}
+            Dim lField As Reflection.FieldInfo = pControl.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If lField IsNot Nothing Then lTexts.Add(CStr(lField.GetValue(pControl)))
+            For Each lChild As Control In pControl.Controls
+                lTexts.AddRange(AllText(lChild))
+            Next
+            Return lTexts
+        End Function
+
+        Public Sub Clear()
+            Texts.Clear()
+            Types.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+End Class
