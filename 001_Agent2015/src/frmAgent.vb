@@ -160,7 +160,6 @@ Partial Public Class frmAgent
     ''' Public, so other classes can read or replace this document. It stays Nothing until assigned.
     ''' </summary>
     Public AgentPrinter As System.Drawing.Printing.PrintDocument
-    Private ds_Filters As DataSet
     Private ds_FiltersSaved As DataSet
     Private fb_TimeNotificationOnly As Boolean
     Private fb_Isload As Boolean
@@ -174,5 +173,4 @@ Partial Public Class frmAgent
     ''' </summary>
     Dim cmdbuild As OleDbCommandBuilder
     Dim OleDbDataAdapter1 As OleDbDataAdapter
-    Private lb_ShwMsg As Boolean
 End Class
