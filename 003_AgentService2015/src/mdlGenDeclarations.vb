@@ -103,6 +103,15 @@ Module mdlGenDeclarations
             gp_cnGlobal(True, "")
             gs_WeekDay = gf_GetSettings(cnGlobal, "WEEK", "WEEKBEGINDAY")
             gp_cnGlobal(False)
+            ' The report routines of Agent2015 that the service calls (gp_EmailInvoices,
+            ' gp_PrintReportNET) read the billing database through Agent2015's own globals and
+            ' connection; they get the same database by its strings.
+            Agent2015.GenDeclerations.gs_DataProvider = gs_DataProvider
+            Agent2015.GenDeclerations.gs_DBDir = gs_DBDir
+            Agent2015.GenDeclerations.gs_DBpwd = Agent2015.GenDeclerations.gf_GetPwd(gs_DBDir)
+            Agent2015.GenDeclerations.gs_ConnectString = gs_ConnectString
+            Agent2015.GenDeclerations.gp_cnGlobal(True, gs_ConnectString)
+            Agent2015.GenDeclerations.gp_cnGlobal(False)
             mdlGCustomLabels.gp_FillCustomLabelsArrays("ALL", "REPORTS", True, gs_ConnectString)
 
             ' Any value other than "MAPI" selects SMTP, as in the desktop program.
