@@ -89,10 +89,10 @@ Public Class clsBQAlert
     ''' at most MaxMessages times a day (SendCount counts the day of LastAlertSentOn). It selects
     ''' the records of its type (AlertBaseTable.AlertSQL) that pass its value comparison, its date
     ''' and filter ranges and, unless IgnoreLastScanDate is set, are dated on or after
-    ''' LastAlertSentOn. When any are found they go by e-mail (SMTP; not with MAPI) to the
-    ''' recipients it names and, where HasOnScreenAlert is set and a window can be shown, into a
-    ''' message box; then SendCount and LastAlertSentOn are updated. An error stops only the
-    ''' alert it occurred in.
+    ''' LastAlertSentOn. When any are found they go by e-mail (SMTP, or MAPI when pUseForEmail
+    ''' says so) to the recipients it names and, where HasOnScreenAlert is set and the program
+    ''' has a window open, into a message box; then SendCount and LastAlertSentOn are updated.
+    ''' An error stops only the alert it occurred in; it is shown when a window is open.
     ''' </summary>
     Public Shared Sub SendAlerts(ByVal pAlertDetailsID As String)
         Dim lbOpenAG As Boolean = cnAGGlobal.State = ConnectionState.Open
@@ -110,7 +110,7 @@ Public Class clsBQAlert
                 Try
                     fp_RunAlert(lAlert)
                 Catch ex As Exception
-                    gp_ExceptionHandler(ex, False, "Agent Alert: " & lAlert("AlertName"), Application.MessageLoop)
+                    gp_ExceptionHandler(ex, False, "Agent Alert: " & lAlert("AlertName"), Application.OpenForms.Count > 0)
                 End Try
             Next
         Finally
@@ -182,14 +182,18 @@ Public Class clsBQAlert
         Dim lsBody As String = pAlert("EmailMessageBody") & "" & vbNewLine & vbNewLine & ff_RecordsText(lRecords)
         Dim lbDone As Boolean = False
 
-        If Val(pAlert("HasEmailAddressAlert") & "") <> 0 And pUseForEmail <> "MAPI" Then
-            Dim lRecipients As List(Of String) = ff_Recipients(pAlert, lRecords, lbSupervisor)
-            If lRecipients.Count > 0 Then
+        ' The window keeps HasEmailAddressAlert set exactly when a recipient box is checked, so
+        ' the recipient boxes decide.
+        Dim lRecipients As List(Of String) = ff_Recipients(pAlert, lRecords, lbSupervisor)
+        If lRecipients.Count > 0 Then
+            If pUseForEmail = "MAPI" Then
+                fp_SendMapi(lRecipients, lsSubject, lsBody)
+            Else
                 fp_SendMail(lRecipients, lsSubject, lsBody)
-                lbDone = True
             End If
+            lbDone = True
         End If
-        If Val(pAlert("HasOnScreenAlert") & "") <> 0 And Application.MessageLoop Then
+        If Val(pAlert("HasOnScreenAlert") & "") <> 0 And Application.OpenForms.Count > 0 Then
             MessageBox.Show(lsBody, "Agent Alert - " & lsSubject, MessageBoxButtons.OK, MessageBoxIcon.Information)
             lbDone = True
         End If
@@ -293,6 +297,29 @@ Public Class clsBQAlert
                     lClient.Send(lMessage)
                 End Using
             Next
+        End Using
+    End Sub
+
+    ''' <summary>Sends one message per recipient through the MAPI mail client.</summary>
+    Private Shared Sub fp_SendMapi(ByVal pRecipients As List(Of String), ByVal pSubject As String, ByVal pBody As String)
+        Using lSession As New AxMSMAPI.AxMAPISession, lMessages As New AxMSMAPI.AxMAPIMessages
+            lSession.CreateControl()
+            lMessages.CreateControl()
+            lSession.NewSession = True
+            lSession.LogonUI = False
+            lSession.SignOn()
+            lMessages.SessionID = lSession.SessionID
+            For Each lsTo As String In pRecipients
+                lMessages.Compose()
+                lMessages.MsgSubject = pSubject
+                lMessages.MsgNoteText = pBody
+                lMessages.RecipIndex = 0
+                lMessages.RecipType = 1
+                lMessages.RecipAddress = lsTo
+                lMessages.ResolveName()
+                lMessages.Send()
+            Next
+            lSession.SignOff()
         End Using
     End Sub
 

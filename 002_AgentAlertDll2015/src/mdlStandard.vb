@@ -59,25 +59,21 @@ Public Module mdlStandard
     End Function
 
     ''' <summary>
-    ''' Colours a grid or combo: alternate rows shaded (pAlternate), row selectors shown
-    ''' (pRowSelectors), the active row in bold (pBoldActiveRow), header sorting on a click
-    ''' (pSortOnHeader); pFontSize is the font size; pBorder 0 draws solid cell borders, any other
-    ''' value dotted ones.
+    ''' Styles a grid or combo: row selectors shown (pRowSelectors), a header click sorts
+    ''' (pSortOnHeader), the active row in bold (pBoldActiveRow), a cell click selects the cell's
+    ''' text (pSelectText); pFontSize is the font size; pBorder 0 draws solid cell borders, any
+    ''' other value dotted ones. The header and row colours are the form colour.
     ''' </summary>
-    Public Sub gp_SetColorScheme(ByVal pControl As Object, ByVal pAlternate As Boolean, ByVal pRowSelectors As Boolean, ByVal pBoldActiveRow As Boolean, ByVal pSortOnHeader As Boolean, ByVal pFontSize As Integer, ByVal pBorder As Integer)
+    Public Sub gp_SetColorScheme(ByVal pControl As Object, ByVal pRowSelectors As Boolean, ByVal pSortOnHeader As Boolean, ByVal pBoldActiveRow As Boolean, ByVal pSelectText As Boolean, ByVal pFontSize As Integer, ByVal pBorder As Integer)
         Dim lLayout As UltraGridLayout = pControl.DisplayLayout
         pControl.Font = New Font(CType(pControl.Font, Font).FontFamily, pFontSize)
         With lLayout.Override
-            If pAlternate Then
-                .RowAlternateAppearance.BackColor = Color.FromArgb(235, 242, 250)
-            End If
             .RowSelectors = If(pRowSelectors, DefaultableBoolean.True, DefaultableBoolean.False)
-            If pBoldActiveRow Then
-                .ActiveRowAppearance.FontData.Bold = DefaultableBoolean.True
-            End If
-            If pSortOnHeader Then
-                .HeaderClickAction = HeaderClickAction.SortMulti
-            End If
+            If pSortOnHeader Then .HeaderClickAction = HeaderClickAction.SortMulti
+            If pBoldActiveRow Then .ActiveRowAppearance.FontData.Bold = DefaultableBoolean.True
+            If pSelectText Then .CellClickAction = CellClickAction.EditAndSelectText
+            .HeaderAppearance.BackColor = gc_FormColor
+            .RowAppearance.BackColor = gc_FormColor
             .BorderStyleCell = If(pBorder = 0, UIElementBorderStyle.Solid, UIElementBorderStyle.Dotted)
         End With
     End Sub
@@ -98,9 +94,9 @@ Public Module mdlStandard
     ''' Key handling of the drop-down combos: Down opens the list; with pClearOnDelete, Delete
     ''' empties the combo.
     ''' </summary>
-    Public Sub gp_ddkeyup(ByVal e As KeyEventArgs, ByVal pCombo As Object, Optional ByVal pClearOnDelete As Boolean = False)
-        If e.KeyCode = Keys.Down And Not pCombo.IsDroppedDown Then
-            pCombo.ToggleDropdown()
+    Public Sub gp_ddkeyup(ByVal e As KeyEventArgs, ByVal pCombo As UltraCombo, Optional ByVal pClearOnDelete As Boolean = False)
+        If e.KeyCode = Keys.Down And Not pCombo.DroppedDown Then
+            pCombo.DroppedDown = True
         ElseIf e.KeyCode = Keys.Delete And pClearOnDelete Then
             pCombo.Value = Nothing
             pCombo.Text = ""
@@ -114,13 +110,15 @@ Public Module mdlStandard
     Public Sub gp_ddkeyup_New(ByVal e As KeyEventArgs, ByVal pCombo As UltraCombo)
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Or e.KeyCode < Keys.Space Then Exit Sub
         Dim lsTyped As String = pCombo.Text
-        If lsTyped = "" Then Exit Sub
+        If lsTyped = "" Or pCombo.Rows.Count = 0 Then Exit Sub
+        Dim lsColumn As String = pCombo.DisplayMember
+        If lsColumn = "" Then lsColumn = pCombo.ValueMember
         For Each lRow As UltraGridRow In pCombo.Rows
-            Dim lsText As String = lRow.Cells(pCombo.DisplayMember).Text
+            Dim lsText As String = lRow.Cells(lsColumn).Text
             If lsText.StartsWith(lsTyped, StringComparison.CurrentCultureIgnoreCase) Then
                 pCombo.SelectedRow = lRow
-                pCombo.Textbox.SelectionStart = lsTyped.Length
-                pCombo.Textbox.SelectionLength = lsText.Length - lsTyped.Length
+                pCombo.SelectionStart = lsTyped.Length
+                pCombo.SelectionLength = lsText.Length - lsTyped.Length
                 Exit For
             End If
         Next

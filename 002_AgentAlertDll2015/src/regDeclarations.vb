@@ -39,7 +39,7 @@ Public Module regDeclarations
             For Each lsName As String In lKey.GetValueNames()
                 If String.Compare(lsName, pName, True) = 0 And lsName <> pName Then lKey.DeleteValue(lsName)
             Next
-            lKey.SetValue(pName, CStr(pValue))
+            lKey.SetValue(pName, CStr(pValue) & "")
         End Using
     End Sub
 
