@@ -327,8 +327,21 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Public ReadOnly Property Header As ColumnHeader
-        Public Property Style As ColumnStyle
         Public Property CellClickAction As CellClickAction
+        Private _style As ColumnStyle
+
+        ''' <summary>CheckBox turns a grid column into a check box column.</summary>
+        Public Property Style As ColumnStyle
+            Get
+                Return _style
+            End Get
+            Set(ByVal value As ColumnStyle)
+                _style = value
+                If value = ColumnStyle.CheckBox AndAlso GridColumn IsNot Nothing AndAlso Not TypeOf GridColumn Is DataGridViewCheckBoxColumn Then
+                    Band.Grid.ReplaceColumn(Me, New DataGridViewCheckBoxColumn)
+                End If
+            End Set
+        End Property
         Public Property SortComparer As IComparer
         Public Property SortIndicator As SortIndicator
 
@@ -485,13 +498,14 @@ Namespace Infragistics.Win.UltraWinGrid
         End Function
 
         ''' <summary>Adds an unbound column.</summary>
-        Public Function Add(ByVal key As String) As UltraGridColumn
+        Public Function Add(ByVal key As String, Optional ByVal caption As String = Nothing) As UltraGridColumn
             If _band.Grid Is Nothing Then
                 Dim col As New UltraGridColumn(_band, key, Nothing)
+                If caption IsNot Nothing Then col.Header.Caption = caption
                 _own.Add(col)
                 Return col
             End If
-            Dim gc As New DataGridViewTextBoxColumn With {.Name = key, .HeaderText = key}
+            Dim gc As New DataGridViewTextBoxColumn With {.Name = key, .HeaderText = If(caption, key)}
             _band.Grid.Columns.Add(gc)
             Return _band.Grid.WrapColumn(gc)
         End Function
@@ -1015,6 +1029,23 @@ Namespace Infragistics.Win.UltraWinGrid
             _columns.Remove(e.Column)
         End Sub
 
+        ''' <summary>Puts a column of another kind in the place of a column, keeping its name, binding and look.</summary>
+        Friend Sub ReplaceColumn(ByVal col As UltraGridColumn, ByVal gc As DataGridViewColumn)
+            Dim old As DataGridViewColumn = col.GridColumn
+            gc.Name = old.Name
+            gc.DataPropertyName = old.DataPropertyName
+            gc.HeaderText = old.HeaderText
+            gc.Width = old.Width
+            gc.Visible = old.Visible
+            gc.ReadOnly = old.ReadOnly
+            gc.ValueType = old.ValueType
+            Dim index As Integer = old.Index
+            Columns.RemoveAt(index)
+            Columns.Insert(index, gc)
+            col.GridColumn = gc
+            _columns(gc) = col
+        End Sub
+
         Friend Function FindColumn(ByVal key As String) As DataGridViewColumn
             For Each c As DataGridViewColumn In Columns
                 If String.Equals(c.DataPropertyName, key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(c.Name, key, StringComparison.OrdinalIgnoreCase) Then Return c
@@ -1134,7 +1165,8 @@ Namespace Infragistics.Win.UltraWinGrid
             If _updating = 0 Then Invalidate()
         End Sub
 
-        Public Sub DeleteSelectedRows()
+        Public Sub DeleteSelectedRows(Optional ByVal displayPrompt As Boolean = True)
+            If displayPrompt AndAlso SelectedRows.Count > 0 AndAlso MessageBox.Show("Delete the selected rows?", "Delete", MessageBoxButtons.YesNo) <> DialogResult.Yes Then Return
             For Each r As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).ToArray
                 If Not r.IsNewRow Then MyBase.Rows.Remove(r)
             Next

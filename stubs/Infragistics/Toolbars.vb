@@ -213,9 +213,12 @@ Namespace Infragistics.Win.UltraWinToolbars
 
     Public Class StateButtonTool
         Inherits ToolBase
-        Public Sub New(ByVal key As String)
+        Public Sub New(ByVal key As String, Optional ByVal optionSetKey As String = "")
             MyBase.New(key)
+            Me.OptionSetKey = optionSetKey
         End Sub
+
+        Public ReadOnly Property OptionSetKey As String
 
         Public Property Checked As Boolean
             Get
