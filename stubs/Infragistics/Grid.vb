@@ -971,7 +971,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 End If
                 MyBase.DataSource = value
                 DisplayLayout.SetChildBands(If(ds Is Nothing, Nothing, ds.Tables(If(String.IsNullOrEmpty(DataMember), 0, ds.Tables.IndexOf(DataMember))).ChildRelations))
-                If value Is Nothing OrElse ColumnCount > 0 Then RaiseLayout()
+                If _layoutPending AndAlso (value Is Nothing OrElse ColumnCount > 0) Then RaiseLayout()
             End Set
         End Property
 
@@ -1193,6 +1193,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _valueMember As String = ""
         Private _displayMember As String = ""
         Private _lastValue As Object
+        Private _quiet As Boolean
         Private ReadOnly _rows As RowsCollection
 
         Public Event InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs)
@@ -1204,6 +1205,8 @@ Namespace Infragistics.Win.UltraWinGrid
             _rows = New RowsCollection(Me)
             DisplayLayout = New UltraGridLayout(Me)
             DrawMode = DrawMode.OwnerDrawFixed
+            ' Each combo keeps its own position, so combos bound to one table choose apart.
+            BindingContext = New BindingContext
         End Sub
 
         Public ReadOnly Property DisplayLayout As UltraGridLayout
@@ -1238,6 +1241,7 @@ Namespace Infragistics.Win.UltraWinGrid
             Set(ByVal value As Object)
                 Dim text As String = Me.Text
                 Dim list As Object = value
+                _quiet = True
                 If TypeOf value Is DataSet AndAlso CType(value, DataSet).Tables.Count > 0 Then list = CType(value, DataSet).Tables(0)
                 MyBase.DataSource = Nothing
                 If list IsNot Nothing Then
@@ -1248,6 +1252,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     SelectedIndex = -1
                     If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Me.Text = text
                 End If
+                _quiet = False
                 _lastValue = Value
             End Set
         End Property
@@ -1278,9 +1283,12 @@ Namespace Infragistics.Win.UltraWinGrid
             Dim cols As ColumnsCollection = DisplayLayout.Bands(0).Columns
             Dim display As String = If(_displayMember <> "", _displayMember, If(_valueMember <> "", _valueMember, If(cols.Count > 0, cols(0).Key, "")))
             Dim index As Integer = SelectedIndex
+            Dim wasQuiet As Boolean = _quiet
+            _quiet = True
             If display <> "" AndAlso cols.Exists(display) AndAlso MyBase.DisplayMember <> display Then MyBase.DisplayMember = display
             If _valueMember <> "" AndAlso cols.Exists(_valueMember) AndAlso MyBase.ValueMember <> _valueMember Then MyBase.ValueMember = _valueMember
             If SelectedIndex <> index Then SelectedIndex = index
+            _quiet = wasQuiet
         End Sub
 
         Private Function ValueOf(ByVal index As Integer) As Object
@@ -1341,6 +1349,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Private Sub CheckValueChanged()
+            If _quiet Then Return
             Dim now As Object = Value
             If Object.Equals(now, _lastValue) Then Return
             _lastValue = now

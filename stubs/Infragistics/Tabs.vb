@@ -328,7 +328,7 @@ Namespace Infragistics.Win.UltraWinTabControl
         Private Sub LayoutPages()
             Dim area As Rectangle = DisplayRectangle
             Dim top As Integer = area.Top
-            If _header.Visible Then
+            If _style <> UltraTabControlStyle.Wizard Then
                 _header.SetBounds(area.Left, area.Top, area.Width, 22)
                 top += 22
             End If

@@ -140,7 +140,7 @@ Namespace Infragistics.Win.UltraWinToolbars
                 Else
                     Dim onToolbar As Boolean = Not TypeOf item Is ToolStripMenuItem
                     Dim img As Image = Image
-                    item.Text = If(_caption, tool.Key)
+                    item.Text = If(_caption, If(img Is Nothing, tool.Key, ""))
                     item.Image = img
                     If onToolbar AndAlso img IsNot Nothing AndAlso DisplayStyle = ToolDisplayStyle.ImageOnlyOnToolbars Then
                         item.DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -532,7 +532,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Friend Sub FitToStrips()
             Dim total As Integer = 0
             For Each c As Control In Controls
-                If TypeOf c Is ToolStrip AndAlso c.Visible Then
+                If TypeOf c Is ToolStrip Then
                     total += If(Dock = DockStyle.Left OrElse Dock = DockStyle.Right, c.Width, c.Height)
                 End If
             Next
@@ -634,6 +634,7 @@ Namespace Infragistics.Win.UltraWinToolbars
                 strip.Text = toolbar.Text
                 strip.GripStyle = ToolStripGripStyle.Hidden
                 strip.ImageScalingSize = New Size(16, 16)
+                If DockWithinContainer IsNot Nothing Then strip.Font = DockWithinContainer.Font
                 For Each tool As ToolBase In toolbar.NonInheritedTools
                     If tool.InstanceProps.IsFirstInGroup AndAlso strip.Items.Count > 0 Then strip.Items.Add(New ToolStripSeparator)
                     strip.Items.Add(MakeItem(tool, toolbar.IsMainMenuBar, 0))
@@ -675,12 +676,16 @@ Namespace Infragistics.Win.UltraWinToolbars
             End Select
             host.Controls.Add(strip)
             strip.BringToFront()
-            If area Is Nothing Then strip.SendToBack()
+            If area Is Nothing Then
+                strip.SendToBack()
+            Else
+                AddHandler strip.SizeChanged, Sub() area.FitToStrips()
+            End If
         End Sub
 
         Private Sub BuildContextMenu(ByVal control As Control, ByVal key As String)
             If control Is Nothing OrElse Not Tools.Exists(key) OrElse Not TypeOf Tools(key) Is PopupMenuTool Then Return
-            Dim menu As New ContextMenuStrip
+            Dim menu As New ContextMenuStrip With {.Font = control.Font}
             For Each child As ToolBase In CType(Tools(key), PopupMenuTool).Tools
                 If child.InstanceProps.IsFirstInGroup AndAlso menu.Items.Count > 0 Then menu.Items.Add(New ToolStripSeparator)
                 menu.Items.Add(MakeItem(child, True, 1))
@@ -692,7 +697,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Private Function MakeItem(ByVal tool As ToolBase, ByVal inMenu As Boolean, ByVal depth As Integer) As ToolStripItem
             Dim item As ToolStripItem
             If TypeOf tool Is TextBoxTool Then
-                Dim box As New ToolStripTextBox
+                Dim box As New ToolStripTextBox With {.AutoSize = False}
                 Dim width As Integer = If(tool.InstanceProps.Width > 0, tool.InstanceProps.Width, If(tool.SharedProps.Width > 0, tool.SharedProps.Width, 150))
                 box.Size = New Size(width, box.Height)
                 If CType(tool, TextBoxTool).MaxLength > 0 Then box.MaxLength = CType(tool, TextBoxTool).MaxLength
@@ -714,6 +719,7 @@ Namespace Infragistics.Win.UltraWinToolbars
             Else
                 If inMenu Then item = New ToolStripMenuItem Else item = New ToolStripButton
                 AddHandler item.Click, Sub()
+                                           If Not tool.SharedProps.Enabled Then Return
                                            If TypeOf tool Is StateButtonTool Then
                                                CType(tool, StateButtonTool).Checked = Not CType(tool, StateButtonTool).Checked
                                            End If
