@@ -1249,6 +1249,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     MyBase.DataSource = list
                     ApplyMembers()
                     RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(DisplayLayout))
+                    FitDropDownWidth()
                     SelectedIndex = -1
                     If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Me.Text = text
                 End If
@@ -1373,12 +1374,16 @@ Namespace Infragistics.Win.UltraWinGrid
                 BeginInvoke(New MethodInvoker(Sub() DroppedDown = False))
                 Return
             End If
+            FitDropDownWidth()
+            MyBase.OnDropDown(e)
+        End Sub
+
+        Private Sub FitDropDownWidth()
             Dim total As Integer = 0
             For Each c As UltraGridColumn In VisibleColumns()
                 total += c.Width
             Next
             DropDownWidth = Math.Max(Width, total + SystemInformation.VerticalScrollBarWidth + 4)
-            MyBase.OnDropDown(e)
         End Sub
 
         Protected Overrides Sub OnDropDownClosed(ByVal e As EventArgs)

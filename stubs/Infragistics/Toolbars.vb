@@ -532,7 +532,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Friend Sub FitToStrips()
             Dim total As Integer = 0
             For Each c As Control In Controls
-                If TypeOf c Is ToolStrip Then
+                If TypeOf c Is ToolStrip AndAlso (c.Visible OrElse Not Visible) Then
                     total += If(Dock = DockStyle.Left OrElse Dock = DockStyle.Right, c.Width, c.Height)
                 End If
             Next
@@ -640,6 +640,9 @@ Namespace Infragistics.Win.UltraWinToolbars
                     strip.Items.Add(MakeItem(tool, toolbar.IsMainMenuBar, 0))
                 Next
                 toolbar.Strip = strip
+                AddHandler strip.MouseUp, Sub(sender As Object, e As MouseEventArgs)
+                                              If e.Button = MouseButtons.Right Then ShowToolbarList(strip, e.Location)
+                                          End Sub
                 toolbar.ApplyCaptionPlacement()
                 Place(toolbar, strip)
             Next
@@ -649,6 +652,25 @@ Namespace Infragistics.Win.UltraWinToolbars
             For Each area As UltraToolbarsDockArea In DockAreas
                 area.FitToStrips()
             Next
+        End Sub
+
+        ''' <summary>The list of toolbars a right click on a toolbar opens; a click shows or hides that toolbar.</summary>
+        Private Sub ShowToolbarList(ByVal strip As ToolStrip, ByVal location As Point)
+            Dim args As New BeforeToolbarListDropdownEventArgs
+            RaiseEvent BeforeToolbarListDropdown(Me, args)
+            If args.Cancel Then Return
+            Dim menu As New ContextMenuStrip With {.Font = strip.Font}
+            For Each toolbar As UltraToolbar In Toolbars
+                If Not toolbar.ShowInToolbarList OrElse toolbar.Strip Is Nothing Then Continue For
+                Dim shown As ToolStrip = toolbar.Strip
+                Dim item As New ToolStripMenuItem(If(toolbar.Text, toolbar.Key)) With {.Checked = shown.Visible}
+                AddHandler item.Click, Sub()
+                                           shown.Visible = Not shown.Visible
+                                           If TypeOf shown.Parent Is UltraToolbarsDockArea Then CType(shown.Parent, UltraToolbarsDockArea).FitToStrips()
+                                       End Sub
+                menu.Items.Add(item)
+            Next
+            If menu.Items.Count > 0 Then menu.Show(strip, location)
         End Sub
 
         Private Sub LinkAll(ByVal list As ToolsCollection)
