@@ -52,7 +52,7 @@ Namespace Infragistics.Win.UltraWinEditors
 
         Public Event BeforeEditorButtonDropDown(ByVal sender As Object, ByVal e As BeforeEditorButtonDropDownEventArgs)
         Public Event AfterEditorButtonCloseUp(ByVal sender As Object, ByVal e As EditorButtonEventArgs)
-        Public Event ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Public Event ValueChanged As EventHandler
 
         Public Sub New()
             ButtonsRight = New EditorButtonsCollection With {.Owner = Me}

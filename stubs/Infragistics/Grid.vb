@@ -1194,19 +1194,18 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _displayMember As String = ""
         Private _lastValue As Object
         Private _quiet As Boolean
+        Private _source As Object
         Private ReadOnly _rows As RowsCollection
 
         Public Event InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs)
         Public Event AfterCloseUp(ByVal sender As Object, ByVal e As EventArgs)
         Public Event BeforeDropDown(ByVal sender As Object, ByVal e As CancelEventArgs)
-        Public Event ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Public Event ValueChanged As EventHandler
 
         Public Sub New()
             _rows = New RowsCollection(Me)
             DisplayLayout = New UltraGridLayout(Me)
             DrawMode = DrawMode.OwnerDrawFixed
-            ' Each combo keeps its own position, so combos bound to one table choose apart.
-            BindingContext = New BindingContext
         End Sub
 
         Public ReadOnly Property DisplayLayout As UltraGridLayout
@@ -1233,20 +1232,22 @@ Namespace Infragistics.Win.UltraWinGrid
             End Set
         End Property
 
-        ''' <summary>Binds the list (a DataSet gives its first table); no row is chosen afterwards.</summary>
+        ''' <summary>Binds the list (a DataSet gives its first table); no row is chosen afterwards. The list is
+        ''' reached through a BindingSource of its own, so combos bound to one table choose apart.</summary>
         Public Shadows Property DataSource As Object
             Get
-                Return MyBase.DataSource
+                Return _source
             End Get
             Set(ByVal value As Object)
                 Dim text As String = Me.Text
                 Dim list As Object = value
                 _quiet = True
+                _source = value
                 If TypeOf value Is DataSet AndAlso CType(value, DataSet).Tables.Count > 0 Then list = CType(value, DataSet).Tables(0)
                 MyBase.DataSource = Nothing
                 If list IsNot Nothing Then
                     DisplayLayout.Bands(0).Columns.Fill(ListBindingHelper.GetListItemProperties(list))
-                    MyBase.DataSource = list
+                    MyBase.DataSource = New BindingSource(list, "")
                     ApplyMembers()
                     RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(DisplayLayout))
                     FitDropDownWidth()
