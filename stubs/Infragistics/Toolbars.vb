@@ -719,9 +719,11 @@ Namespace Infragistics.Win.UltraWinToolbars
         Private Function MakeItem(ByVal tool As ToolBase, ByVal inMenu As Boolean, ByVal depth As Integer) As ToolStripItem
             Dim item As ToolStripItem
             If TypeOf tool Is TextBoxTool Then
-                Dim box As New ToolStripTextBox With {.AutoSize = False}
+                Dim box As New ToolStripTextBox With {.BorderStyle = BorderStyle.FixedSingle}
                 Dim width As Integer = If(tool.InstanceProps.Width > 0, tool.InstanceProps.Width, If(tool.SharedProps.Width > 0, tool.SharedProps.Width, 150))
-                box.Size = New Size(width, box.Height)
+                box.TextBox.MinimumSize = New Size(width, 0)
+                box.TextBox.MaximumSize = New Size(width, 0)
+                box.Width = width
                 If CType(tool, TextBoxTool).MaxLength > 0 Then box.MaxLength = CType(tool, TextBoxTool).MaxLength
                 box.Text = tool.SharedProps.Text
                 CType(tool, TextBoxTool).Attach(box)
