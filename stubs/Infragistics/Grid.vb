@@ -530,6 +530,12 @@ Namespace Infragistics.Win.UltraWinGrid
 #End Region
 
 #Region " Rows and cells "
+    ''' <summary>What a row of a grid over a DataSet with child tables shows.</summary>
+    Friend Class BandRow
+        Public Band As Integer
+        Public Row As DataRow
+    End Class
+
     ''' <summary>A row of a grid (a DataGridView row) or of a combo (one item of its list).</summary>
     Public Class UltraGridRow
         Friend ReadOnly Grid As UltraGrid
@@ -537,9 +543,12 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend ReadOnly Combo As UltraCombo
         Private ReadOnly _comboIndex As Integer
 
+        Friend ReadOnly BandRow As BandRow
+
         Friend Sub New(ByVal grid As UltraGrid, ByVal row As DataGridViewRow)
             Me.Grid = grid
             GridRow = row
+            BandRow = TryCast(row.Tag, BandRow)
             Cells = New CellsCollection(Me)
         End Sub
 
@@ -573,6 +582,7 @@ Namespace Infragistics.Win.UltraWinGrid
         ''' <summary>The list item the row shows (a DataRowView for tables).</summary>
         Public ReadOnly Property ListObject As Object
             Get
+                If BandRow IsNot Nothing Then Return BandRow.Row
                 If GridRow IsNot Nothing Then Return GridRow.DataBoundItem
                 Return Combo.Items(_comboIndex)
             End Get
@@ -608,10 +618,14 @@ Namespace Infragistics.Win.UltraWinGrid
         End Property
 
         Public Function HasParent() As Boolean
-            Return False
+            Return BandRow IsNot Nothing AndAlso BandRow.Band > 0
         End Function
 
         Public Function HasChild() As Boolean
+            If BandRow Is Nothing OrElse BandRow.Band > 0 Then Return False
+            For Each rel As DataRelation In BandRow.Row.Table.ChildRelations
+                If BandRow.Row.GetChildRows(rel).Length > 0 Then Return True
+            Next
             Return False
         End Function
 
@@ -649,6 +663,18 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
+        ''' <summary>The column of a child-table row's own table.</summary>
+        Private ReadOnly Property ColumnIndex As Integer
+            Get
+                Dim table As DataTable = _row.BandRow.Row.Table
+                If TypeOf _key Is String Then
+                    If Not table.Columns.Contains(CStr(_key)) Then Throw New ArgumentException("Key not found: " & CStr(_key), "key")
+                    Return table.Columns(CStr(_key)).Ordinal
+                End If
+                Return CInt(_key)
+            End Get
+        End Property
+
         Private ReadOnly Property Prop As PropertyDescriptor
             Get
                 Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(_row.ListObject)
@@ -663,11 +689,14 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Public Property Value As Object
             Get
+                If _row.BandRow IsNot Nothing Then Return _row.BandRow.Row(ColumnIndex)
                 If _row.GridRow IsNot Nothing Then Return GridCell.Value
                 Return Prop.GetValue(_row.ListObject)
             End Get
             Set(ByVal value As Object)
-                If _row.GridRow IsNot Nothing Then
+                If _row.BandRow IsNot Nothing Then
+                    _row.BandRow.Row(ColumnIndex) = If(value, DBNull.Value)
+                ElseIf _row.GridRow IsNot Nothing Then
                     GridCell.Value = If(value, DBNull.Value)
                 Else
                     Prop.SetValue(_row.ListObject, value)
@@ -717,12 +746,14 @@ Namespace Infragistics.Win.UltraWinGrid
         End Property
 
         Public Function Exists(ByVal key As String) As Boolean
+            If _row.BandRow IsNot Nothing Then Return _row.BandRow.Row.Table.Columns.Contains(key)
             If _row.GridRow IsNot Nothing Then Return _row.Grid.FindColumn(key) IsNot Nothing
             Return TypeDescriptor.GetProperties(_row.ListObject).Find(key, True) IsNot Nothing
         End Function
 
         Public ReadOnly Property Count As Integer
             Get
+                If _row.BandRow IsNot Nothing Then Return _row.BandRow.Row.Table.Columns.Count
                 If _row.GridRow IsNot Nothing Then Return _row.GridRow.Cells.Count
                 Return TypeDescriptor.GetProperties(_row.ListObject).Count
             End Get
@@ -922,6 +953,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _lastActive As DataGridViewRow
         Private _layoutPending As Boolean
         Private _updating As Integer
+        Private _source As Object
 
         Public Event InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs)
         Public Event InitializeRow(ByVal sender As Object, ByVal e As InitializeRowEventArgs)
@@ -960,20 +992,77 @@ Namespace Infragistics.Win.UltraWinGrid
         ''' <summary>Binds the list; a DataSet shows its first table. InitializeLayout follows once the columns exist.</summary>
         Public Shadows Property DataSource As Object
             Get
-                Return MyBase.DataSource
+                Return If(_source, MyBase.DataSource)
             End Get
             Set(ByVal value As Object)
+                If value IsNot Nothing AndAlso value Is DataSource Then Return
                 _layoutPending = True
+                _source = Nothing
                 Dim ds As DataSet = TryCast(value, DataSet)
-                If ds IsNot Nothing AndAlso String.IsNullOrEmpty(DataMember) AndAlso ds.Tables.Count > 0 Then
-                    MyBase.DataSource = Nothing
-                    MyBase.DataMember = ds.Tables(0).TableName
+                Dim table As DataTable = Nothing
+                If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
+                    table = If(ds.Tables.Contains(DataMember), ds.Tables(DataMember), ds.Tables(0))
                 End If
-                MyBase.DataSource = value
-                DisplayLayout.SetChildBands(If(ds Is Nothing, Nothing, ds.Tables(If(String.IsNullOrEmpty(DataMember), 0, ds.Tables.IndexOf(DataMember))).ChildRelations))
+                MyBase.DataSource = Nothing
+                MyBase.DataMember = If(table Is Nothing, "", table.TableName)
+                MyBase.Rows.Clear()
+                If table IsNot Nothing AndAlso table.ChildRelations.Count > 0 Then
+                    _source = value
+                    FillBands(table)
+                Else
+                    If Not AutoGenerateColumns Then Columns.Clear()
+                    AutoGenerateColumns = True
+                    MyBase.DataSource = value
+                End If
+                DisplayLayout.SetChildBands(If(table Is Nothing, Nothing, table.ChildRelations))
                 If _layoutPending AndAlso (value Is Nothing OrElse ColumnCount > 0) Then RaiseLayout()
             End Set
         End Property
+
+        ''' <summary>A DataSet whose first table has child tables: each row is followed by its child rows,
+        ''' indented; band 0 gives the columns, a child row shows its own values in the same places.</summary>
+        Private Sub FillBands(ByVal table As DataTable)
+            AutoGenerateColumns = False
+            Columns.Clear()
+            Dim count As Integer = table.Columns.Count
+            For Each rel As DataRelation In table.ChildRelations
+                count = Math.Max(count, rel.ChildTable.Columns.Count)
+            Next
+            For i As Integer = 0 To count - 1
+                Dim name As String = If(i < table.Columns.Count, table.Columns(i).ColumnName, "Column" & i)
+                Columns.Add(New DataGridViewTextBoxColumn With {.Name = name, .HeaderText = name, .ReadOnly = True})
+            Next
+            For Each parent As DataRowView In table.DefaultView
+                AddBandRow(parent.Row, 0)
+                For Each rel As DataRelation In table.ChildRelations
+                    For Each child As DataRow In parent.Row.GetChildRows(rel)
+                        AddBandRow(child, 1)
+                    Next
+                Next
+            Next
+        End Sub
+
+        Private Sub AddBandRow(ByVal source As DataRow, ByVal band As Integer)
+            Dim values(ColumnCount - 1) As Object
+            For i As Integer = 0 To Math.Min(ColumnCount, source.Table.Columns.Count) - 1
+                values(i) = source(i)
+            Next
+            If band > 0 AndAlso values.Length > 0 Then values(0) = "      " & Convert.ToString(values(0))
+            Dim index As Integer = MyBase.Rows.Add(values)
+            MyBase.Rows(index).Tag = New BandRow With {.Band = band, .Row = source}
+        End Sub
+
+        ''' <summary>Hides a shared column that no band shows.</summary>
+        Private Sub ApplyChildBands()
+            If _source Is Nothing Then Return
+            For i As Integer = 0 To ColumnCount - 1
+                Dim shown As Boolean = False
+                For Each band As UltraGridBand In DisplayLayout.BandList
+                    If i < band.Columns.Count AndAlso Not band.Columns(i).Hidden Then shown = True
+                Next
+                Columns(i).Visible = shown
+            Next
+        End Sub
 
         Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)
             MyBase.OnDataBindingComplete(e)
@@ -984,6 +1073,7 @@ Namespace Infragistics.Win.UltraWinGrid
             _layoutPending = False
             ApplyAutoFit()
             If EventManager.IsEnabled(GridEventIds.InitializeLayout) Then RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(DisplayLayout))
+            ApplyChildBands()
             For Each r As DataGridViewRow In MyBase.Rows
                 RaiseInitializeRow(r)
             Next
