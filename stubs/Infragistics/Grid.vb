@@ -1228,14 +1228,21 @@ Namespace Infragistics.Win.UltraWinGrid
             MyBase.OnCellPainting(e)
             If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim vl As ValueList = WrapColumn(Columns(e.ColumnIndex)).ValueList
-            If vl Is Nothing OrElse vl.DisplayStyle <> ValueListDisplayStyle.Picture Then Return
-            e.PaintBackground(e.ClipBounds, (e.State And DataGridViewElementStates.Selected) <> 0)
+            If vl Is Nothing Then Return
             Dim item As ValueListItem = vl.Find(e.Value)
             Dim img As Image = If(item Is Nothing, Nothing, TryCast(item.Appearance.Image, Image))
-            If img IsNot Nothing Then
-                Dim size As Integer = Math.Min(16, e.CellBounds.Height - 2)
-                e.Graphics.DrawImage(img, e.CellBounds.Left + (e.CellBounds.Width - size) \ 2, e.CellBounds.Top + (e.CellBounds.Height - size) \ 2, size, size)
+            If vl.DisplayStyle <> ValueListDisplayStyle.Picture AndAlso img Is Nothing Then Return
+            Dim selected As Boolean = (e.State And DataGridViewElementStates.Selected) <> 0
+            e.PaintBackground(e.ClipBounds, selected)
+            Dim size As Integer = Math.Min(16, e.CellBounds.Height - 2)
+            Dim x As Integer = e.CellBounds.Left + (e.CellBounds.Width - size) \ 2
+            If vl.DisplayStyle <> ValueListDisplayStyle.Picture Then
+                x = e.CellBounds.Left + 2
+                Dim text As String = If(item.DisplayText, Convert.ToString(e.Value))
+                Dim r As New Rectangle(x + size + 2, e.CellBounds.Top, Math.Max(0, e.CellBounds.Width - size - 4), e.CellBounds.Height)
+                TextRenderer.DrawText(e.Graphics, text, e.CellStyle.Font, r, If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
             End If
+            If img IsNot Nothing Then e.Graphics.DrawImage(img, x, e.CellBounds.Top + (e.CellBounds.Height - size) \ 2, size, size)
             e.Handled = True
         End Sub
 
