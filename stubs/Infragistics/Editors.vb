@@ -73,7 +73,8 @@ Namespace Infragistics.Win.UltraWinEditors
         End Sub
 
         Friend Sub AddButton(ByVal button As EditorButtonBase)
-            Dim b As New Button With {.Text = "v", .Width = 18, .Dock = DockStyle.Right, .Cursor = Cursors.Default, .TabStop = False}
+            Dim b As New Button With {.Text = ChrW(&H25BC), .Width = 18, .Dock = DockStyle.Right, .Cursor = Cursors.Default, .TabStop = False,
+                                      .FlatStyle = FlatStyle.Flat, .Font = New Font(FontFamily.GenericSansSerif, 5), .BackColor = SystemColors.Control}
             Controls.Add(b)
             AddHandler b.Click, Sub() DropDown(button)
         End Sub
