@@ -544,6 +544,7 @@ Namespace Infragistics.Win.UltraWinToolbars
     Public Class UltraToolbarsManager
         Inherits Component
         Implements ISupportInitialize
+        Implements IMessageFilter
 
         Private _initializing As Boolean
         Private _built As Boolean
@@ -596,6 +597,29 @@ Namespace Infragistics.Win.UltraWinToolbars
             Build()
         End Sub
 
+        ''' <summary>A key pressed on the manager's form that is the shortcut of a tool shown on no menu clicks that tool.</summary>
+        Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Const WM_KEYDOWN As Integer = &H100, WM_SYSKEYDOWN As Integer = &H104
+            If m.Msg <> WM_KEYDOWN AndAlso m.Msg <> WM_SYSKEYDOWN Then Return False
+            If DockWithinContainer Is Nothing OrElse DockWithinContainer.IsDisposed Then Return False
+            Dim form As Form = DockWithinContainer.FindForm
+            If form Is Nothing OrElse Not (form.ContainsFocus OrElse Form.ActiveForm Is form) Then Return False
+            Dim pressed As Keys = CType(m.WParam.ToInt32 And &HFFFF, Keys) Or Control.ModifierKeys
+            For Each tool As ToolBase In Tools
+                Dim props As SharedProps = tool.SharedProps
+                If props.Shortcut = Shortcut.None OrElse CType(props.Shortcut, Keys) <> pressed Then Continue For
+                If Not props.Enabled OrElse props.Items.Exists(Function(i) TypeOf i Is ToolStripMenuItem) Then Continue For
+                OnToolClick(tool)
+                Return True
+            Next
+            Return False
+        End Function
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then Application.RemoveMessageFilter(Me)
+            MyBase.Dispose(disposing)
+        End Sub
+
         Friend Sub OnToolClick(ByVal tool As ToolBase)
             RaiseEvent ToolClick(Me, New ToolClickEventArgs(tool))
         End Sub
@@ -640,6 +664,7 @@ Namespace Infragistics.Win.UltraWinToolbars
                     strip.Items.Add(MakeItem(tool, toolbar.IsMainMenuBar, 0))
                 Next
                 toolbar.Strip = strip
+                SetDropDownFont(strip.Items, strip.Font)
                 AddHandler strip.MouseUp, Sub(sender As Object, e As MouseEventArgs)
                                               If e.Button = MouseButtons.Right Then ShowToolbarList(strip, e.Location)
                                           End Sub
@@ -651,6 +676,12 @@ Namespace Infragistics.Win.UltraWinToolbars
             Next
             For Each area As UltraToolbarsDockArea In DockAreas
                 area.FitToStrips()
+            Next
+            For Each tool As ToolBase In Tools
+                If tool.SharedProps.Shortcut <> Shortcut.None Then
+                    Application.AddMessageFilter(Me)
+                    Exit For
+                End If
             Next
         End Sub
 
@@ -671,6 +702,15 @@ Namespace Infragistics.Win.UltraWinToolbars
                 menu.Items.Add(item)
             Next
             If menu.Items.Count > 0 Then menu.Show(strip, location)
+        End Sub
+
+        Private Sub SetDropDownFont(ByVal items As ToolStripItemCollection, ByVal font As Font)
+            For Each item As ToolStripItem In items
+                If TypeOf item Is ToolStripDropDownItem Then
+                    CType(item, ToolStripDropDownItem).DropDown.Font = font
+                    SetDropDownFont(CType(item, ToolStripDropDownItem).DropDownItems, font)
+                End If
+            Next
         End Sub
 
         Private Sub LinkAll(ByVal list As ToolsCollection)
