@@ -1514,7 +1514,18 @@ Namespace Infragistics.Win.UltraWinGrid
                 Dim p As PropertyDescriptor = props.Find(c.Key, True)
                 Dim v As Object = If(p Is Nothing, Nothing, p.GetValue(Items(e.Index)))
                 Dim r As New Rectangle(x, e.Bounds.Top, c.Width, e.Bounds.Height)
-                TextRenderer.DrawText(e.Graphics, If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString), Font, r, color, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
+                Dim text As String = If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString)
+                Dim item As ValueListItem = If(c.ValueList Is Nothing, Nothing, c.ValueList.Find(v))
+                If c.ValueList IsNot Nothing Then
+                    If c.ValueList.DisplayStyle = ValueListDisplayStyle.Picture Then text = "" Else If item IsNot Nothing AndAlso item.DisplayText IsNot Nothing Then text = item.DisplayText
+                    Dim img As Image = If(item Is Nothing, Nothing, TryCast(item.Appearance.Image, Image))
+                    If img IsNot Nothing Then
+                        Dim size As Integer = Math.Min(16, r.Height)
+                        e.Graphics.DrawImage(img, If(text = "", r.Left + (r.Width - size) \ 2, r.Left), r.Top + (r.Height - size) \ 2, size, size)
+                        If text <> "" Then r = New Rectangle(r.Left + size + 2, r.Top, Math.Max(0, r.Width - size - 2), r.Height)
+                    End If
+                End If
+                TextRenderer.DrawText(e.Graphics, text, Font, r, color, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
                 x += c.Width
             Next
         End Sub
