@@ -162,11 +162,12 @@ Namespace Infragistics.Win
         End Function
     End Class
 
-    ''' <summary>The element under the mouse; the stand-in draws no elements of its own.</summary>
+    ''' <summary>The element under the mouse. The stand-in has one element per grid, so the element last
+    ''' entered is the grid's own, never a scroll bar.</summary>
     Public Class UIElement
         Public ReadOnly Property LastElementEntered As UIElement
             Get
-                Return Nothing
+                Return Me
             End Get
         End Property
     End Class
