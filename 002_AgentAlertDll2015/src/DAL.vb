@@ -3,8 +3,10 @@ Imports System.Data.OleDb
 ''' <summary>
 ''' The alert library's own connections: cnGlobal to the billing database
 ''' (clsBQAlert.pConnectString) and cnAGGlobal to the alert database (clsBQAlert.pConnectStringAG).
+''' The module is Public only so that Agent2015 can name it in an Imports; its members are Friend,
+''' so Agent2015 keeps its own connections and data routines.
 ''' </summary>
-Friend Module DAL
+Public Module DAL
 
     Friend cnGlobal As New OleDbConnection
     Friend cnAGGlobal As New OleDbConnection
