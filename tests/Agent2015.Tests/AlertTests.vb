@@ -1,0 +1,176 @@
+' The alert library's jobs, driven as Agent2015 drives them (frmAgent.14.vb cmdAlertUI_Click and
+' fp_SendAlterts): the shared settings on clsBQAlert, then ShowUI or SendAlerts. The billing
+' database is a small SQLite file made here; mail goes to a local SMTP server (python3-aiosmtpd).
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports AgentAlertDll2015
+Imports Xunit
+
+Public Class AlertTests
+    Implements IDisposable
+
+    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "alerttests-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly _alertDB As String = Path.Combine(_folder, "AlertDB.mdb")
+    Private ReadOnly _savedPort As String = regDeclarations.gf_GetRegSetting("SMTPPort", "")
+    Private _smtp As Process
+
+    Public Sub New()
+        Directory.CreateDirectory(_folder)
+        Dim billing As String = Path.Combine(_folder, "Billing.mdb")
+        File.WriteAllBytes(billing, New Byte() {})
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & billing)
+            cn.Open()
+            For Each sql As String In New String() {
+                "CREATE TABLE Employee (EmployeeID TEXT(15), EmpLName TEXT(50), EmpFName TEXT(50), EmpEmail TEXT(100), EmpManager TEXT(15), Status TEXT(20), IsSub YESNO)",
+                "CREATE TABLE EmployeeGroup (EGID TEXT(15), EGName TEXT(50), IsVendorGroup YESNO)",
+                "CREATE TABLE EmployeeGroupDetail (EGID TEXT(15), EmployeeID TEXT(15))",
+                "CREATE TABLE Client (ClientID TEXT(15), ClientCompany TEXT(100), ClientEmail TEXT(100), Status TEXT(20))",
+                "CREATE TABLE ClientGroup (CGID TEXT(15), CGName TEXT(50))",
+                "CREATE TABLE ClientGroupDetail (CGID TEXT(15), ClientID TEXT(15))",
+                "CREATE TABLE Project (ProjectID TEXT(30), ProjectName TEXT(100), ProjectStatus TEXT(20), ClientID TEXT(15), EmployeeID TEXT(15))",
+                "CREATE TABLE TimeEntry (EmployeeID TEXT(15), ProjectID TEXT(30), ActivityID TEXT(30), TEDate DATETIME, AHours DOUBLE, ApprovalStatus SMALLINT, TEBill YESNO, TEBillStatus TEXT(1))",
+                "INSERT INTO Employee VALUES ('EMP01', 'Adams', 'Alice', 'alice@example.com', 'EMP02', 'Active', 0)",
+                "INSERT INTO Employee VALUES ('EMP02', 'Baker', 'Brian', 'brian@example.com', NULL, 'Active', 0)",
+                "INSERT INTO EmployeeGroup VALUES ('MGMT', 'Management', 0)",
+                "INSERT INTO EmployeeGroupDetail VALUES ('MGMT', 'EMP02')",
+                "INSERT INTO Client VALUES ('ACME', 'Acme', 'acme@example.com', 'Active')",
+                "INSERT INTO Project VALUES ('ACME-01', 'Acme Website', 'Active', 'ACME', 'EMP02')",
+                "INSERT INTO TimeEntry VALUES ('EMP01', 'ACME-01', 'WAITING', #12/01/2026#, 8, 1, -1, NULL)",
+                "INSERT INTO TimeEntry VALUES ('EMP01', 'ACME-01', 'APPROVED', #12/02/2026#, 8, 2, -1, NULL)",
+                "INSERT INTO TimeEntry VALUES ('EMP01', 'ACME-01', 'SHORT', #12/03/2026#, 0.5, 1, -1, NULL)"}
+                Call New OleDbCommand(sql, cn).ExecuteNonQuery()
+            Next
+        End Using
+        ' As frmAgent.14.vb sets them; the port comes from the registry value SMTPPort.
+        clsBQAlert.pDataProvider = "JET"
+        clsBQAlert.pConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & billing & ";Jet OLEDB:Database Password="
+        clsBQAlert.pConnectStringAG = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _alertDB & ";Jet OLEDB:Database Password='<ALERT_DB_PASSWORD>'"
+        clsBQAlert.pUseForEmail = "SMTP"
+        clsBQAlert.pSMTPServer = "127.0.0.1"
+        clsBQAlert.pSMTPFromEmailAddress = "agent@example.com"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _smtp IsNot Nothing Then
+            _smtp.Kill()
+            _smtp.WaitForExit()
+        End If
+        regDeclarations.gp_WritetoReg("SMTPPort", _savedPort)
+        Directory.Delete(_folder, True)
+    End Sub
+
+    ' Opens the alert window as cmdAlertUI_Click does and closes it (and any message box) once
+    ' shown. The window loads the alert types from AlertBaseTable.xml in the program folder;
+    ' under the test host that is the host's folder, so a second window loads them from the
+    ' test's folder, through the window's own routine.
+    Private Sub OpenAlertWindow()
+        Dim closer As New Timer With {.Interval = 500}
+        AddHandler closer.Tick, Sub()
+                                    Dim open As New List(Of Form)
+                                    For Each f As Form In Application.OpenForms
+                                        open.Add(f)
+                                    Next
+                                    For Each f As Form In open
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim alert As New clsBQAlert
+        alert.ShowUI()
+        closer.Stop()
+        Using window As New frmAgentAlert
+            window.Show()
+            regDeclarations.AppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+            window.fp_UpdateAlertBaseTable()
+            window.Close()
+        End Using
+    End Sub
+
+    Private Function AlertRows(ByVal sql As String) As DataTable
+        Dim table As New DataTable
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _alertDB)
+            Call New OleDbDataAdapter(sql, cn).Fill(table)
+        End Using
+        Return table
+    End Function
+
+    ' Starts the local SMTP server on a free port and returns its mail folder.
+    Private Function StartSmtp() As String
+        Dim listener As New TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+        Dim mail As String = Path.Combine(_folder, "mail")
+        For Each sub_ As String In New String() {"tmp", "new", "cur"}
+            Directory.CreateDirectory(Path.Combine(mail, sub_))
+        Next
+        _smtp = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & port & " -c aiosmtpd.handlers.Mailbox " & mail) With {.UseShellExecute = False})
+        For i As Integer = 1 To 50
+            Try
+                Using client As New TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        regDeclarations.gp_WritetoReg("SMTPPort", port)
+        Return mail
+    End Function
+
+    <Fact>
+    Public Sub ShowUICreatesTheMissingAlertDatabaseAndLoadsTheAlertTypes()
+        OpenAlertWindow()
+
+        Assert.True(File.Exists(_alertDB))
+        Assert.Equal(0, AlertRows("SELECT * FROM AlertDetails").Rows.Count)
+        Assert.Equal(16, AlertRows("SELECT * FROM AlertBaseTable").Rows.Count)
+        Dim types As DataTable = AlertRows("SELECT * FROM AlertBaseTable WHERE AlertID = 4")
+        Assert.Equal("Time entries waiting for approval", types.Rows(0)("AlertDescription"))
+        Assert.Equal("Employee.EmpManager", types.Rows(0)("Filter4FieldName"))
+    End Sub
+
+    <Fact>
+    Public Sub SendAlertsMailsTheSelectedRecordsToTheRecipientsAtMostMaxMessagesADay()
+        OpenAlertWindow()
+        Dim mail As String = StartSmtp()
+        ' The row the alert window saves: time entries waiting for approval with at least 1 hour,
+        ' to the other addresses and the employee group MGMT, at most once a day.
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _alertDB)
+            cn.Open()
+            Dim cmd As New OleDbCommand("INSERT INTO AlertDetails (AlertName, AlertID, CompFieldOperator, CompValue, HasEmailAddressAlert, " &
+                                        "HasEGAlert, EGID, HasOtherEmailAlert, OtherEmailAddresses, EmailSubject, EmailMessageBody, HasOnScreenAlert, " &
+                                        "DateOn, FilterOn1, FilterOn2, FilterOn3, FilterOn4, MaxMessages, Active, LastAlertSentOn, SendCount, IgnoreLastScanDate) " &
+                                        "VALUES ('Waiting time', 4, '>=', '1', 1, 1, 'MGMT', 1, 'boss@example.com; pm@example.com', 'Time waiting', 'Please approve:', 0, " &
+                                        "0, 0, 0, 0, 0, 1, 1, ?, 0, 1)", cn)
+            cmd.Parameters.AddWithValue("@LastAlertSentOn", Today.AddDays(-1))
+            cmd.ExecuteNonQuery()
+        End Using
+
+        clsBQAlert.SendAlerts("")
+
+        Dim messages() As String = Directory.GetFiles(Path.Combine(mail, "new"))
+        Dim recipients As New List(Of String)
+        For Each file_ As String In messages
+            Dim text As String = File.ReadAllText(file_)
+            Assert.Contains("Subject: Time waiting", text)
+            Assert.Contains("Please approve:", text)
+            Assert.Contains("WAITING", text)
+            Assert.DoesNotContain("APPROVED", text)
+            Assert.DoesNotContain("SHORT", text)
+            recipients.Add(text.Substring(text.IndexOf("X-RcptTo: ") + 10).Split(ChrW(10))(0).Trim())
+        Next
+        recipients.Sort()
+        Assert.Equal(New String() {"boss@example.com", "brian@example.com", "pm@example.com"}, recipients.ToArray())
+        Dim sent As DataRow = AlertRows("SELECT SendCount, LastAlertSentOn FROM AlertDetails").Rows(0)
+        Assert.Equal(1, CInt(sent("SendCount")))
+        Assert.Equal(Today, CDate(sent("LastAlertSentOn")))
+
+        ' Once today is the limit: a second run sends nothing.
+        clsBQAlert.SendAlerts("")
+        Assert.Equal(3, Directory.GetFiles(Path.Combine(mail, "new")).Length)
+    End Sub
+
+End Class
