@@ -1265,7 +1265,8 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Sub DeleteSelectedRows(Optional ByVal displayPrompt As Boolean = True)
             If displayPrompt AndAlso SelectedRows.Count > 0 AndAlso MessageBox.Show("Delete the selected rows?", "Delete", MessageBoxButtons.YesNo) <> DialogResult.Yes Then Return
             For Each r As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).ToArray
-                If Not r.IsNewRow Then MyBase.Rows.Remove(r)
+                If r.IsNewRow Then Continue For
+                If TypeOf r.DataBoundItem Is DataRowView Then CType(r.DataBoundItem, DataRowView).Delete() Else MyBase.Rows.Remove(r)
             Next
         End Sub
 

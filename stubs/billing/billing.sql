@@ -152,6 +152,7 @@ CREATE TABLE ClientGroupDetail (
 
 CREATE TABLE Project (
     ProjectID VARCHAR(30) COLLATE NOCASE PRIMARY KEY,
+    ClientID VARCHAR(15) COLLATE NOCASE,
     ProjectName VARCHAR(100) COLLATE NOCASE,
     ProjectStatus VARCHAR(20) COLLATE NOCASE,
     ProjectConType VARCHAR(30) COLLATE NOCASE,
@@ -246,6 +247,7 @@ CREATE TABLE FeeScheduleExp (
 -- TEBillRate and TECostRate are read through the TimeExpense view.
 CREATE TABLE TimeEntry (
     EmployeeID VARCHAR(15) COLLATE NOCASE,
+    ProjectID VARCHAR(30) COLLATE NOCASE,
     ActivityID VARCHAR(30) COLLATE NOCASE,
     TEDate DATETIME,
     AHours DOUBLE,
@@ -274,6 +276,7 @@ CREATE TABLE TimeEntry (
 -- ELPaid is -1 or 1 when paid. ELBilled 'P' = billed. ApprovalStatus is read through TimeExpense.
 CREATE TABLE ExpenseLog (
     EmployeeID VARCHAR(15) COLLATE NOCASE,
+    ProjectID VARCHAR(30) COLLATE NOCASE,
     ELDate DATETIME,
     ELCost CURRENCY,
     ELUnits DOUBLE,
@@ -663,5 +666,11 @@ FROM SampleExpDay;
 
 DROP TABLE SampleExpDay;
 DROP TABLE SampleDay;
+
+
+-- Projects of the time entries and expense logs, and the clients of the projects (the alert types read them).
+UPDATE Project SET ClientID = substr(ProjectID, 1, instr(ProjectID, '-') - 1);
+UPDATE TimeEntry SET ProjectID = CASE EmployeeID WHEN 'EMP03' THEN 'BIRCH-01' ELSE 'ACME-01' END;
+UPDATE ExpenseLog SET ProjectID = CASE EmployeeID WHEN 'EMP02' THEN 'BIRCH-01' ELSE 'ACME-01' END;
 
 COMMIT;
