@@ -20,26 +20,26 @@ Partial Public Class frmOpenDataBase
 
 #Region " Form Level Variable Declarations "
 
-    Private Shared m_vb6FormDefInstance As frmAgent
+    Private Shared m_vb6FormDefInstance As frmOpenDataBase
     Private Shared m_InitializingDefInstance As Boolean
 
 #End Region
 
     ''' <summary>
-    ''' Returns the shared frmAgent, creating a new one when none exists or the previous one was
+    ''' Returns the shared frmOpenDataBase, creating a new one when none exists or the previous one was
     ''' disposed.
     ''' </summary>
-    Public Shared Property DefInstance() As frmAgent
+    Public Shared Property DefInstance() As frmOpenDataBase
         Get
             If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
-                ' The flag is True only while the new frmAgent is being constructed.
+                ' The flag is True only while the new frmOpenDataBase is being constructed.
                 m_InitializingDefInstance = True
-                m_vb6FormDefInstance = New frmAgent()
+                m_vb6FormDefInstance = New frmOpenDataBase()
                 m_InitializingDefInstance = False
             End If
             DefInstance = m_vb6FormDefInstance
         End Get
-        Set(ByVal Value As frmAgent)
+        Set(ByVal Value As frmOpenDataBase)
             m_vb6FormDefInstance = Value
         End Set
     End Property
