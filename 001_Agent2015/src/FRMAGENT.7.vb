@@ -247,7 +247,7 @@ Partial Public Class frmAgent
         Me.Show()
 	End Sub
 	
-	Private Sub frmAgent_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub frmAgent_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		' systemShutdown is used once: it is cleared here, and the close is allowed.
 		If systemShutdown Then
 			systemShutdown = False

@@ -78,7 +78,7 @@ Partial Public Class FrmStartUp
         gvi_NumOfPaidUsers = 5
 
         ' Retrieve the EmailSetting from the registry
-        gf_GetRegSetting("AG2015", "GENERAL", "EmailUsing", "")
+        Dim ptSQL As String = gf_GetRegSetting("AG2015", "GENERAL", "EmailUsing", "")
 
         ' Any stored value other than "MAPI", including an empty or missing setting, selects SMTP,
         ' so exactly one option is always checked.

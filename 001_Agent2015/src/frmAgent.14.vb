@@ -320,7 +320,7 @@ Partial Public Class frmAgent
     ''' Saves window placement and every option on close. Values without their own change handler,
     ''' such as the notify minutes, run times and email flags, are persisted only here.
     ''' </summary>
-    Private Sub frmAgent_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmAgent_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             Try
                 ' A hidden or minimized window saves only State "2" and keeps the previously

@@ -67,7 +67,7 @@ Partial Public Class frmAgent
             cnGlobal.Close()
         End Try
     End Sub
-    Private Sub FormLoad()
+    Private Sub FormLoad() Handles MyBase.Shown
         Try
             ' Reset at the start of each load.
             fi_formLoadCompleted = 0
@@ -334,7 +334,7 @@ Partial Public Class frmAgent
 
         End Try
     End Sub
-    Private Sub frmAgent_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmAgent_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Tag + "" turns a Nothing tag into "", so the question is asked only once while the tool
         ' keeps its "Shown" tag. Closing is never cancelled, whatever the answer.
         If CType(TB.Tools("kScheduledReportsOff"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Tag + "" = "" And CType(TB.Tools("kScheduledReportsOff"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked Then
@@ -345,7 +345,7 @@ Partial Public Class frmAgent
 
         End If
     End Sub
-    Public Sub frmAgent_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub frmAgent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Case-insensitive, so "True" and "TRUE" also turn scheduled reports off.
             If gf_GetRegSetting("ScheduledReportsOff", "false").ToLower = "true" Then
