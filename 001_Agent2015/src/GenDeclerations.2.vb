@@ -101,7 +101,8 @@ Partial Friend Module GenDeclerations
 #Region " Files and passwords "
     ''' <summary>
     ''' Asks for a database file (pKind 1 the billing database, 2 the Agent database, 4 a report's
-    ''' database), starting in pInitDir; "" when cancelled.
+    ''' database), starting in pInitDir; "" when cancelled. The path comes back with backslashes, the
+    ''' form the program takes paths apart in (MONO_IOMAP maps them back on Mono).
     ''' </summary>
     Public Function gf_OpenFile(ByVal pKind As Short, ByVal pInitDir As String, ByVal pTitle As String) As String
         Using lo_Dialog As New OpenFileDialog
@@ -113,7 +114,7 @@ Partial Friend Module GenDeclerations
             lo_Dialog.Title = pTitle
             If (pInitDir & "") <> "" AndAlso Directory.Exists(pInitDir) Then lo_Dialog.InitialDirectory = pInitDir
             If lo_Dialog.ShowDialog() <> DialogResult.OK Then Return ""
-            Return lo_Dialog.FileName
+            Return lo_Dialog.FileName.Replace("/", "\")
         End Using
     End Function
 

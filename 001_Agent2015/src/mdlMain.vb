@@ -61,7 +61,7 @@ Module mdlMain
                 MessageBox.Show("Instance of  " & My.Resources.ApplicationName & " is already running", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
-                AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))
+                AppPath = Application.StartupPath
                 'Set StyleManager to apply will Components
                 Infragistics.Win.AppStyling.StyleManager.Load(AppPath & "\BQCalifornia.isl")
                 'Assign Custome Form Color
@@ -75,7 +75,7 @@ Module mdlMain
                     MessageBox.Show(My.Resources.ApplicationName & " needs a minimum of 1024 x 768 resolution to run.")
                     Exit Sub
                 End If
-                AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))
+                AppPath = Application.StartupPath
                 gsHelpFilePath = AppPath & "\AgentHelp.chm"
                 gs_ProgfilesCommonPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
                 Dim bAgentNotSelected As Boolean
