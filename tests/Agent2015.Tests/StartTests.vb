@@ -1,0 +1,178 @@
+' The Agent program's start path, run through its own code: a new Agent database (gf_CreateNewFile),
+' the Agent database checks (gf_CheckAgentVersion, CheckAgentDB, IsAgentDBOLD), the upgrade of an
+' older Agent database (ConvertAgentDBTo2010), the billing database checks (gf_CheckValidDB, the
+' version check gf_checkversion4) against the billing database stand-in, and the report field names.
+Imports System.Data.OleDb
+Imports System.Diagnostics
+Imports System.IO
+Imports Xunit
+Imports Agent2015
+
+Public Class StartTests
+    Implements IDisposable
+
+    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "starttests-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(_folder)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
+        If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
+        Directory.Delete(_folder, True)
+    End Sub
+
+    Private Shared Function RepoRoot() As String
+        Dim ls_Dir As String = AppContext.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(ls_Dir, "stubs", "billing"))
+            ls_Dir = Path.GetDirectoryName(ls_Dir.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return ls_Dir
+    End Function
+
+    ''' <summary>The billing database stand-in, made in the test's folder; its path.</summary>
+    Private Function MakeBillingDB() As String
+        Dim ls_Bill As String = Path.Combine(_folder, "bill")
+        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
+        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
+        Process.Start(lpsi).WaitForExit()
+        Return Path.Combine(ls_Bill, "Sample.mdb")
+    End Function
+
+    ''' <summary>A new Agent database made by the program (in the program's path form, folder\Agent.mdb).</summary>
+    Private Function MakeAgentDB() As String
+        Dim ls_Agent As String = _folder & "\Agent.mdb"
+        GenDeclerations.gs_AgentDir = ls_Agent
+        Assert.True(GenDeclerations.gf_CreateNewFile())
+        Return ls_Agent
+    End Function
+
+    Private Shared Function AgentConnect(ByVal pPath As String) As String
+        Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & pPath & ";Jet OLEDB:Database Password=admin"
+    End Function
+
+    ' Creating a new Agent database: all its tables in their current form, so it is of version 2015,
+    ' passes the start's check and is not old; its path is in the settings.
+    <Fact>
+    Public Sub NewAgentDatabaseIsCurrent()
+        Dim ls_Agent As String = MakeAgentDB()
+        Assert.True(File.Exists(ls_Agent.Replace("\", "/")))
+        Assert.Equal("2015", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
+        Assert.True(mdlMain.CheckAgentDB(AgentConnect(ls_Agent), False, False))
+        Assert.False(GenDeclerations.IsAgentDBOLD())
+        Assert.Equal(ls_Agent, AgentAlertDll2015.regDeclarations.gf_GetRegSetting("AgentDatabase", ""))
+        For Each ls_Table As String In New String() {"Agent", "AGSTable", "Report", "ReportGroup", "AutoRunSettings", "EmailTracking", "ExpenseMonitor"}
+            Assert.Equal(0, CInt(GenDeclerations.gf_ExecuteQueryScalar("SELECT COUNT(*) FROM " & ls_Table, GenDeclerations.ConAG)))
+        Next
+    End Sub
+
+    ' The version ladder: each table an older version lacks makes the database that version, and
+    ' the start's check refuses one without EmailTracking; a billing database is no Agent database.
+    <Fact>
+    Public Sub AgentVersionFollowsTheTables()
+        Dim ls_Agent As String = MakeAgentDB()
+        GenDeclerations.gf_ExecuteQuery("DROP TABLE ExpenseMonitor", GenDeclerations.ConAG)
+        Assert.Equal("2010", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
+        Assert.True(GenDeclerations.IsAgentDBOLD())
+        Assert.True(mdlMain.CheckAgentDB(AgentConnect(ls_Agent), False, False))
+
+        GenDeclerations.gf_ExecuteQuery("DROP TABLE EmailTracking", GenDeclerations.ConAG)
+        Assert.Equal("2009", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
+        Assert.False(mdlMain.CheckAgentDB(AgentConnect(ls_Agent), False, False))
+
+        Assert.Equal("", mdlMain.gf_CheckAgentVersion(AgentConnect(MakeBillingDB())))
+    End Sub
+
+    ' Upgrading an older (2010) Agent database: the program copies it to Agent2015.mdb and adds
+    ' what is missing, so the copy is current and becomes the Agent database; the old file stays.
+    <Fact>
+    Public Sub OlderAgentDatabaseIsUpgraded()
+        Dim ls_Agent As String = MakeAgentDB()
+        GenDeclerations.gf_ExecuteQuery("DROP TABLE ExpenseMonitor", GenDeclerations.ConAG)
+        If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
+
+        Dim ls_Path As String = ls_Agent
+        Using New MessageBoxCloser()
+            Assert.True(mdlMain.ConvertAgentDBTo2010(ls_Path, 2010))
+        End Using
+        Assert.Equal(_folder & "\Agent2015.mdb", ls_Path)
+        Assert.Equal("2015", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Path)))
+        Assert.Equal("2010", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
+    End Sub
+
+    ' The billing database checks: the stand-in (version 16.00) is taken; an Agent database or a
+    ' billing database of another version is refused.
+    <Fact>
+    Public Sub BillingDatabaseMustBeOfVersion16()
+        Dim ls_Bill As String = MakeBillingDB()
+        GenDeclerations.gs_DataProvider = "JET"
+        Assert.True(mdlMain.gf_CheckValidDB(ls_Bill))
+        Assert.Equal("16.00", Repdeclarations.gs_versionNum)
+
+        Assert.False(mdlMain.gf_CheckValidDB(MakeAgentDB(), True))
+
+        Using lcn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & ls_Bill)
+            lcn.Open()
+            Using lCmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE Miscellaneous SET VersionNum = @v", lcn)
+                lCmd.Parameters.AddWithValue("@v", "15.00")
+                lCmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim ls_Connect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
+        Assert.Equal(0S, mdlMain.gf_checkversion4(ls_Bill, ls_Connect, True, ""))
+    End Sub
+
+    ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
+    ' no rule) go in the first list, the others in the second.
+    <Fact>
+    Public Sub EmployeesAreSplitBySubmissionRule()
+        Dim ls_Agent As String = MakeAgentDB()
+        Using lcn As New OleDbConnection(AgentConnect(ls_Agent))
+            lcn.Open()
+            Dim lCmd As New OleDbCommand("INSERT INTO Agent (EmployeeID, RequiresSubmission) VALUES (?, ?)", lcn)
+            For Each lRow As Object() In New Object()() {New Object() {"EMP01", 1}, New Object() {"EMP02", 0}, New Object() {"O'NEIL", 0}}
+                lCmd.Parameters.Clear()
+                lCmd.Parameters.AddWithValue("@EmployeeID", lRow(0))
+                lCmd.Parameters.AddWithValue("@RequiresSubmission", lRow(1))
+                lCmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim ls_Lists() As String = GenDeclerations.gf_GetEmployeeIDsForRequireSubmission("'EMP01', 'emp02', 'EMP09', 'O''NEIL'")
+        Assert.Equal("'EMP01', 'EMP09'", ls_Lists(0))
+        Assert.Equal("'emp02', 'O''NEIL'", ls_Lists(1))
+    End Sub
+
+    ' A report field's name as the user sees it leads back to its field code and kind.
+    <Fact>
+    Public Sub ReportFieldNameComesFromItsEasyName()
+        Dim ls_Type As String = "NA"
+        Dim ls_EasyName As String = Repdeclarations.gf_GetReportFieldEasyName("{ExpenseLog.ELBillable}", "")
+        Assert.Equal("{ExpenseLog.ELBillable}", GenDeclerations.gf_GetReportFieldName(ls_EasyName, ls_Type, "", ""))
+        Assert.Equal("Boolean", ls_Type)
+        Assert.Equal("{Client.ClientID}", GenDeclerations.gf_GetReportFieldName("{Client.ClientID}", ls_Type, "", ""))
+        Assert.Equal("", ls_Type)
+    End Sub
+
+    ''' <summary>Closes the message boxes the code shows while it is in use (they would wait for a user).</summary>
+    Private Class MessageBoxCloser
+        Implements IDisposable
+        Private ReadOnly _timer As New System.Windows.Forms.Timer With {.Interval = 200}
+
+        Public Sub New()
+            AddHandler _timer.Tick, AddressOf CloseBoxes
+            _timer.Start()
+        End Sub
+
+        Private Sub CloseBoxes(ByVal sender As Object, ByVal e As EventArgs)
+            For Each lForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                If lForm.Modal Then lForm.Close()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+End Class
