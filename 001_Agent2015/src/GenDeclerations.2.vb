@@ -139,7 +139,8 @@ Partial Friend Module GenDeclerations
 
     ''' <summary>
     ''' Tries the wizard's connection to a Jet billing database; when its password is refused,
-    ''' asks for the password, stores it (DB.PWD and the registry) and puts it in pConnectString.
+    ''' asks for the password, writes it (encrypted) to DB.PWD beside the database, keeps it in
+    ''' gs_BQPwdToSave for the wizard to store in the registry, and puts it in pConnectString.
     ''' </summary>
     Public Sub CheckPassword(ByVal pDBDir As String, ByRef pConnectString As String)
         Try
@@ -160,7 +161,7 @@ Partial Friend Module GenDeclerations
                     lo_Writer.WriteLine(ls_Encrypted)
                 End Using
             End If
-            gp_WritetoReg("PWD", ls_Encrypted)
+            gs_BQPwdToSave = ls_Encrypted
             pConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & pDBDir & ";Jet OLEDB:Database Password=" & gs_DBpwd
         End Try
     End Sub

@@ -41,6 +41,8 @@ Friend Module GenDeclerations
     ''' <summary>Billing database picked in the wizard: 0 provider, 1 file or catalog, 2 password,
     ''' 3 server, 4 user, 5 "True" for Windows authentication.</summary>
     Public gs_DBCreds(5) As String
+    ''' <summary>The billing database password (encrypted) the wizard stores as PWD when it passes its TCRule step.</summary>
+    Public gs_BQPwdToSave As String = ""
     Public gl_ConnectTimeout As Integer
     Public gl_ConnectMode As Integer
     Public gl_CursorLocation As Integer
