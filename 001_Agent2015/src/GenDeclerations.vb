@@ -221,11 +221,13 @@ Friend Module GenDeclerations
         Return pDate.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture)
     End Function
 
-    ''' <summary>Reads the company's name and address from the billing database's Company table.</summary>
+    ''' <summary>
+    ''' Reads the company's name and address from the billing database's Company table through
+    ''' pConn, which is opened for it and closed after it (callers then set a new connection string on it).
+    ''' </summary>
     Public Sub gp_GetCompanyInfo(ByVal pConn As OleDbConnection)
-        Dim lb_WasClosed As Boolean = (pConn.State = ConnectionState.Closed)
         Try
-            If lb_WasClosed Then pConn.Open()
+            If pConn.State = ConnectionState.Closed Then pConn.Open()
             Dim ldt As New DataTable
             Using lda As New OleDbDataAdapter("SELECT * FROM Company", pConn)
                 lda.Fill(ldt)
@@ -241,7 +243,7 @@ Friend Module GenDeclerations
             gs_CoPhone = ff_CompanyField(lr, "CoPhone")
             gs_CoFax = ff_CompanyField(lr, "CoFax")
         Finally
-            If lb_WasClosed AndAlso pConn.State <> ConnectionState.Closed Then pConn.Close()
+            If pConn.State <> ConnectionState.Closed Then pConn.Close()
         End Try
     End Sub
 
@@ -252,20 +254,18 @@ Friend Module GenDeclerations
 
     ''' <summary>
     ''' Reads a setting of the billing application from its BQSTable, where each setting is stored
-    ''' under the name SECTION_KEY (e.g. WEEK_WEEKBEGINDAY); "" when there is none.
+    ''' under the name SECTION_KEY (e.g. WEEK_WEEKBEGINDAY); "" when there is none. pConn is opened
+    ''' if it is closed and left open (FormLoad reads the licence through it next).
     ''' </summary>
     Public Function gf_GetSettings(ByVal pConn As OleDbConnection, ByVal pSection As String, ByVal pKey As String) As String
-        Dim lb_WasClosed As Boolean = (pConn.State = ConnectionState.Closed)
         Try
-            If lb_WasClosed Then pConn.Open()
+            If pConn.State = ConnectionState.Closed Then pConn.Open()
             Using lCmd As New OleDbCommand("SELECT ParamValue FROM BQSTable WHERE ParamName = ?", pConn)
                 lCmd.Parameters.AddWithValue("@ParamName", pSection & "_" & pKey)
                 Return lCmd.ExecuteScalar() & ""
             End Using
         Catch ex As Exception
             Return ""
-        Finally
-            If lb_WasClosed AndAlso pConn.State <> ConnectionState.Closed Then pConn.Close()
         End Try
     End Function
 

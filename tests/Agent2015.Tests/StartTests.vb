@@ -143,9 +143,11 @@ Public Class StartTests
         Assert.Equal("'emp02', 'O''NEIL'", ls_Lists(1))
     End Sub
 
-    ' A report field's name as the user sees it leads back to its field code and kind.
+    ' A report field's name as the user sees it (with the basic captions) leads back to its field
+    ' code and kind.
     <Fact>
     Public Sub ReportFieldNameComesFromItsEasyName()
+        mdlGCustomLabels.gp_FillCustomLabelsArrays("ALL", "", "False", "")
         Dim ls_Type As String = "NA"
         Dim ls_EasyName As String = Repdeclarations.gf_GetReportFieldEasyName("{ExpenseLog.ELBillable}", "")
         Assert.Equal("{ExpenseLog.ELBillable}", GenDeclerations.gf_GetReportFieldName(ls_EasyName, ls_Type, "", ""))
