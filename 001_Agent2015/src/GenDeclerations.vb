@@ -223,11 +223,12 @@ Friend Module GenDeclerations
 
     ''' <summary>
     ''' Reads the company's name and address from the billing database's Company table through
-    ''' pConn, which is opened for it and closed after it (callers then set a new connection string on it).
+    ''' pConn, which it leaves open or closed as it found it (the wizard goes on using cnGlobal).
     ''' </summary>
     Public Sub gp_GetCompanyInfo(ByVal pConn As OleDbConnection)
+        Dim lb_WasClosed As Boolean = (pConn.State = ConnectionState.Closed)
         Try
-            If pConn.State = ConnectionState.Closed Then pConn.Open()
+            If lb_WasClosed Then pConn.Open()
             Dim ldt As New DataTable
             Using lda As New OleDbDataAdapter("SELECT * FROM Company", pConn)
                 lda.Fill(ldt)
@@ -243,7 +244,7 @@ Friend Module GenDeclerations
             gs_CoPhone = ff_CompanyField(lr, "CoPhone")
             gs_CoFax = ff_CompanyField(lr, "CoFax")
         Finally
-            If pConn.State <> ConnectionState.Closed Then pConn.Close()
+            If lb_WasClosed AndAlso pConn.State <> ConnectionState.Closed Then pConn.Close()
         End Try
     End Sub
 
