@@ -49,6 +49,7 @@ Friend Module GenDeclerations
     Public Num_of_open_Cn As Integer
     Public gi_askforDatafile As Integer
     Public gb_fileOK As Boolean
+    ''' <summary>True after the SQL Server dialog (frmOpenDataBase) accepted a database, False after its Cancel.</summary>
     Public gi_ReturnStatus As Boolean
     Public gbSQLConnectStatusDispalyed As Boolean
     Public gb_settings As Boolean

@@ -443,6 +443,7 @@ ErrorLabel:
             gbSQLConnectStatusDispalyed = False
             Me.Cursor = System.Windows.Forms.Cursors.Default
             gb_restart = True
+            gi_ReturnStatus = True
             Me.Close()
         Catch ex As System.Exception
             gp_ExceptionHandler(ex, False, "BillQuick Agent", True)
@@ -456,6 +457,7 @@ ErrorLabel:
             gs_ConnectString = ls_TempString
         End If
         ls_TempString = Nothing
+        gi_ReturnStatus = False
         Me.Close()
     End Sub
 
