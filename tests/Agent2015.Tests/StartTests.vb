@@ -1,13 +1,17 @@
 ' The Agent program's start path, run through its own code: a new Agent database (gf_CreateNewFile),
 ' the Agent database checks (gf_CheckAgentVersion, CheckAgentDB, IsAgentDBOLD), the upgrade of an
 ' older Agent database (ConvertAgentDBTo2010), the billing database checks (gf_CheckValidDB, the
-' version check gf_checkversion4) against the billing database stand-in, and the report field names.
+' version check gf_checkversion4) against the billing database stand-in, the switch to a SQL Server
+' catalog (frmOpenDataBase), and the report field names.
 Imports System.Data.OleDb
 Imports System.Diagnostics
 Imports System.IO
 Imports Xunit
 Imports Agent2015
 
+' The Agent program's globals (connections, paths) and the registry are shared, so these tests run
+' one at a time with any other test class of the same collection.
+<Collection("Agent2015 globals")>
 Public Class StartTests
     Implements IDisposable
 
@@ -121,6 +125,43 @@ Public Class StartTests
         End Using
         Dim ls_Connect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
         Assert.Equal(0S, mdlMain.gf_checkversion4(ls_Bill, ls_Connect, True, ""))
+    End Sub
+
+    ' Switching the billing database to a SQL Server catalog in frmOpenDataBase (its OK tool): the
+    ' billing catalog is taken and stored; a catalog that is no billing database is refused.
+    <Fact>
+    Public Sub BillingDatabaseIsSwitchedToASqlCatalog()
+        MakeBillingDB()
+        File.Copy(MakeAgentDB().Replace("\", "/"), Path.Combine(_folder, "sql", "Other.db"))
+        Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Path.Combine(_folder, "sql"))
+        GenDeclerations.gs_DataProvider = "JET"
+        GenDeclerations.gi_ReturnStatus = False
+
+        Dim lForm As frmOpenDataBase = frmOpenDataBase.DefInstance
+        lForm.txtServerName.Text = "localhost"
+        lForm.chkUseWinAuth.Checked = True
+        lForm.cmbDatabase.Text = "Sample"
+        ClickTool(lForm, "kOK")
+        Assert.True(GenDeclerations.gi_ReturnStatus)
+        Assert.Equal("SQL", GenDeclerations.gs_DataProvider)
+        Assert.Equal("Sample", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("Database", ""))
+        Assert.Equal("1", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("CHKSQLSERVER", ""))
+
+        GenDeclerations.gi_ReturnStatus = False
+        lForm = frmOpenDataBase.DefInstance
+        lForm.cmbDatabase.Text = "Other"
+        Using New MessageBoxCloser()
+            ClickTool(lForm, "kOK")
+        End Using
+        Assert.False(GenDeclerations.gi_ReturnStatus)
+        Assert.Equal("Sample", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("Database", ""))
+        lForm.Dispose()
+    End Sub
+
+    ''' <summary>A click of a toolbar tool of frmOpenDataBase, as its toolbar hands it to the form.</summary>
+    Private Shared Sub ClickTool(ByVal pForm As frmOpenDataBase, ByVal pKey As String)
+        Dim lHandler As Reflection.MethodInfo = GetType(frmOpenDataBase).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
 
     ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
