@@ -4,8 +4,66 @@ Option Explicit On
 Imports System.IO
 Imports System.Data.OleDb
 Imports Infragistics.Win.UltraWinGrid
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.CrystalReports.Engine
 
 Partial Module Repdeclarations
+
+    ' Number formats of the report database, set by gp_SetDecFormat and handed to the reports'
+    ' formulas by gp_PrintReportNET.
+    Public DecimalPlaces As Short
+    Public DecimalPlacesUnits As Short
+    Public DecimalPlacesRate As Short
+    Public DecimalSeperator As String
+    Public NumberFormat As String
+    Public CurrencyFormat As String
+    Public CurrencySymbol As String
+    Public BQNumberFormatInfo As System.Globalization.NumberFormatInfo
+    Public BQNumberFormatInfoUnits As System.Globalization.NumberFormatInfo
+    Public BQNumberFormatInfoRate As System.Globalization.NumberFormatInfo
+
+    ''' <summary>
+    ''' Keeps a window's preference under the program's registry key, section pSection.
+    ''' </summary>
+    Public Sub gp_SetRegistryPrefs(ByVal pSection As String, ByVal pKey As String, ByVal pValue As String)
+        gf_SaveRegSetting("AG2015", pSection, pKey, pValue)
+    End Sub
+
+    ''' <summary>
+    ''' Points every table of a report, and of its subreports, at a SQL Server database: server
+    ''' pServer, catalog pDatabase, and either Windows authentication (pUsesWinAuth other than "0"
+    ''' or "False") or login pUserID/pPassword. pArchiveConnectString names another catalog to read
+    ''' instead, when given.
+    ''' </summary>
+    Public Sub Use_in_proc_RAS(ByVal pServer As String, ByVal pDatabase As String, ByVal pUsesWinAuth As String, ByVal pUserID As String, ByVal pPassword As String, ByRef pRpt As ReportDocument, ByVal pArchiveConnectString As String)
+        Dim lci As New ConnectionInfo
+        lci.ServerName = pServer
+        lci.DatabaseName = If(pArchiveConnectString & "" <> "", pArchiveConnectString, pDatabase)
+        lci.IntegratedSecurity = Not (pUsesWinAuth & "" = "0" Or UCase(pUsesWinAuth & "") = "FALSE")
+        If Not lci.IntegratedSecurity Then
+            lci.UserID = pUserID
+            lci.Password = pPassword
+        End If
+
+        Dim llogon As TableLogOnInfo
+        For Each ltbl As Table In pRpt.Database.Tables
+            llogon = ltbl.LogOnInfo
+            llogon.ConnectionInfo = lci
+            ltbl.ApplyLogOnInfo(llogon)
+        Next
+        For li_Section As Integer = 0 To pRpt.ReportDefinition.Sections.Count - 1
+            For Each lobj As ReportObject In pRpt.ReportDefinition.Sections(li_Section).ReportObjects
+                If lobj.Kind = ReportObjectKind.SubreportObject Then
+                    Dim lsub As ReportDocument = CType(lobj, SubreportObject).OpenSubreport(CType(lobj, SubreportObject).SubreportName)
+                    For Each ltbl As Table In lsub.Database.Tables
+                        llogon = ltbl.LogOnInfo
+                        llogon.ConnectionInfo = lci
+                        ltbl.ApplyLogOnInfo(llogon)
+                    Next
+                End If
+            Next
+        Next
+    End Sub
 
     ''' <summary>
     ''' Fills a period combo with the names gp_selStaticDate understands. "Select..." comes last:
