@@ -245,7 +245,7 @@ Partial Public Class frmReports
 L1:
 11:
     End Sub
-    Private Sub gridFileList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub gridFileList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gridFileList.DoubleClick
 
         Try
 
