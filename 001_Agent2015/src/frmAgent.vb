@@ -135,7 +135,7 @@ Partial Public Class frmAgent
     ''' Adapter and DataSet fields are Nothing until assigned, so any use before that point throws.
     ''' </summary>
     Private dAdapter_Report As OleDbDataAdapter
-    Private l_dtSet_Report As DataSet
+    Private l_dtSet_Report As New DataSet
     Private daGeneral As OleDbDataAdapter
     Private dsGeneral As DataSet
     Private objCmd As OleDbCommand
@@ -160,7 +160,7 @@ Partial Public Class frmAgent
     ''' Public, so other classes can read or replace this document. It stays Nothing until assigned.
     ''' </summary>
     Public AgentPrinter As System.Drawing.Printing.PrintDocument
-    Private ds_Filters As DataSet
+    Private ds_Filters As New DataSet
     Private ds_FiltersSaved As DataSet
     Private fb_TimeNotificationOnly As Boolean
     Private fb_Isload As Boolean

@@ -180,9 +180,16 @@ Partial Public Class frmReports
             If lsched.Length = 0 Then Return cmbFreq.Text.Trim <> "" Or chkQueryAutomate.Checked
             Dim lscreenSched As DataRow = dSet.Tables("Autorunstng").Clone.NewRow
             fp_FillScheduleRow(lscreenSched, li_GroupID)
-            For Each lcol As DataColumn In dSet.Tables("Autorunstng").Columns
-                If Not ff_SameValue(lsched(0)(lcol.ColumnName), lscreenSched(lcol.ColumnName)) Then Return True
+            For Each ls_Column As String In New String() {"Frequency", "ActionPreview", "ActionPrint", "ActionEmail", "ActionEmpGps", _
+                    "ActionClientGps", "ActionEmailEmplTitle", "Emailto", "EmailEmpGps", "EmailClientGps", "EmailEmplTitles"}
+                If Not ff_SameValue(lsched(0)(ls_Column), lscreenSched(ls_Column)) Then Return True
             Next
+            ' Columns a saved row may leave empty, which the screen then shows with a default.
+            For Each ls_Column As String In New String() {"StartDate", "EndDate", "PrinterName", "Emailbody"}
+                If lsched(0)(ls_Column) IsNot DBNull.Value AndAlso Not ff_SameValue(lsched(0)(ls_Column), lscreenSched(ls_Column)) Then Return True
+            Next
+            If lsched(0)("ProcessOn") IsNot DBNull.Value AndAlso _
+               ff_NextRunFromLastRun(cmbFreq.Text, CDate(lsched(0)("ProcessOn")).Date) <> CDate(cmbProcessOn.Value).Date Then Return True
             Return False
         Catch ex As Exception
             Return False
@@ -194,7 +201,7 @@ Partial Public Class frmReports
     ''' </summary>
     Private Shared Function ff_ScreenColumns() As String()
         Dim ls_Columns As New List(Of String)({"QueryString", "QueryAppend", "QueryAutomate", "QSAnd", "QSon", "IsInactive", _
-            "Q1RangeOn", "Q1RangeType", "Q2RangeOn", "Q2RangeType", "Q7FieldWanted", "Q8FieldWanted"})
+            "Q1RangeType", "Q2RangeType"})
         For li As Integer = 1 To 8
             ls_Columns.AddRange(New String() {"Q" & li & "On", "Q" & li & "And", "Q" & li & "Field", "Q" & li & "From", "Q" & li & "To"})
         Next
@@ -202,13 +209,14 @@ Partial Public Class frmReports
     End Function
 
     ''' <summary>
-    ''' Two stored values are the same when both are empty/null, both are the same date, or they
-    ''' are equal as text (yes/no values as True/False).
+    ''' Two stored values are the same when both are empty (an empty saved yes/no counts as no),
+    ''' both are the same date, or they are equal as text (yes/no values as True/False).
     ''' </summary>
     Friend Shared Function ff_SameValue(ByVal pSaved As Object, ByVal pScreen As Object) As Boolean
         Dim ls_Saved As String = If(pSaved Is DBNull.Value Or pSaved Is Nothing, "", CStr(pSaved)).Trim
         Dim ls_Screen As String = If(pScreen Is DBNull.Value Or pScreen Is Nothing, "", CStr(pScreen)).Trim
         If ls_Saved = ls_Screen Then Return True
+        If ls_Saved = "" And (ls_Screen = "False" Or ls_Screen = "0") Then Return True
         If IsDate(ls_Saved) And IsDate(ls_Screen) And Not IsNumeric(ls_Saved) Then Return CDate(ls_Saved).Date = CDate(ls_Screen).Date
         If (ls_Saved = "-1" Or ls_Saved = "0") And (ls_Screen = "True" Or ls_Screen = "False") Then Return CBool(ls_Saved) = CBool(ls_Screen)
         If (ls_Screen = "-1" Or ls_Screen = "0") And (ls_Saved = "True" Or ls_Saved = "False") Then Return CBool(ls_Saved) = CBool(ls_Screen)
@@ -344,6 +352,25 @@ Partial Public Class frmReports
     End Function
 
     ''' <summary>
+    ''' The next run fp_RetrieveQuery shows for a last run: one period later; a blank frequency
+    ''' shows a year earlier.
+    ''' </summary>
+    Friend Shared Function ff_NextRunFromLastRun(ByVal pFrequency As String, ByVal pLastRun As Date) As Date
+        Select Case pFrequency.Trim.ToUpper
+            Case "DAILY" : Return pLastRun.AddDays(1)
+            Case "WEEKLY" : Return pLastRun.AddDays(7)
+            Case "BI-WEEKLY" : Return pLastRun.AddDays(14)
+            Case "HALF-MONTH" : Return pLastRun.AddDays(15)
+            Case "MONTHLY" : Return pLastRun.AddMonths(1)
+            Case "BI-MONTHLY" : Return pLastRun.AddMonths(2)
+            Case "QUARTERLY" : Return pLastRun.AddMonths(3)
+            Case "YEARLY" : Return pLastRun.AddMonths(12)
+            Case "" : Return pLastRun.AddDays(-365)
+            Case Else : Return pLastRun
+        End Select
+    End Function
+
+    ''' <summary>
     ''' month/day/year with "/" whatever the culture, the form fp_RetrieveQuery splits.
     ''' </summary>
     Friend Shared Function ff_USDate(ByVal pDate As Date) As String
@@ -369,6 +396,7 @@ Partial Public Class frmReports
     ''' 0 when it is missing and not created.
     ''' </summary>
     Private Function ff_GetGroupID(ByVal pGroup As String, ByVal pCreate As Boolean) As Integer
+        If ConAG.State <> ConnectionState.Open Then ConAG.Open()
         Dim lcmd As New OleDbCommand("SELECT GroupID FROM ReportGroup WHERE GroupName=?;", ConAG)
         lcmd.Parameters.AddWithValue("?", pGroup)
         Dim lo_ID As Object = lcmd.ExecuteScalar()
