@@ -40,6 +40,9 @@ Partial Public Class frmReports
     ''' </summary>
     Private Sub fp_GetFilterListNET_v11()
         Try
+            ' Every report shown passes here before its row is written back, so the Report
+            ' adapter gets its insert and update commands now.
+            fp_SetReportCommands()
             Dim ls_Tables As New List(Of String)
             fParametrizedReport = False
             Dim ls_File As String = gs_ReportDir & fs_ReportWanted
