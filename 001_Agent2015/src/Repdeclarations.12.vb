@@ -30,20 +30,15 @@ Partial Module Repdeclarations
     End Sub
 
     ''' <summary>
-    ''' Points every table of a report, and of its subreports, at a SQL Server database: server
-    ''' pServer, catalog pDatabase, and either Windows authentication (pUsesWinAuth other than "0"
-    ''' or "False") or login pUserID/pPassword. pArchiveConnectString names another catalog to read
-    ''' instead, when given.
+    ''' Points every table of a report, and of its subreports, at SQL Server pServer: with Windows
+    ''' authentication (pUsesWinAuth other than "0" or "False") no password goes with it, otherwise
+    ''' pPassword does. The tables keep the catalog and login of the report's own table locations
+    ''' (pDatabase, pUserID and pArchiveConnectString are not applied).
     ''' </summary>
     Public Sub Use_in_proc_RAS(ByVal pServer As String, ByVal pDatabase As String, ByVal pUsesWinAuth As String, ByVal pUserID As String, ByVal pPassword As String, ByRef pRpt As ReportDocument, ByVal pArchiveConnectString As String)
         Dim lci As New ConnectionInfo
         lci.ServerName = pServer
-        lci.DatabaseName = If(pArchiveConnectString & "" <> "", pArchiveConnectString, pDatabase)
-        lci.IntegratedSecurity = Not (pUsesWinAuth & "" = "0" Or UCase(pUsesWinAuth & "") = "FALSE")
-        If Not lci.IntegratedSecurity Then
-            lci.UserID = pUserID
-            lci.Password = pPassword
-        End If
+        If pUsesWinAuth & "" = "0" Or UCase(pUsesWinAuth & "") = "FALSE" Then lci.Password = pPassword
 
         Dim llogon As TableLogOnInfo
         For Each ltbl As Table In pRpt.Database.Tables

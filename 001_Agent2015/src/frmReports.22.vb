@@ -40,9 +40,6 @@ Partial Public Class frmReports
     ''' </summary>
     Private Sub fp_GetFilterListNET_v11()
         Try
-            ' Every report shown passes here before its row is written back, so the Report
-            ' adapter gets its insert and update commands now.
-            fp_SetReportCommands()
             Dim ls_Tables As New List(Of String)
             fParametrizedReport = False
             Dim ls_File As String = gs_ReportDir & fs_ReportWanted
@@ -130,7 +127,6 @@ Partial Public Class frmReports
                 fp_FillReportRow(lrow, ls_Group, li_GroupID, ls_Report, True)
                 dSet.Tables("Qry").Rows.Add(lrow)
             End If
-            fp_SetReportCommands()
             OleDbDataAdapter1.Update(dSet.Tables("Qry"))
 
             Dim lsched() As DataRow = dSet.Tables("Autorunstng").Select("QueryID=" & li_GroupID)
@@ -381,20 +377,6 @@ Partial Public Class frmReports
     End Function
 
     ''' <summary>
-    ''' The designer's insert and update texts for Report live in the form's resources. When they
-    ''' are not there, a command builder derives both from the adapter's select.
-    ''' </summary>
-    Private Sub fp_SetReportCommands()
-        If OleDbDataAdapter1.InsertCommand Is Nothing OrElse (OleDbDataAdapter1.InsertCommand.CommandText & "") = "" Then
-            OleDbDataAdapter1.InsertCommand = Nothing
-            OleDbDataAdapter1.UpdateCommand = Nothing
-            Dim lcb As New OleDbCommandBuilder(OleDbDataAdapter1)
-            OleDbDataAdapter1.InsertCommand = lcb.GetInsertCommand()
-            OleDbDataAdapter1.UpdateCommand = lcb.GetUpdateCommand()
-        End If
-    End Sub
-
-    ''' <summary>
     ''' The GroupID of a report group; with pCreate a missing group is added and "Grp" reloaded.
     ''' 0 when it is missing and not created.
     ''' </summary>
@@ -449,8 +431,7 @@ Partial Public Class frmReports
                     lnew("QueryName") = pGroup
                     dSet.Tables("Qry").Rows.Add(lnew)
                 Next
-                fp_SetReportCommands()
-                OleDbDataAdapter1.Update(dSet.Tables("Qry"))
+                    OleDbDataAdapter1.Update(dSet.Tables("Qry"))
             End If
             cmbQueryName.Text = pGroup
             fp_SaveQuery(fs_ReportWanted)
@@ -499,7 +480,6 @@ Partial Public Class frmReports
                 lnew("Q" & li & "And") = True
             Next
             dSet.Tables("Qry").Rows.Add(lnew)
-            fp_SetReportCommands()
             OleDbDataAdapter1.Update(dSet.Tables("Qry"))
             dSet.Tables("Qry").Clear()
             OleDbDataAdapter1.Fill(dSet, "Qry")
