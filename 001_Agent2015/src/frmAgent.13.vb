@@ -75,7 +75,7 @@ Partial Public Class frmAgent
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q3From") & "")
                     ' The range marker is matched without regard to case, anywhere in the From
                     ' value.
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
                         ls_FilterString = gf_CheckFilterStringTimer(l_dtSet_Report, 3, i)
                         If ls_FilterString <> "" Then
                             If lsReturnString <> "" Then
@@ -113,7 +113,7 @@ Partial Public Class frmAgent
                 'Filter 4 
                 If rdoFilterRow.Rows(iCounter)("Q4On") = -1 Then
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q4From") & "")
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
                         ls_FilterString = gf_CheckFilterStringTimer(l_dtSet_Report, 4, i)
                         If ls_FilterString <> "" Then
                             If lsReturnString <> "" Then
@@ -147,7 +147,7 @@ Partial Public Class frmAgent
                 'Filter 5 
                 If rdoFilterRow.Rows(iCounter)("Q5On") = -1 Then
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q5From") & "")
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
                         ls_FilterString = gf_CheckFilterStringTimer(l_dtSet_Report, 5, i)
                         If ls_FilterString <> "" Then
                             If lsReturnString <> "" Then
@@ -179,7 +179,7 @@ Partial Public Class frmAgent
                 'Filter 6 
                 If rdoFilterRow.Rows(iCounter)("Q6On") = -1 Then
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q6From") & "")
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
                         ls_FilterString = gf_CheckFilterStringTimer(l_dtSet_Report, 6, i)
                         If ls_FilterString <> "" Then
                             If lsReturnString <> "" Then
@@ -211,7 +211,7 @@ Partial Public Class frmAgent
                 'Filter 7 
                 If rdoFilterRow.Rows(iCounter)("Q7On") = -1 Then
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q7From") & "")
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
 
                         ' Group of entries from date range 
                         Call fp_MakeGroupDiscreteDataTableTimer(rdoFilterRow.Rows(iCounter), "Range", 7)
@@ -251,7 +251,7 @@ Partial Public Class frmAgent
                 'Filter 8 
                 If rdoFilterRow.Rows(iCounter)("Q8On") = -1 Then
                     lsTemp = (rdoFilterRow.Rows(iCounter)("Q8From") & "")
-                    If lsTemp.ToUpper.Contains("BQE_RANGE") Then
+                    If lsTemp.ToUpper.Contains("BRINOMEX_RANGE") Then
                         ' Group of entries from date range 
                         Call fp_MakeGroupDiscreteDataTableTimer(rdoFilterRow.Rows(iCounter), "Range", 8)
                         ls_FilterString = ff_CheckFilterStringTimer_GROUP(rdoFilterRow.Rows(iCounter), 8, i, "Range", ls_ReportFile)

@@ -53,10 +53,8 @@ Partial Public Class frmReports
                 lrpt.Close()
             End If
 
-            Array.Clear(lArrayFields, 0, lArrayFields.Length)
-            Array.Clear(lArrayFields2, 0, lArrayFields2.Length)
-            fp_AddFilterFields(fs_DateFieldCodes, lArrayFields, ls_Tables)
-            fp_AddFilterFields(fs_FieldCodes, lArrayFields2, ls_Tables)
+            lArrayFields = ff_FilterFields(fs_DateFieldCodes, ls_Tables)
+            lArrayFields2 = ff_FilterFields(fs_FieldCodes, ls_Tables)
 
             Dim ldt_Groups As New DataTable
             ldt_Groups.Columns.Add("Field")
@@ -79,23 +77,20 @@ Partial Public Class frmReports
     End Sub
 
     ''' <summary>
-    ''' Puts the easy names of the codes whose table the report uses into pList, in order, without
-    ''' repeats, as far as the list reaches. An empty table list lets every code in.
+    ''' The easy names of the codes whose table the report uses, in order, without repeats. An
+    ''' empty table list lets every code in.
     ''' </summary>
-    Private Shared Sub fp_AddFilterFields(ByVal pCodes() As String, ByVal pList() As String, ByVal pTables As List(Of String))
-        Dim li_Next As Integer = 0
+    Private Shared Function ff_FilterFields(ByVal pCodes() As String, ByVal pTables As List(Of String)) As String()
+        Dim ls_Names As New List(Of String)
         For Each ls_Code As String In pCodes
-            If li_Next > pList.Length - 1 Then Exit For
             Dim ls_Table As String = ls_Code.Substring(1, ls_Code.IndexOf(".") - 1).ToUpper
             If pTables.Count = 0 OrElse pTables.Contains(ls_Table) Then
                 Dim ls_Name As String = gf_GetReportFieldEasyName(ls_Code, "") & ""
-                If Array.IndexOf(pList, ls_Name) < 0 Then
-                    pList(li_Next) = ls_Name
-                    li_Next += 1
-                End If
+                If Not ls_Names.Contains(ls_Name) Then ls_Names.Add(ls_Name)
             End If
         Next
-    End Sub
+        Return ls_Names.ToArray
+    End Function
 
     ''' <summary>
     ''' Saves the screen for report pRepToSave (or the chosen report) of the group in
