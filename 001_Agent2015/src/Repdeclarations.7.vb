@@ -120,11 +120,11 @@ EXIT_FUNCTION:
         ' Each object is created from its COM class ID. The cast throws if the ID does not produce
         ' the named type.
         g = New Guid("59014BBC-B7AC-4320-95D1-8CE01872C196")
-        paramField = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.ParameterField)
+        paramField = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterField
         g = New Guid("DE663703-0A3B-4A9E-85C1-785C3FD8C61A")
-        discreteVal = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue)
+        discreteVal = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue
         g = New Guid("BCAEDADC-7B32-4A0D-B01F-D220B34B7EA9")
-        rangeVals = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.Values)
+        rangeVals = New CrystalDecisions.ReportAppServer.DataDefModel.Values
 
         dtFilters = New DataTable
 
@@ -137,9 +137,9 @@ EXIT_FUNCTION:
                 ' Each table gets fresh objects. rangeVals only grows through Add, so reusing it
                 ' would carry one table's values into the next parameter.
                 g = New Guid("59014BBC-B7AC-4320-95D1-8CE01872C196")
-                paramField = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.ParameterField)
+                paramField = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterField
                 g = New Guid("BCAEDADC-7B32-4A0D-B01F-D220B34B7EA9")
-                rangeVals = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.Values)
+                rangeVals = New CrystalDecisions.ReportAppServer.DataDefModel.Values
 
                 ' Example: with five columns, the value in column 2 of row 0 names the parameter,
                 ' so "Client" gives "PARAMClient". The detail field matched below must carry this
@@ -231,7 +231,7 @@ EXIT_FUNCTION:
                     ' Every row, including row 0, adds one discrete value.
                     For lColumnIndex = 0 To dtFilters.Rows.Count - 1
                         g = New Guid("DE663703-0A3B-4A9E-85C1-785C3FD8C61A")
-                        discreteVal = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue)
+                        discreteVal = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue
 
                         '+++ VB6 to VB.NET [OK] [3/3/2013 3:20:17 PM]
                         discreteVal.Value = dtFilters.Rows(lColumnIndex).Item(lRange).ToString
@@ -242,7 +242,7 @@ EXIT_FUNCTION:
                 Else
                     For lColumnIndex = 0 To dtFilters.Rows.Count - 1
                         g = New Guid("DE663703-0A3B-4A9E-85C1-785C3FD8C61A")
-                        discreteVal = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(g)), CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue)
+                        discreteVal = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterFieldDiscreteValue
 
                         '+++ VB6 to VB.NET [OK] [3/3/2013 3:20:53 PM]
                         discreteVal.Value = CInt(dtFilters.Rows(lColumnIndex).Item(lRange).ToString)

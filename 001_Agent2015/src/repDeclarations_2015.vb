@@ -579,7 +579,7 @@ Partial Module Repdeclarations
 
                 ' The object created from this CLSID is cast to ExcelExportFormatOptions. It sets
                 ' per-page areas for Excel export from the viewer.
-                Dim formatOptions As CrystalDecisions.ReportAppServer.ReportDefModel.ExcelExportFormatOptions = System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(excelType))
+                Dim formatOptions As CrystalDecisions.ReportAppServer.ReportDefModel.ExcelExportFormatOptions = New CrystalDecisions.ReportAppServer.ReportDefModel.ExcelExportFormatOptions
 
                 Dim clientDoc As CrystalDecisions.ReportAppServer.ClientDoc.ISCDReportClientDocument = Report.ReportClientDocument
                 formatOptions.ExportPageAreaPairType = CrystalDecisions.ReportAppServer.ReportDefModel.CrExportPageAreaKindEnum.crExportPageAreaKindForEachPage

@@ -155,6 +155,14 @@ Public Class ReportTests
                 Assert.Equal(New Date(2026, 3, 16), lfrm.cmbProcessOn.Value.Date)
                 Assert.Equal("boss@example.com", lfrm.txtEmailAddresses.Text)
                 lfrm.Dispose()
+
+                ' A scheduled run prints the report with the saved filter as its selection formula.
+                Environment.SetEnvironmentVariable("AGENT_PRINT_DIR", Path.Combine(ls_Folder, "print"))
+                Dim lagent As New frmAgent()
+                lagent.gp_PrintFromTimer(ls_Group, "PR", "Hours.rpt", "Office")
+                Dim ls_Printed As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Folder, "print"))(0))
+                Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", ls_Printed)
+                lagent.Dispose()
             End Using
         Finally
             If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
