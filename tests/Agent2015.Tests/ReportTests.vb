@@ -1,3 +1,7 @@
+' The report scheduler (frmReports) and the scheduled runs of frmAgent, through the program's own
+' code: report groups saved and shown again, a scheduled run printed and e-mailed, the recipients
+' and group filters it reads; and the rules they rest on (the schedule's dates, the selection
+' formula of a saved group filter).
 Imports System.Diagnostics
 Imports System.IO
 Imports Xunit
@@ -6,14 +10,24 @@ Imports Agent2015
 ' The program keeps its state in globals (connections, folders, labels), so tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>
-''' Rules of the report scheduler (issue 10): what a saved schedule means and which selection
-''' formula a saved group filter gives.
-''' </summary>
 Public Class ReportTests
+    Implements IDisposable
+
+    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "reporttests-" & Guid.NewGuid().ToString("N"))
 
     ''' <summary>An empty sample report file: to the report stand-in a report is its name.</summary>
     Private Shared ReadOnly SampleReport As String = Path.Combine(RepoRoot(), "tests", "data", "Reports", "Hours.rpt")
+
+    Public Sub New()
+        Directory.CreateDirectory(_folder)
+        mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
+        If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
+        Directory.Delete(_folder, True)
+    End Sub
 
     Private Shared Function RepoRoot() As String
         Dim ls_Dir As String = AppContext.BaseDirectory
@@ -22,6 +36,160 @@ Public Class ReportTests
         Loop
         Return ls_Dir
     End Function
+
+    ''' <summary>The billing database stand-in, made in the test's folder; its connection string.</summary>
+    Private Function MakeBillingDB() As String
+        Dim ls_Bill As String = Path.Combine(_folder, "bill")
+        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
+        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
+        Process.Start(lpsi).WaitForExit()
+        GenDeclerations.gs_DataProvider = "JET"
+        GenDeclerations.gs_DBDir = Path.Combine(ls_Bill, "Sample.mdb")
+        GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GenDeclerations.gs_DBDir & ";Jet OLEDB:Database Password="
+        GenDeclerations.cnGlobal.ConnectionString = GenDeclerations.gs_ConnectString
+        Repdeclarations.ls_ConnectStringForReports = GenDeclerations.gs_ConnectString
+        Return GenDeclerations.gs_ConnectString
+    End Function
+
+    ''' <summary>
+    ''' What a login leaves, then the report scheduler as the user fills it in: group "Weekly hours"
+    ''' with report Hours.rpt on the billing database, client filter C1 to C9, weekly, next run
+    ''' 16 March 2026, e-mailed to boss@example.com. Returns the open scheduler after New and its
+    ''' OK; pGroupID is the new group.
+    ''' </summary>
+    Private Function SaveWeeklyHours(ByRef pGroupID As String) As frmReports
+        Directory.CreateDirectory(Path.Combine(_folder, "Reports"))
+        File.WriteAllText(Path.Combine(_folder, "Reports", "Hours.rpt"), "")
+        GenDeclerations.gs_AgentDir = _folder & "\Agent.mdb"
+        Assert.True(GenDeclerations.gf_CreateNewFile())
+        If GenDeclerations.ConAG.State <> ConnectionState.Open Then GenDeclerations.ConAG.Open()
+        MakeBillingDB()
+        GenDeclerations.gs_ReportDir = _folder & "\Reports\"
+
+        Dim lfrm As New frmReports()
+        lfrm.Show()
+        ' The report chosen in the file list.
+        GenDeclerations.fs_ReportWanted = "Hours.rpt"
+        lfrm.rbUseBQAccessDB.Checked = True
+        lfrm.txtDBName.Text = GenDeclerations.gs_DBDir
+        lfrm.chk3.Checked = True
+        lfrm.cmbField3.Text = "Client ID"
+        lfrm.cmbFrom3.Text = "C1"
+        lfrm.cmbTo3.Text = "C9"
+        lfrm.chkQueryAutomate.Checked = True
+        lfrm.cmbFreq.Text = "Weekly"
+        lfrm.cmbProcessOn.Value = New Date(2026, 3, 16)
+        lfrm.chkEmail.Checked = True
+        lfrm.txtEmailAddresses.Text = "boss@example.com"
+        Assert.True(lfrm.fp_SaveGroupAs("Weekly hours", "New"))
+        pGroupID = GenDeclerations.gf_ExecuteQueryScalar("SELECT GroupID FROM ReportGroup WHERE GroupName='Weekly hours'", GenDeclerations.ConAG)
+        Return lfrm
+    End Function
+
+    ' A new report group is saved from the screen (the report's filters in Report, the group's
+    ' schedule in AutoRunSettings, the last run one week before the next) and shown again.
+    <Fact>
+    Public Sub ANewReportGroupIsSavedAndShownAgain()
+        Using New MessageBoxCloser()
+            Dim ls_Group As String = ""
+            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
+
+            Dim ls_Where As String = " FROM Report WHERE GroupID=" & ls_Group & " AND QueryReportName='Hours.rpt'"
+            Assert.Equal("Client ID", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3Field" & ls_Where, GenDeclerations.ConAG))
+            Assert.Equal("BRINOMEX_RANGE^C1", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3From" & ls_Where, GenDeclerations.ConAG))
+            Assert.Equal("C9", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3To" & ls_Where, GenDeclerations.ConAG))
+            Assert.Equal("2", GenDeclerations.gf_ExecuteQueryScalar("SELECT Frequency FROM AutoRunSettings WHERE QueryID=" & ls_Group, GenDeclerations.ConAG))
+            Assert.Equal(New Date(2026, 3, 9), CDate(GenDeclerations.gf_ExecuteQueryScalar("SELECT ProcessOn FROM AutoRunSettings WHERE QueryID=" & ls_Group, GenDeclerations.ConAG)))
+
+            Assert.Equal("Hours.rpt", lfrm.lstRepName.SelectedItem)
+            Assert.Equal("C1", lfrm.cmbFrom3.Text)
+            Assert.Equal("C9", lfrm.cmbTo3.Text)
+            Assert.Equal("Weekly", lfrm.cmbFreq.Text)
+            Assert.Equal(New Date(2026, 3, 16), lfrm.cmbProcessOn.Value.Date)
+            Assert.Equal("boss@example.com", lfrm.txtEmailAddresses.Text)
+            lfrm.Dispose()
+        End Using
+    End Sub
+
+    ' A scheduled run prints the report with the saved filter as its selection formula.
+    <Fact>
+    Public Sub AScheduledRunPrintsWithTheSavedFilter()
+        Using New MessageBoxCloser()
+            Dim ls_Group As String = ""
+            SaveWeeklyHours(ls_Group).Dispose()
+            Environment.SetEnvironmentVariable("AGENT_PRINT_DIR", Path.Combine(_folder, "print"))
+            Dim lagent As New frmAgent()
+            lagent.gp_PrintFromTimer(ls_Group, "PR", "Hours.rpt", "Office")
+            Dim ls_Printed As String = File.ReadAllText(Directory.GetFiles(Path.Combine(_folder, "print"))(0))
+            Assert.Contains("Printer: Office", ls_Printed)
+            Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", ls_Printed)
+            lagent.Dispose()
+        End Using
+    End Sub
+
+    ' A scheduled e-mail sends the exported report by SMTP to each recipient.
+    <Fact>
+    Public Sub AScheduledReportIsEmailedWithTheReportAttached()
+        Dim ls_Mailbox As String = Path.Combine(_folder, "mail")
+        Dim llisten As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        llisten.Start()
+        Dim ls_Port As String = CType(llisten.LocalEndpoint, Net.IPEndPoint).Port.ToString()
+        llisten.Stop()
+        Dim lsmtp As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & ls_Port & " -c aiosmtpd.handlers.Mailbox """ & ls_Mailbox & """") With {.UseShellExecute = False})
+        Try
+            For li As Integer = 1 To 50
+                Try
+                    Using New Net.Sockets.TcpClient("127.0.0.1", CInt(ls_Port))
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg("SMTPServer", "127.0.0.1")
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg("SMTPPort", ls_Port)
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg("EmailFrom", "agent@example.com")
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg("Authenticate", "False")
+            GenDeclerations.gs_EmailUsing = "SMTP"
+            Using New MessageBoxCloser()
+                Dim ls_Group As String = ""
+                SaveWeeklyHours(ls_Group).Dispose()
+                Dim lds As New DataSet
+                Dim ldt As DataTable = mdlMain.gf_GetDataTable("SELECT * FROM Report WHERE GroupID=" & ls_Group, GenDeclerations.gs_ConnectAgent)
+                ldt.TableName = "Tab_Report"
+                lds.Tables.Add(ldt)
+                Dim lagent As New frmAgent()
+                lagent.gp_EmailInvoices(lds, "boss@example.com", True, "The weekly hours.")
+                lagent.Dispose()
+            End Using
+            Dim ls_Mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Mailbox, "new"))(0))
+            Assert.Contains("To: boss@example.com", ls_Mail)
+            Assert.Contains("Hours.pdf", ls_Mail)
+        Finally
+            If Not lsmtp.HasExited Then lsmtp.Kill()
+            lsmtp.WaitForExit()
+        End Try
+    End Sub
+
+    ' A scheduled run reads its recipients (employee groups, titles) and the members of its group
+    ' filters (chosen groups, a range of groups) from the billing database.
+    <Fact>
+    Public Sub ScheduledRecipientsAndGroupMembersComeFromTheBillingDatabase()
+        MakeBillingDB()
+        Using New MessageBoxCloser()
+            Dim lagent As New frmAgent()
+            Assert.Equal({"alice.adams@example.com", "brian.baker@example.com"}, Sorted(lagent.ff_groupEmailAddresses("MGMT")))
+            Assert.Equal({"brian.baker@example.com", "carol.clark@example.com", "frank.fisher@example.com"}, Sorted(lagent.ff_titleEmpAddresses("Engineer, Principal")))
+            lagent.Dispose()
+        End Using
+
+        Dim lds As New DataSet
+        Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^KEY", "", True), "Discrete", 7, lds)
+        Assert.Equal({"ACME", "BIRCH"}, lds.Tables("_SelectItem10").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).OrderBy(Function(s) s).ToArray())
+        Assert.Equal(7, CInt(lds.Tables("_SelectItem10").Rows(0)("ComboOrder")))
+        Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^KEY", "LOCAL", True), "Range", 7, lds)
+        Assert.Equal(4, lds.Tables("_SelectItem10").Rows.Count)
+    End Sub
 
     <Theory>
     <InlineData("Daily", "2026-03-10", "2026-03-09")>
@@ -50,6 +218,36 @@ Public Class ReportTests
         Assert.False(frmReports.ff_SameValue("Client A", "Client B"))
     End Sub
 
+    <Fact>
+    Public Sub ASavedDiscreteGroupFilterBecomesAParameterFilter()
+        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^West.|East", "", True)
+        Dim first As String = Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, 0, "Discrete", SampleReport)
+        Assert.Equal("({ClientGroup.CGID} IN {?PARAM7})", first)
+        Assert.Equal(" AND " & first, Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Discrete", SampleReport))
+    End Sub
+
+    <Fact>
+    Public Sub ASavedOrGroupFilterIsJoinedWithOr()
+        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "A3", False)
+        Assert.Equal(" OR ({ClientGroup.CGID} IN {?PARAM7})", Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Range", SampleReport))
+    End Sub
+
+    <Fact>
+    Public Sub AGroupFilterWithoutValuesOrWithAnOpenRangeGivesNothing()
+        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^", "", True), 7, -1, "Discrete", SampleReport))
+        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "", True), 7, -1, "Range", SampleReport))
+        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("", "BRINOMEX_DISCRETE^West", "", True), 7, -1, "Discrete", SampleReport))
+    End Sub
+
+    <Fact>
+    Public Sub AReportFileIsFoundInTheReportsFolderOrItsSubfolders()
+        Directory.CreateDirectory(Path.Combine(_folder, "Billing"))
+        File.WriteAllText(Path.Combine(_folder, "Billing", "Invoice.rpt"), "")
+        Assert.Equal(Path.Combine(_folder, "Billing", "Invoice.rpt"), Repdeclarations.gf_GetCorrectPath(_folder, "\Invoice.rpt"))
+        Assert.Equal("", Repdeclarations.gf_GetCorrectPath(_folder, "\Missing.rpt"))
+    End Sub
+
+    ''' <summary>A saved Report row with group filter 7 only (not read from a database).</summary>
     Private Shared Function SavedRow(ByVal field As String, ByVal fromValue As String, ByVal toValue As String, ByVal andFlag As Boolean) As DataRow
         Dim t As New DataTable("Report")
         t.Columns.Add("Q7Field")
@@ -59,162 +257,8 @@ Public Class ReportTests
         Return t.Rows.Add(field, fromValue, toValue, andFlag)
     End Function
 
-    <Fact>
-    Public Sub ASavedDiscreteGroupFilterBecomesAParameterFilter()
-        mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
-        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^West.|East", "", True)
-
-        Dim first As String = Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, 0, "Discrete", SampleReport)
-        Dim later As String = Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Discrete", SampleReport)
-
-        Assert.StartsWith("(", first)
-        Assert.EndsWith(" IN {?PARAM7})", first)
-        Assert.Equal(" AND " & first, later)
-    End Sub
-
-    <Fact>
-    Public Sub AGroupFilterWithoutValuesOrWithAnOpenRangeGivesNothing()
-        mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^", "", True), 7, -1, "Discrete", SampleReport))
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "", True), 7, -1, "Range", SampleReport))
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("", "BRINOMEX_DISCRETE^West", "", True), 7, -1, "Discrete", SampleReport))
-    End Sub
-
-    <Fact>
-    Public Sub ASavedOrGroupFilterIsJoinedWithOr()
-        mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
-        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "A3", False)
-        Assert.StartsWith(" OR (", Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Range", SampleReport))
-    End Sub
-
-    <Fact>
-    Public Sub AReportFileIsFoundInTheReportsFolderOrItsSubfolders()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "agent-reports-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "Billing"))
-        File.WriteAllText(Path.Combine(dir, "Billing", "Invoice.rpt"), "")
-        Try
-            Assert.Equal(Path.Combine(dir, "Billing", "Invoice.rpt"), Repdeclarations.gf_GetCorrectPath(dir, "\Invoice.rpt"))
-            Assert.Equal("", Repdeclarations.gf_GetCorrectPath(dir, "\Missing.rpt"))
-        Finally
-            Directory.Delete(dir, True)
-        End Try
-    End Sub
-
-    ' The report scheduler, run through its own code: a new report group is saved from the screen
-    ' (its report's filters in Report, the group's schedule in AutoRunSettings) and, opened again,
-    ' shows the same filters and schedule.
-    <Fact>
-    Public Sub ANewReportGroupIsSavedAndShownAgain()
-        Dim ls_Folder As String = Path.Combine(Path.GetTempPath(), "reporttests-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(ls_Folder, "Reports"))
-        File.WriteAllText(Path.Combine(ls_Folder, "Reports", "Hours.rpt"), "")
-        Try
-            GenDeclerations.gs_AgentDir = ls_Folder & "\Agent.mdb"
-            Assert.True(GenDeclerations.gf_CreateNewFile())
-            If GenDeclerations.ConAG.State <> ConnectionState.Open Then GenDeclerations.ConAG.Open()
-            Dim ls_Bill As String = MakeBillingDB(ls_Folder)
-            GenDeclerations.gs_DataProvider = "JET"
-            GenDeclerations.gs_DBDir = ls_Bill
-            GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
-            GenDeclerations.cnGlobal.ConnectionString = GenDeclerations.gs_ConnectString
-            GenDeclerations.gs_ReportDir = ls_Folder & "\Reports\"
-            mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
-
-            Using New MessageBoxCloser()
-                Dim lfrm As New frmReports()
-                lfrm.Show()
-                ' The report chosen in the file list.
-                GenDeclerations.fs_ReportWanted = "Hours.rpt"
-                lfrm.rbUseBQAccessDB.Checked = True
-                lfrm.txtDBName.Text = ls_Bill
-                lfrm.chk3.Checked = True
-                lfrm.cmbField3.Text = "Client ID"
-                lfrm.cmbFrom3.Text = "C1"
-                lfrm.cmbTo3.Text = "C9"
-                lfrm.chkQueryAutomate.Checked = True
-                lfrm.cmbFreq.Text = "Weekly"
-                lfrm.cmbProcessOn.Value = New Date(2026, 3, 16)
-                lfrm.chkEmail.Checked = True
-                lfrm.txtEmailAddresses.Text = "boss@example.com"
-
-                Assert.True(lfrm.fp_SaveGroupAs("Weekly hours", "New"))
-
-                Dim ls_Where As String = " FROM Report WHERE QueryName='Weekly hours' AND QueryReportName='Hours.rpt'"
-                Assert.Equal("Client ID", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3Field" & ls_Where, GenDeclerations.ConAG))
-                Assert.Equal("BRINOMEX_RANGE^C1", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3From" & ls_Where, GenDeclerations.ConAG))
-                Assert.Equal("C9", GenDeclerations.gf_ExecuteQueryScalar("SELECT Q3To" & ls_Where, GenDeclerations.ConAG))
-                Dim ls_Group As String = GenDeclerations.gf_ExecuteQueryScalar("SELECT GroupID" & ls_Where, GenDeclerations.ConAG)
-                Assert.Equal("2", GenDeclerations.gf_ExecuteQueryScalar("SELECT Frequency FROM AutoRunSettings WHERE QueryID=" & ls_Group, GenDeclerations.ConAG))
-                Assert.Equal(New Date(2026, 3, 9), CDate(GenDeclerations.gf_ExecuteQueryScalar("SELECT ProcessOn FROM AutoRunSettings WHERE QueryID=" & ls_Group, GenDeclerations.ConAG)))
-
-                ' Opening the group again shows what was saved.
-                Assert.Equal("Hours.rpt", lfrm.lstRepName.SelectedItem)
-                Assert.Equal("C1", lfrm.cmbFrom3.Text)
-                Assert.Equal("C9", lfrm.cmbTo3.Text)
-                Assert.Equal("Weekly", lfrm.cmbFreq.Text)
-                Assert.Equal(New Date(2026, 3, 16), lfrm.cmbProcessOn.Value.Date)
-                Assert.Equal("boss@example.com", lfrm.txtEmailAddresses.Text)
-                lfrm.Dispose()
-
-                ' A scheduled run prints the report with the saved filter as its selection formula.
-                Environment.SetEnvironmentVariable("AGENT_PRINT_DIR", Path.Combine(ls_Folder, "print"))
-                Dim lagent As New frmAgent()
-                lagent.gp_PrintFromTimer(ls_Group, "PR", "Hours.rpt", "Office")
-                Dim ls_Printed As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Folder, "print"))(0))
-                Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", ls_Printed)
-                lagent.Dispose()
-            End Using
-        Finally
-            If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
-            If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
-            Directory.Delete(ls_Folder, True)
-        End Try
-    End Sub
-
-    ' A scheduled run reads its recipients (employee groups, titles) and the members of its group
-    ' filters (a chosen group, a range of groups) from the billing database.
-    <Fact>
-    Public Sub ScheduledRecipientsAndGroupMembersComeFromTheBillingDatabase()
-        Dim ls_Folder As String = Path.Combine(Path.GetTempPath(), "reporttests-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(ls_Folder)
-        Try
-            Dim ls_Bill As String = MakeBillingDB(ls_Folder)
-            Dim ls_Connect As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
-            GenDeclerations.cnGlobal.ConnectionString = ls_Connect
-            Repdeclarations.ls_ConnectStringForReports = ls_Connect
-            mdlGCustomLabels.gs_Client_CusLabels(0) = "Client"
-
-            Using New MessageBoxCloser()
-                Dim lfrm As New frmAgent()
-                Assert.Equal({"alice.adams@example.com", "brian.baker@example.com"}, Sorted(lfrm.ff_groupEmailAddresses("MGMT")))
-                Assert.Equal({"brian.baker@example.com", "carol.clark@example.com", "frank.fisher@example.com"}, Sorted(lfrm.ff_titleEmpAddresses("Engineer, Principal")))
-                lfrm.Dispose()
-            End Using
-
-            Dim lds As New DataSet
-            Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^KEY", "", True), "Discrete", 7, lds)
-            Assert.Equal({"ACME", "BIRCH"}, lds.Tables("_SelectItem10").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).OrderBy(Function(s) s).ToArray())
-            Assert.Equal(7, CInt(lds.Tables("_SelectItem10").Rows(0)("ComboOrder")))
-
-            Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^KEY", "LOCAL", True), "Range", 7, lds)
-            Assert.Equal(4, lds.Tables("_SelectItem10").Rows.Count)
-        Finally
-            If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
-            Directory.Delete(ls_Folder, True)
-        End Try
-    End Sub
-
     Private Shared Function Sorted(ByVal pList As String) As String()
         Return pList.Split(","c).OrderBy(Function(s) s).ToArray()
-    End Function
-
-    ''' <summary>The billing database stand-in, made in pFolder; its path.</summary>
-    Private Shared Function MakeBillingDB(ByVal pFolder As String) As String
-        Dim ls_Bill As String = Path.Combine(pFolder, "bill")
-        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
-        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(pFolder, "sql")
-        Process.Start(lpsi).WaitForExit()
-        Return Path.Combine(ls_Bill, "Sample.mdb")
     End Function
 
     ''' <summary>Closes the message boxes the code shows while it is in use (they would wait for a user).</summary>
