@@ -66,7 +66,7 @@ Public Class ReportTests
         MakeBillingDB()
         GenDeclerations.gs_ReportDir = _folder & "\Reports\"
 
-        Dim lfrm As New frmReports()
+        Dim lfrm As frmReports = frmReports.DefInstance
         lfrm.Show()
         ' The report chosen in the file list.
         GenDeclerations.fs_ReportWanted = "Hours.rpt"
@@ -108,6 +108,27 @@ Public Class ReportTests
             Assert.Equal(New Date(2026, 3, 16), lfrm.cmbProcessOn.Value.Date)
             Assert.Equal("boss@example.com", lfrm.txtEmailAddresses.Text)
             lfrm.Dispose()
+        End Using
+    End Sub
+
+    ' Reports > View Scheduled Reports opens the scheduler on its scheduling tab, listing the
+    ' report files and the saved groups; the main window waits until it is closed.
+    <Fact>
+    Public Sub TheSchedulerOpensWithTheReportsAndTheSavedGroups()
+        Using New MessageBoxCloser()
+            Dim ls_Group As String = ""
+            SaveWeeklyHours(ls_Group).Dispose()
+            Dim lagent As New frmAgent()
+            lagent.fp_Reports(True)
+            Dim lfrm As frmReports = frmReports.DefInstance
+            Assert.True(lfrm.Visible)
+            Assert.False(lagent.Enabled)
+            Assert.Equal("Report Scheduling and Auto Run Settings", lfrm.ssTab.SelectedTab.Key)
+            Assert.Equal(1, lfrm.gridFileList.Rows.Count)
+            Assert.Equal("Weekly hours", lfrm.cmbQueryName.Text)
+            Assert.Equal("Hours.rpt", lfrm.lstRepName.SelectedItem)
+            lfrm.Close()
+            lagent.Dispose()
         End Using
     End Sub
 
