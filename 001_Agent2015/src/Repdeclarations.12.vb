@@ -238,7 +238,7 @@ Partial Module Repdeclarations
     ''' The values of a saved filter "TAG^value" or "TAG^a.|b.|c": a range gives its from value, a
     ''' discrete list its items. An untagged value is taken as it is.
     ''' </summary>
-    Friend Function ff_SavedFilterValues(ByVal pSaved As String) As String()
+    Private Function ff_SavedFilterValues(ByVal pSaved As String) As String()
         Dim ls_Value As String = pSaved
         If pSaved.Contains("^") Then ls_Value = pSaved.Substring(pSaved.IndexOf("^") + 1)
         Return ls_Value.Split(New String() {".|"}, StringSplitOptions.RemoveEmptyEntries)

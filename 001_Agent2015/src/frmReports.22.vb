@@ -367,7 +367,7 @@ Partial Public Class frmReports
     ''' <summary>
     ''' month/day/year with "/" whatever the culture, the form fp_RetrieveQuery splits.
     ''' </summary>
-    Friend Shared Function ff_USDate(ByVal pDate As Date) As String
+    Private Shared Function ff_USDate(ByVal pDate As Date) As String
         Return pDate.Month & "/" & pDate.Day & "/" & pDate.Year
     End Function
 
