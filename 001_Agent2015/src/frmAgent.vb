@@ -135,7 +135,7 @@ Partial Public Class frmAgent
     ''' Adapter and DataSet fields are Nothing until assigned, so any use before that point throws.
     ''' </summary>
     Private dAdapter_Report As OleDbDataAdapter
-    Private l_dtSet_Report As DataSet
+    Private l_dtSet_Report As New DataSet
     Private daGeneral As OleDbDataAdapter
     Private dsGeneral As DataSet
     Private objCmd As OleDbCommand
