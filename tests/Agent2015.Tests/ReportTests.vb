@@ -179,9 +179,7 @@ Public Class ReportTests
                 Dim ldt As DataTable = mdlMain.gf_GetDataTable("SELECT * FROM Report WHERE GroupID=" & ls_Group, GenDeclerations.gs_ConnectAgent)
                 ldt.TableName = "Tab_Report"
                 lds.Tables.Add(ldt)
-                Dim lagent As New frmAgent()
-                lagent.gp_EmailInvoices(lds, "boss@example.com", True, "The weekly hours.")
-                lagent.Dispose()
+                Repdeclarations.gp_EmailInvoices(lds, "boss@example.com", True, "The weekly hours.")
             End Using
             Dim ls_Mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Mailbox, "new"))(0))
             Assert.Contains("To: boss@example.com", ls_Mail)
