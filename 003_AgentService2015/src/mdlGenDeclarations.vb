@@ -87,13 +87,13 @@ Module mdlGenDeclarations
                 gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_DBDir & ";Jet OLEDB:Database Password=" & Agent2015.GenDeclerations.gf_GetPwd(gs_DBDir)
             End If
             If gs_DBDir = "" Then
-                WriteToEventLog("setValues - No billing database is set. Open the Agent program and select one.", "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
+                WriteToEventLog("setValues - No billing database is set. Open the Agent program and select one.", "Agent Service 2015", EventLogEntryType.Error, "Application")
                 Return True
             End If
 
             gs_AgentDir = Trim(gf_GetDBfromReg(".DEFAULT\Software\BRINOMEX\AG2015\", "AgentDatabase"))
             If gs_AgentDir = "" OrElse Not File.Exists(gs_AgentDir) Then
-                WriteToEventLog("setValues - The Agent database (" & gs_AgentDir & ") could not be found.", "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
+                WriteToEventLog("setValues - The Agent database (" & gs_AgentDir & ") could not be found.", "Agent Service 2015", EventLogEntryType.Error, "Application")
                 Return True
             End If
             If fo_conAG.State <> ConnectionState.Closed Then fo_conAG.Close()
@@ -153,7 +153,7 @@ Module mdlGenDeclarations
             ExpMonitor_Msg = ff_NewMessageTable("ExpMonitor")
             Return False
         Catch ex As Exception
-            WriteToEventLog("setValues - " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
+            WriteToEventLog("setValues - " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "Application")
             Return True
         End Try
     End Function
