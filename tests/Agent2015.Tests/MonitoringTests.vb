@@ -118,7 +118,7 @@ Public Class MonitoringTests
         _form.txtminAmt.Text = CStr(pMinimum)
         _form.txtExpGraceHrs.Text = "0"
         _form.chkIncludeRemb.Checked = pIncludeRemb
-        Assert.True(_form.ff_CheckData())
+        Assert.True(_form.ff_CheckData(), String.Join(" | ", _closer.Texts) & " / " & _form.cmbFreq.Text)
         _form.fp_UpdateData()
     End Sub
 
@@ -131,6 +131,24 @@ Public Class MonitoringTests
             li += 1
         Loop
         Return lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Name = pKey)
+    End Function
+
+    ''' <summary>The menu item that shows a tool, in the menus of the main menu bar.</summary>
+    Private Function MenuItem(ByVal pKey As String) As ToolStripItem
+        Dim lItems As New List(Of ToolStripItem)
+        Dim lControls As New List(Of Control) From {_form}
+        Dim li As Integer = 0
+        Do While li < lControls.Count
+            lControls.AddRange(lControls(li).Controls.Cast(Of Control)())
+            li += 1
+        Loop
+        lItems.AddRange(lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripMenuItem)()))
+        li = 0
+        Do While li < lItems.Count
+            If TypeOf lItems(li) Is ToolStripDropDownItem Then lItems.AddRange(CType(lItems(li), ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem)())
+            li += 1
+        Loop
+        Return lItems.FirstOrDefault(Function(i) i.Name = pKey)
     End Function
 
     Private Shared Function Listed(ByVal pTable As DataTable, ByVal pEmpID As String) As Boolean
@@ -364,10 +382,12 @@ Public Class MonitoringTests
         _form.txtNotifyMinutes.Text = "17"
         _form.chkRun.Checked = True
         _form.chkAppendTStamp.Checked = True
-        _form.txtTCMaxEmail.Text = "9"
-        _form.txtTCMaxEmail.Focus()
-        _form.txtNotifyMinutes.Focus()
-        _form.Close()
+        ' File > Close: the window closes for good and saves its settings (the connections, closed
+        ' here, stay for the next window).
+        GenDeclerations.gp_cnGlobal(False, "")
+        GenDeclerations.ConAG.Close()
+        _form.fp_Close()
+        Assert.True(_form.IsDisposed)
         Assert.Equal("17", regDeclarations.gf_GetRegSetting("NotifyMinutes", ""))
         Assert.Equal("1", regDeclarations.gf_GetRegSetting("RunAt", ""))
         Assert.Equal("1", regDeclarations.gf_GetRegSetting("AppendTimeStampToReports", ""))
@@ -408,6 +428,80 @@ Public Class MonitoringTests
         Assert.True(File.Exists(ls_Target))
         Assert.Equal("1", regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "RunUpdate", ""))
         File.Delete(ls_Target)
+    End Sub
+
+    ' Login from the menu: an unknown user and a wrong password are refused with the code's
+    ' messages; the licence time lock behind a good login refuses (the program then ends).
+    <Fact>
+    Public Sub LoginRefusesWrongUserAndPassword()
+        GenDeclerations.gp_cnGlobal(True, "")
+        Assert.Equal(GenDeclerations.ReturnCode.Good, _form.gf_setSecuritySettings(0, "SUPERVISOR", mdlStandard.DoEncrypt("boss") & "|1|", ""))
+        Assert.Equal(GenDeclerations.ReturnCode.Good, _form.gf_setSecuritySettings(0, "EMP01", mdlStandard.DoEncrypt("secret") & "|1|", ""))
+        Dim lLogin As New frmLogin
+        lLogin.Show()
+        lLogin.txtUserID.Text = "nobody"
+        lLogin.cmdok.PerformClick()
+        Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Login is denied to this user."))
+        lLogin.txtUserID.Text = "alice"
+        lLogin.txtPwd.Text = "wrong"
+        lLogin.cmdok.PerformClick()
+        Assert.Contains("The password does not match the User ID.", _closer.Texts)
+        Assert.False(lLogin.gb_success)
+        lLogin.Dispose()
+        Dim li_Lock As Integer = TimeLockRegLicProc.gf_CheckTimeLock(GenDeclerations.gs_CoName, "AG2015E", "Agent", "")
+        Assert.True(li_Lock > 0 AndAlso li_Lock <> 999 AndAlso li_Lock <> 1000)
+    End Sub
+
+    ' Registration (File > Registration): without a licence the code refuses to register.
+    <Fact>
+    Public Sub RegistrationNeedsALicence()
+        MenuItem("mnuRegistration").PerformClick()
+        Assert.Contains("Licensing cannot be validated! To Register product needs to be licensed first.", _closer.Texts)
+    End Sub
+
+    ' About shows the splash window with the version; the tray hides and restores the window.
+    <Fact>
+    Public Sub AboutAndTray()
+        MenuItem("mnuAbout").PerformClick()
+        Assert.True(frmsplash.DefInstance.Visible)
+        _form.Close()
+        Assert.False(_form.Visible)
+        Assert.False(_form.IsDisposed)
+        _form.mpoprestore.PerformClick()
+        Assert.True(_form.Visible)
+    End Sub
+
+    ' Application Info: the billing application's logged-in users are counted and listed; the
+    ' e-mail method and the application settings reach the registry.
+    <Fact>
+    Public Sub ApplicationInfoSettings()
+        GenDeclerations.gp_cnGlobal(True, "")
+        _form.TabMain.SelectedTab = _form.TabMain.Tabs("Application Info")
+        Assert.Equal("3", _form.txtUsers.Text)
+        _form.cmdUsers.PerformClick()
+        Assert.True(bqusers.DefInstance.Visible)
+
+        _form.optUseMAPI.PerformClick()
+        Assert.Equal("MAPI", regDeclarations.gf_GetRegSetting("EmailUsing", ""))
+        Assert.False(_form.cmdSMTPSettings.Enabled)
+        _form.optUseSMTP.PerformClick()
+        Assert.Equal("SMTP", GenDeclerations.gs_EmailUsing)
+
+        _form.chkSkipWarning.Checked = False
+        Assert.Equal("0", regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "SkipWarning", ""))
+    End Sub
+
+    ' The background loop: once the monitoring interval (here a minute) has passed since the last
+    ' check, a timer tick runs the check.
+    <Fact>
+    Public Sub TimerRunsTheCheck()
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        GenDeclerations.Daily_AgentMsg.Clear()
+        _form.txtNotifyMinutes.Text = "1"
+        _form.tmrTC.Enabled = True
+        Pump(Function() Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+        _form.tmrTC.Enabled = False
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"), _form.Lblmonitor.Text & " " & String.Join(" | ", _closer.Texts))
     End Sub
 
     ''' <summary>
