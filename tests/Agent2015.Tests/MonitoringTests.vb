@@ -17,6 +17,8 @@ Public Class MonitoringTests
     Private _smtp As Process
     Private ReadOnly _form As frmAgent
     Private ReadOnly _closer As New DialogCloser()
+    ' The program's settings as they were before the test (put back afterwards).
+    Private ReadOnly _registry As New List(Of Tuple(Of Microsoft.Win32.RegistryKey, String, String, Object))
 
     ''' <summary>
     ''' What a login leaves: the billing database as the company, a new Agent database, the user;
@@ -25,6 +27,9 @@ Public Class MonitoringTests
     ''' </summary>
     Public Sub New()
         Directory.CreateDirectory(_folder)
+        For Each lRoot In RegistryRoots()
+            SaveRegistry(lRoot.Item1, lRoot.Item2)
+        Next
         Dim ls_Bill As String = MakeBillingDB()
         GenDeclerations.gs_DataProvider = "JET"
         GenDeclerations.gs_DBDir = ls_Bill
@@ -60,6 +65,42 @@ Public Class MonitoringTests
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
         If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
         Directory.Delete(_folder, True)
+        For Each lRoot In RegistryRoots()
+            lRoot.Item1.DeleteSubKeyTree(lRoot.Item2, False)
+        Next
+        For Each lValue In _registry
+            Using lKey As Microsoft.Win32.RegistryKey = lValue.Item1.CreateSubKey(lValue.Item2)
+                lKey.SetValue(lValue.Item3, lValue.Item4)
+            End Using
+        Next
+    End Sub
+
+    ''' <summary>The program's own registry keys (AG2015 under its maker's key, per user and for the default profile).</summary>
+    Private Shared Function RegistryRoots() As List(Of Tuple(Of Microsoft.Win32.RegistryKey, String))
+        Dim lRoots As New List(Of Tuple(Of Microsoft.Win32.RegistryKey, String))
+        For Each lBase In {Tuple.Create(Microsoft.Win32.Registry.Users, ".DEFAULT\Software"), Tuple.Create(Microsoft.Win32.Registry.CurrentUser, "Software")}
+            Using lSoftware As Microsoft.Win32.RegistryKey = lBase.Item1.OpenSubKey(lBase.Item2)
+                If lSoftware Is Nothing Then Continue For
+                For Each ls_Maker As String In lSoftware.GetSubKeyNames()
+                    Using lApp As Microsoft.Win32.RegistryKey = lSoftware.OpenSubKey(ls_Maker & "\AG2015")
+                        If lApp IsNot Nothing Then lRoots.Add(Tuple.Create(lBase.Item1, lBase.Item2 & "\" & ls_Maker & "\AG2015"))
+                    End Using
+                Next
+            End Using
+        Next
+        Return lRoots
+    End Function
+
+    Private Sub SaveRegistry(ByVal pHive As Microsoft.Win32.RegistryKey, ByVal pPath As String)
+        Using lKey As Microsoft.Win32.RegistryKey = pHive.OpenSubKey(pPath)
+            If lKey Is Nothing Then Return
+            For Each ls_Name As String In lKey.GetValueNames()
+                _registry.Add(Tuple.Create(pHive, pPath, ls_Name, lKey.GetValue(ls_Name)))
+            Next
+            For Each ls_Sub As String In lKey.GetSubKeyNames()
+                SaveRegistry(pHive, pPath & "\" & ls_Sub)
+            Next
+        End Using
     End Sub
 
     Private Shared Function RepoRoot() As String
