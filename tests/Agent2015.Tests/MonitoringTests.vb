@@ -163,27 +163,15 @@ Public Class MonitoringTests
         _form.fp_UpdateData()
     End Sub
 
-    ''' <summary>The top-level toolbar item that shows a tool (a tool not placed on a toolbar has none).</summary>
-    Private Function ToolbarItem(ByVal pKey As String) As ToolStripItem
-        Dim lControls As New List(Of Control) From {_form}
+    ''' <summary>The toolbar or menu item that shows a tool on a window (Nothing when the tool is placed nowhere).</summary>
+    Private Function ToolItem(ByVal pKey As String, Optional ByVal pForm As Form = Nothing) As ToolStripItem
+        Dim lControls As New List(Of Control) From {If(pForm, _form)}
         Dim li As Integer = 0
         Do While li < lControls.Count
             lControls.AddRange(lControls(li).Controls.Cast(Of Control)())
             li += 1
         Loop
-        Return lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Name = pKey)
-    End Function
-
-    ''' <summary>The menu item that shows a tool, in the menus of the main menu bar.</summary>
-    Private Function MenuItem(ByVal pKey As String) As ToolStripItem
-        Dim lItems As New List(Of ToolStripItem)
-        Dim lControls As New List(Of Control) From {_form}
-        Dim li As Integer = 0
-        Do While li < lControls.Count
-            lControls.AddRange(lControls(li).Controls.Cast(Of Control)())
-            li += 1
-        Loop
-        lItems.AddRange(lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripMenuItem)()))
+        Dim lItems As List(Of ToolStripItem) = lControls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).ToList()
         li = 0
         Do While li < lItems.Count
             If TypeOf lItems(li) Is ToolStripDropDownItem Then lItems.AddRange(CType(lItems(li), ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem)())
@@ -262,7 +250,7 @@ Public Class MonitoringTests
         Assert.True(SaveRules("EMP01", False, True, "0", "24"))
         _form.fp_SaveSettings()
         _form.TB.Tools("kDelete").SharedProps.Enabled = True
-        ToolbarItem("kDelete").PerformClick()
+        ToolItem("kDelete").PerformClick()
         Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Please save the setting of at least one employee"))
         Assert.Contains(GetType(frmEmpRules), _closer.Types)
         Assert.Contains(GetType(frmDelete), _closer.Types)
@@ -399,6 +387,26 @@ Public Class MonitoringTests
         Assert.True(CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP02'")) >= 1)
     End Sub
 
+    ' Sending by MAPI: the mail client (its stand-in) gets the reminder; the reminder grid prints
+    ' through a print preview.
+    <Fact>
+    Public Sub RemindersGoByMapiAndPrint()
+        Dim ls_Out As String = Path.Combine(_folder, "mapi")
+        Environment.SetEnvironmentVariable("AGENT_MAPI_DIR", ls_Out)
+        _form.optUseMAPI.PerformClick()
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "5")
+        _form.chkSendAutoEmail.Checked = True
+        RunCheck()
+        Environment.SetEnvironmentVariable("AGENT_MAPI_DIR", Nothing)
+        Assert.True(Directory.Exists(ls_Out))
+        Assert.Contains(Directory.GetFiles(ls_Out), Function(f) File.ReadAllText(f).Contains("brian.baker@example.com"))
+
+        _closer.Clear()
+        ToolItem("kPrint", frmAgentMsg.DefInstance).PerformClick()
+        Assert.NotEmpty(_closer.Types)
+    End Sub
+
     ' Employee hours and leave balances, with and without the date filter.
     <Fact>
     Public Sub EmployeeHoursAndBalances()
@@ -496,14 +504,14 @@ Public Class MonitoringTests
     ' Registration (File > Registration): without a licence the code refuses to register.
     <Fact>
     Public Sub RegistrationNeedsALicence()
-        MenuItem("mnuRegistration").PerformClick()
+        ToolItem("mnuRegistration").PerformClick()
         Assert.Contains("Licensing cannot be validated! To Register product needs to be licensed first.", _closer.Texts)
     End Sub
 
     ' About shows the splash window with the version; the tray hides and restores the window.
     <Fact>
     Public Sub AboutAndTray()
-        MenuItem("mnuAbout").PerformClick()
+        ToolItem("mnuAbout").PerformClick()
         Assert.True(frmsplash.DefInstance.Visible)
         _form.Close()
         Assert.False(_form.Visible)
