@@ -407,6 +407,31 @@ Public Class MonitoringTests
         Assert.NotEmpty(_closer.Types)
     End Sub
 
+    ' The reminder text: an edited text is kept when the reminders window closes, Reset puts the
+    ' default back; Find makes the searched employee's row the active one.
+    <Fact>
+    Public Sub ReminderTextAndSearch()
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "8", False))
+        RunCheck()
+        Dim lMsg As frmAgentMsg = frmAgentMsg.DefInstance
+        lMsg.utc_AlertTabs.Tabs("Daily").Selected = True
+        lMsg.MessageTextBox.Text = "Please fill in your time card."
+        lMsg.Close()
+        Assert.Equal("Please fill in your time card.", regDeclarations.gf_GetRegSetting("MessageBody", ""))
+
+        RunCheck()
+        lMsg = frmAgentMsg.DefInstance
+        lMsg.utc_AlertTabs.Tabs("Daily").Selected = True
+        lMsg.ResetButton.PerformClick()
+        Assert.NotEqual("Please fill in your time card.", lMsg.MessageTextBox.Text)
+        Assert.NotEqual("", lMsg.MessageTextBox.Text)
+
+        CType(lMsg.TB.Tools("kSearch"), Infragistics.Win.UltraWinToolbars.TextBoxTool).Text = "EMP04"
+        ToolItem("kGo", lMsg).PerformClick()
+        Assert.Equal("EMP04", CStr(lMsg.DailymsgGrid.ActiveRow.Cells("EmployeeID").Value))
+    End Sub
+
     ' Employee hours and leave balances, with and without the date filter.
     <Fact>
     Public Sub EmployeeHoursAndBalances()
