@@ -1015,7 +1015,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     MyBase.DataSource = value
                 End If
                 DisplayLayout.SetChildBands(If(table Is Nothing, Nothing, table.ChildRelations))
-                If _layoutPending AndAlso (value Is Nothing OrElse ColumnCount > 0) Then RaiseLayout()
+                If _layoutPending AndAlso (value IsNot Nothing AndAlso ColumnCount > 0) Then RaiseLayout()
             End Set
         End Property
 
@@ -1385,6 +1385,7 @@ Namespace Infragistics.Win.UltraWinGrid
             Dim index As Integer = SelectedIndex
             Dim wasQuiet As Boolean = _quiet
             _quiet = True
+            If Items.Count > 0 AndAlso TypeOf Items(0) Is String Then display = ""
             If display <> "" AndAlso cols.Exists(display) AndAlso MyBase.DisplayMember <> display Then MyBase.DisplayMember = display
             If _valueMember <> "" AndAlso cols.Exists(_valueMember) AndAlso MyBase.ValueMember <> _valueMember Then MyBase.ValueMember = _valueMember
             If SelectedIndex <> index Then SelectedIndex = index
