@@ -618,6 +618,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Property
 
         Public Function HasParent() As Boolean
+            If Grid IsNot Nothing AndAlso TypeOf Grid.DataSource Is String() Then Return True
             Return BandRow IsNot Nothing AndAlso BandRow.Band > 0
         End Function
 
@@ -999,7 +1000,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 _layoutPending = True
                 _source = Nothing
                 Dim ds As DataSet = TryCast(value, DataSet)
-                Dim table As DataTable = Nothing
+                Dim table As DataTable = TryCast(value, DataTable)
                 If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
                     table = If(ds.Tables.Contains(DataMember), ds.Tables(DataMember), ds.Tables(0))
                 End If
@@ -1009,6 +1010,9 @@ Namespace Infragistics.Win.UltraWinGrid
                 If table IsNot Nothing AndAlso table.ChildRelations.Count > 0 Then
                     _source = value
                     FillBands(table)
+                ElseIf TypeOf value Is String() Then
+                    _source = value
+                    FillValues(CType(value, String()))
                 Else
                     If Not AutoGenerateColumns Then Columns.Clear()
                     AutoGenerateColumns = True
@@ -1039,6 +1043,17 @@ Namespace Infragistics.Win.UltraWinGrid
                         AddBandRow(child, 1)
                     Next
                 Next
+            Next
+        End Sub
+
+        ''' <summary>A list of names: one column with the names themselves; the code takes each as a child row
+        ''' of the list (HasParent), as it does the files of a report folder.</summary>
+        Private Sub FillValues(ByVal values As String())
+            AutoGenerateColumns = False
+            Columns.Clear()
+            Columns.Add(New DataGridViewTextBoxColumn With {.Name = "Value", .HeaderText = "Value", .ReadOnly = True})
+            For Each value As String In values
+                MyBase.Rows.Add(value)
             Next
         End Sub
 
