@@ -1000,12 +1000,13 @@ Namespace Infragistics.Win.UltraWinGrid
                 _layoutPending = True
                 _source = Nothing
                 Dim ds As DataSet = TryCast(value, DataSet)
-                Dim table As DataTable = TryCast(value, DataTable)
+                Dim table As DataTable = Nothing
                 If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
                     table = If(ds.Tables.Contains(DataMember), ds.Tables(DataMember), ds.Tables(0))
                 End If
                 MyBase.DataSource = Nothing
                 MyBase.DataMember = If(table Is Nothing, "", table.TableName)
+                If table Is Nothing Then table = TryCast(value, DataTable)
                 MyBase.Rows.Clear()
                 If table IsNot Nothing AndAlso table.ChildRelations.Count > 0 Then
                     _source = value
