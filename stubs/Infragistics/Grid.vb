@@ -1309,6 +1309,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _lastValue As Object
         Private _quiet As Boolean
         Private _source As Object
+        Private _unmatched As Object
         Private ReadOnly _rows As RowsCollection
 
         Public Event InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs)
@@ -1367,6 +1368,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     FitDropDownWidth()
                     SelectedIndex = -1
                     If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Me.Text = text
+                    If _unmatched IsNot Nothing Then Me.Value = _unmatched
                 End If
                 _quiet = False
                 _lastValue = Value
@@ -1416,13 +1418,15 @@ Namespace Infragistics.Win.UltraWinGrid
             Return If(p Is Nothing, item, p.GetValue(item))
         End Function
 
-        ''' <summary>The chosen row's ValueMember value; with no row chosen, the text typed (Nothing if empty).</summary>
+        ''' <summary>The chosen row's ValueMember value; with no row chosen, the text typed (Nothing if empty).
+        ''' A value not in the list is chosen once a list that holds it is bound.</summary>
         Public Property Value As Object
             Get
                 If SelectedIndex >= 0 Then Return ValueOf(SelectedIndex)
                 Return If(Text = "", Nothing, Text)
             End Get
             Set(ByVal value As Object)
+                _unmatched = Nothing
                 If value Is Nothing OrElse TypeOf value Is DBNull Then
                     SelectedIndex = -1
                     Text = ""
@@ -1436,6 +1440,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     End If
                 Next
                 SelectedIndex = -1
+                _unmatched = value
                 If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Text = value.ToString
                 CheckValueChanged()
             End Set
