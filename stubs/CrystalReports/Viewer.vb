@@ -55,6 +55,12 @@ Namespace CrystalDecisions.Windows.Forms
             Font = New Font(FontFamily.GenericMonospace, 9.0!)
         End Sub
 
+        ''' <summary>Mono keeps a text box one line high until its window exists; the viewer lays it out again then.</summary>
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            If Parent IsNot Nothing Then Parent.PerformLayout()
+        End Sub
+
         Public Function GetActiveDocument() As ReportDocumentBase
             Return m_Document
         End Function
