@@ -8,12 +8,14 @@ Public Class clsCustomizeGridControl
     ''' <summary>
     ''' Looks through the rows after the active row, wrapping round to the first, for a row whose
     ''' text in one of pColumns equals pText (pMatchExact) or contains it, ignoring case. Blank or
-    ''' unknown column names are skipped. The row found becomes the grid's active, selected row.
+    ''' unknown column names are skipped; a grid that has none of them (a plain list of names) is
+    ''' searched in its first column. The row found becomes the grid's active, selected row.
     ''' Returns False when no row matches or pText is empty.
     ''' </summary>
     Public Function SearchInGrid(ByVal pGrid As UltraGrid, ByVal pText As String, ByVal pMatchExact As Boolean, ByVal pColumns() As String) As Boolean
         If pGrid Is Nothing OrElse pText = "" OrElse pGrid.Rows.Count = 0 Then Return False
 
+        If Not pColumns.Any(Function(c) c <> "" AndAlso pGrid.DisplayLayout.Bands(0).Columns.Exists(c)) Then pColumns = {pGrid.DisplayLayout.Bands(0).Columns(0).Key}
         Dim lStart As Integer = 0
         If Not pGrid.ActiveRow Is Nothing Then lStart = pGrid.ActiveRow.Index + 1
 
