@@ -99,6 +99,9 @@ Namespace Infragistics.Win.UltraWinEditors
             Dim menu As New ToolStripDropDown With {.Padding = Padding.Empty}
             menu.Items.Add(host)
             AddHandler menu.Closed, Sub()
+                                        ' A grid dropped down keeps no edit open once closed (a box just ticked counts).
+                                        Dim grid As DataGridView = TryCast(shown, DataGridView)
+                                        If grid IsNot Nothing AndAlso grid.EndEdit() AndAlso grid.DataSource IsNot Nothing Then grid.BindingContext(grid.DataSource, grid.DataMember).EndCurrentEdit()
                                         menu.Items.Remove(host)
                                         If oldParent IsNot Nothing Then oldParent.Controls.Add(shown)
                                         shown.Bounds = oldBounds
