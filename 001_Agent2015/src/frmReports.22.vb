@@ -167,7 +167,7 @@ Partial Public Class frmReports
             Dim lscreen As DataRow = dSet.Tables("Qry").Clone.NewRow
             fp_FillReportRow(lscreen, ls_Group, li_GroupID, ls_Report, False)
             For Each ls_Column As String In ff_ScreenColumns()
-                If Not ff_SameValue(lrows(0)(ls_Column), lscreen(ls_Column)) Then Return True
+                If Not ff_SameValue(lrows(0)(ls_Column), lscreen(ls_Column)) And Not ff_Unused(lrows(0), lscreen, ls_Column) Then Return True
             Next
 
             Dim lsched() As DataRow = dSet.Tables("Autorunstng").Select("QueryID=" & li_GroupID)
@@ -188,6 +188,18 @@ Partial Public Class frmReports
         Catch ex As Exception
             Return False
         End Try
+    End Function
+
+    ''' <summary>
+    ''' A column that says nothing on either side: a filter's settings while the filter is off on
+    ''' both, the append flag while both query strings are empty (a report just added to a group
+    ''' keeps the screen's defaults there).
+    ''' </summary>
+    Private Shared Function ff_Unused(ByVal pSaved As DataRow, ByVal pScreen As DataRow, ByVal pColumn As String) As Boolean
+        If pColumn = "QueryAppend" Then Return (pSaved("QueryString") & "").Trim = "" And (pScreen("QueryString") & "").Trim = ""
+        If Not pColumn Like "Q#*" Or pColumn Like "Q#On" Then Return False
+        Dim ls_On As String = pColumn.Substring(0, 2) & "On"
+        Return ff_SameValue(pSaved(ls_On), "False") And ff_SameValue(pScreen(ls_On), "False")
     End Function
 
     ''' <summary>
