@@ -618,6 +618,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Property
 
         Public Function HasParent() As Boolean
+            If Grid IsNot Nothing AndAlso TypeOf Grid.DataSource Is String() Then Return True
             Return BandRow IsNot Nothing AndAlso BandRow.Band > 0
         End Function
 
@@ -1005,10 +1006,14 @@ Namespace Infragistics.Win.UltraWinGrid
                 End If
                 MyBase.DataSource = Nothing
                 MyBase.DataMember = If(table Is Nothing, "", table.TableName)
+                If table Is Nothing Then table = TryCast(value, DataTable)
                 MyBase.Rows.Clear()
                 If table IsNot Nothing AndAlso table.ChildRelations.Count > 0 Then
                     _source = value
                     FillBands(table)
+                ElseIf TypeOf value Is String() Then
+                    _source = value
+                    FillValues(CType(value, String()))
                 Else
                     If Not AutoGenerateColumns Then Columns.Clear()
                     AutoGenerateColumns = True
@@ -1039,6 +1044,17 @@ Namespace Infragistics.Win.UltraWinGrid
                         AddBandRow(child, 1)
                     Next
                 Next
+            Next
+        End Sub
+
+        ''' <summary>A list of names: one column with the names themselves; the code takes each as a child row
+        ''' of the list (HasParent), as it does the files of a report folder.</summary>
+        Private Sub FillValues(ByVal values As String())
+            AutoGenerateColumns = False
+            Columns.Clear()
+            Columns.Add(New DataGridViewTextBoxColumn With {.Name = "Value", .HeaderText = "Value", .ReadOnly = True})
+            For Each value As String In values
+                MyBase.Rows.Add(value)
             Next
         End Sub
 
@@ -1293,6 +1309,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private _lastValue As Object
         Private _quiet As Boolean
         Private _source As Object
+        Private _unmatched As Object
         Private ReadOnly _rows As RowsCollection
 
         Public Event InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs)
@@ -1351,6 +1368,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     FitDropDownWidth()
                     SelectedIndex = -1
                     If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Me.Text = text
+                    If _unmatched IsNot Nothing Then Me.Value = _unmatched
                 End If
                 _quiet = False
                 _lastValue = Value
@@ -1400,13 +1418,15 @@ Namespace Infragistics.Win.UltraWinGrid
             Return If(p Is Nothing, item, p.GetValue(item))
         End Function
 
-        ''' <summary>The chosen row's ValueMember value; with no row chosen, the text typed (Nothing if empty).</summary>
+        ''' <summary>The chosen row's ValueMember value; with no row chosen, the text typed (Nothing if empty).
+        ''' A value not in the list is chosen once a list that holds it is bound.</summary>
         Public Property Value As Object
             Get
                 If SelectedIndex >= 0 Then Return ValueOf(SelectedIndex)
                 Return If(Text = "", Nothing, Text)
             End Get
             Set(ByVal value As Object)
+                _unmatched = Nothing
                 If value Is Nothing OrElse TypeOf value Is DBNull Then
                     SelectedIndex = -1
                     Text = ""
@@ -1420,6 +1440,7 @@ Namespace Infragistics.Win.UltraWinGrid
                     End If
                 Next
                 SelectedIndex = -1
+                _unmatched = value
                 If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Text = value.ToString
                 CheckValueChanged()
             End Set
