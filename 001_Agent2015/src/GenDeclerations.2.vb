@@ -178,9 +178,29 @@ Partial Friend Module GenDeclerations
 #Region " Windows "
     Public Const MOUSEEVENTF_LEFTUP As Integer = &H4
 
-    Public Declare Function GetWindow Lib "user32" (ByVal hwnd As Integer, ByVal wCmd As Integer) As Integer
-    Public Declare Function MoveWindow Lib "user32" (ByVal hwnd As Integer, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Integer) As Integer
-    Public Declare Sub mouse_event Lib "user32" (ByVal dwFlags As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal cButtons As Integer, ByVal dwExtraInfo As Integer)
+    ''' <summary>
+    ''' GetWindow as in user32 for the one command the program asks, GW_CHILD (5): the handle of
+    ''' the window's first child, 0 if none; other commands give 0. Written with the framework, as
+    ''' Mono has no user32.
+    ''' </summary>
+    Public Function GetWindow(ByVal hwnd As Integer, ByVal wCmd As Integer) As Integer
+        Dim lCtl As Control = Control.FromHandle(New IntPtr(hwnd))
+        If wCmd <> 5 OrElse lCtl Is Nothing OrElse lCtl.Controls.Count = 0 Then Return 0
+        Return lCtl.Controls(0).Handle.ToInt32()
+    End Function
+
+    ''' <summary>MoveWindow as in user32: places the window; non-zero when it is one of the program's.</summary>
+    Public Function MoveWindow(ByVal hwnd As Integer, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Integer) As Integer
+        Dim lCtl As Control = Control.FromHandle(New IntPtr(hwnd))
+        If lCtl Is Nothing Then Return 0
+        lCtl.SetBounds(x, y, nWidth, nHeight)
+        Return 1
+    End Function
+
+    ''' <summary>mouse_event as in user32 (a plain stand-in for the mouse device), for the one event sent, a left button release: the
+    ''' framework releases the mouse itself, so nothing is left to do.</summary>
+    Public Sub mouse_event(ByVal dwFlags As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal cButtons As Integer, ByVal dwExtraInfo As Integer)
+    End Sub
 
     ''' <summary>
     ''' GetSystemMetrics for the one metric the program asks, SM_REMOTESESSION (4096): non-zero in
