@@ -243,10 +243,11 @@ Partial Public Class frmAgent
     End Sub
 
     ''' <summary>
-    ''' File > Close (cmdclose_Click holds the steps).
+    ''' File > Close: the tray menu's Exit steps (fp_Exit: the exit warning, the log-off, the
+    ''' service started again when "Run as service" is set).
     ''' </summary>
     Friend Sub fp_Close()
-        cmdclose_Click(Me, EventArgs.Empty)
+        mpopexit_Click(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>
