@@ -176,6 +176,7 @@ Namespace Infragistics.Win.UltraWinTabControl
         Private _style As UltraTabControlStyle
         Private _refreshing As Boolean
         Private _initializing As Boolean
+        Private _firstChosen As Boolean
         Private ReadOnly _sharedControls As New List(Of Control)
 
         Public Event SelectedTabChanged(ByVal sender As Object, ByVal e As SelectedTabChangedEventArgs)
@@ -214,9 +215,11 @@ Namespace Infragistics.Win.UltraWinTabControl
                 Return _selected
             End Get
             Set(ByVal value As UltraTab)
-                If value Is _selected Then Return
+                ' A tab chosen only because it came first is selected again, with the event, when the code asks.
+                If value Is _selected AndAlso Not _firstChosen Then Return
                 Dim previous As UltraTab = _selected
                 _selected = value
+                _firstChosen = False
                 ShowSelectedPage()
                 RefreshHeader()
                 If Not _initializing Then RaiseEvent SelectedTabChanged(Me, New SelectedTabChangedEventArgs(previous, value))
@@ -244,6 +247,7 @@ Namespace Infragistics.Win.UltraWinTabControl
                     _initializing = True
                     SelectedTab = t
                     _initializing = was
+                    _firstChosen = True
                     Return
                 End If
             Next

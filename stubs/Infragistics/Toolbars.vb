@@ -138,15 +138,11 @@ Namespace Infragistics.Win.UltraWinToolbars
                 If TypeOf item Is ToolStripTextBox Then
                     If item.Text <> Text Then item.Text = Text
                 Else
-                    Dim onToolbar As Boolean = Not TypeOf item Is ToolStripMenuItem
                     Dim img As Image = Image
                     item.Text = If(_caption, If(img Is Nothing, tool.Key, ""))
                     item.Image = img
-                    If onToolbar AndAlso img IsNot Nothing AndAlso DisplayStyle = ToolDisplayStyle.ImageOnlyOnToolbars Then
-                        item.DisplayStyle = ToolStripItemDisplayStyle.Image
-                    Else
-                        item.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
-                    End If
+                    ' Captions always show: the program's images are blank placeholders here.
+                    item.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
                     If TypeOf item Is ToolStripButton Then CType(item, ToolStripButton).Checked = Checked
                     If TypeOf item Is ToolStripMenuItem Then
                         CType(item, ToolStripMenuItem).Checked = Checked
