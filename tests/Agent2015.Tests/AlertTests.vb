@@ -98,24 +98,11 @@ Public Class AlertTests
 
     ' Starts the local SMTP server on a free port and returns its mail folder.
     Private Function StartSmtp() As String
-        Dim listener As New TcpListener(Net.IPAddress.Loopback, 0)
-        listener.Start()
-        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
-        listener.Stop()
         Dim mail As String = Path.Combine(_folder, "mail")
         For Each sub_ As String In New String() {"tmp", "new", "cur"}
             Directory.CreateDirectory(Path.Combine(mail, sub_))
         Next
-        _smtp = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & port & " -c aiosmtpd.handlers.Mailbox " & mail) With {.UseShellExecute = False})
-        For i As Integer = 1 To 50
-            Try
-                Using client As New TcpClient("127.0.0.1", port)
-                End Using
-                Exit For
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        Dim port As Integer = TestSupport.StartSmtp(mail, _smtp)
         regDeclarations.gp_WritetoReg("SMTPPort", port)
         Return mail
     End Function

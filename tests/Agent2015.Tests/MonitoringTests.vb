@@ -30,7 +30,7 @@ Public Class MonitoringTests
         For Each lRoot In RegistryRoots()
             SaveRegistry(lRoot.Item1, lRoot.Item2)
         Next
-        Dim ls_Bill As String = MakeBillingDB()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
         GenDeclerations.gs_DataProvider = "JET"
         GenDeclerations.gs_DBDir = ls_Bill
         GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password="
@@ -103,21 +103,7 @@ Public Class MonitoringTests
         End Using
     End Sub
 
-    Private Shared Function RepoRoot() As String
-        Dim ls_Dir As String = AppContext.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(ls_Dir, "stubs", "billing"))
-            ls_Dir = Path.GetDirectoryName(ls_Dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Return ls_Dir
-    End Function
 
-    Private Function MakeBillingDB() As String
-        Dim ls_Bill As String = Path.Combine(_folder, "bill")
-        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
-        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
-        Process.Start(lpsi).WaitForExit()
-        Return Path.Combine(ls_Bill, "Sample.mdb")
-    End Function
 
     Private Shared Sub Pump(ByVal pDone As Func(Of Boolean))
         Dim ld_Until As Date = Now.AddSeconds(20)
@@ -331,20 +317,7 @@ Public Class MonitoringTests
 
     ''' <summary>The SMTP settings point at aiosmtpd on a free local port, writing a maildir.</summary>
     Private Function StartSmtp(ByVal pMailDir As String) As Integer
-        Dim lListener As New TcpListener(Net.IPAddress.Loopback, 0)
-        lListener.Start()
-        Dim li_Port As Integer = CType(lListener.LocalEndpoint, Net.IPEndPoint).Port
-        lListener.Stop()
-        _smtp = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & li_Port & " -c aiosmtpd.handlers.Mailbox " & pMailDir) With {.UseShellExecute = False})
-        For li_Try As Integer = 1 To 50
-            Try
-                Using lClient As New TcpClient("127.0.0.1", li_Port)
-                    Exit For
-                End Using
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        Dim li_Port As Integer = TestSupport.StartSmtp(pMailDir, _smtp)
         Dim lSettings As New frmEmailSettings
         lSettings.Show()
         lSettings.txtEmailFrom.Text = "agent@example.com"
@@ -578,50 +551,5 @@ Public Class MonitoringTests
         Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"), _form.Lblmonitor.Text & " " & String.Join(" | ", _closer.Texts))
     End Sub
 
-    ''' <summary>
-    ''' Closes the modal windows (message boxes, dialogs) the code opens while it is in use and keeps
-    ''' their text and type.
-    ''' </summary>
-    Private Class DialogCloser
-        Implements IDisposable
-        Private ReadOnly _timer As New Timer With {.Interval = 200}
-        Public ReadOnly Texts As New List(Of String)
-        Public ReadOnly Types As New List(Of Type)
-
-        Public Sub New()
-            AddHandler _timer.Tick, AddressOf CloseDialogs
-            _timer.Start()
-        End Sub
-
-        Private Sub CloseDialogs(ByVal sender As Object, ByVal e As EventArgs)
-            For Each lForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If lForm.Modal Then
-                    Types.Add(lForm.GetType())
-                    Texts.AddRange(AllText(lForm))
-                    lForm.Close()
-                End If
-            Next
-        End Sub
-
-        ''' <summary>The window's caption and texts; a message box keeps its message in a field.</summary>
-        Private Shared Function AllText(ByVal pControl As Control) As List(Of String)
-            Dim lTexts As New List(Of String) From {pControl.Text}
-            Dim lField As Reflection.FieldInfo = pControl.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            If lField IsNot Nothing Then lTexts.Add(CStr(lField.GetValue(pControl)))
-            For Each lChild As Control In pControl.Controls
-                lTexts.AddRange(AllText(lChild))
-            Next
-            Return lTexts
-        End Function
-
-        Public Sub Clear()
-            Texts.Clear()
-            Types.Clear()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
 
 End Class

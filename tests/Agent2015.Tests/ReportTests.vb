@@ -29,22 +29,11 @@ Public Class ReportTests
         Directory.Delete(_folder, True)
     End Sub
 
-    Private Shared Function RepoRoot() As String
-        Dim ls_Dir As String = AppContext.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(ls_Dir, "stubs", "billing"))
-            ls_Dir = Path.GetDirectoryName(ls_Dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Return ls_Dir
-    End Function
 
     ''' <summary>The billing database stand-in, made in the test's folder; its connection string.</summary>
     Private Function MakeBillingDB() As String
-        Dim ls_Bill As String = Path.Combine(_folder, "bill")
-        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
-        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
-        Process.Start(lpsi).WaitForExit()
         GenDeclerations.gs_DataProvider = "JET"
-        GenDeclerations.gs_DBDir = Path.Combine(ls_Bill, "Sample.mdb")
+        GenDeclerations.gs_DBDir = TestSupport.MakeBillingDB(_folder)
         GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GenDeclerations.gs_DBDir & ";Jet OLEDB:Database Password="
         GenDeclerations.cnGlobal.ConnectionString = GenDeclerations.gs_ConnectString
         Repdeclarations.ls_ConnectStringForReports = GenDeclerations.gs_ConnectString
@@ -90,7 +79,7 @@ Public Class ReportTests
     ' schedule in AutoRunSettings, the last run one week before the next) and shown again.
     <Fact>
     Public Sub ANewReportGroupIsSavedAndShownAgain()
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             Dim ls_Group As String = ""
             Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
 
@@ -115,7 +104,7 @@ Public Class ReportTests
     ' report files and the saved groups; the main window waits until it is closed.
     <Fact>
     Public Sub TheSchedulerOpensWithTheReportsAndTheSavedGroups()
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             Dim ls_Group As String = ""
             SaveWeeklyHours(ls_Group).Dispose()
             Dim lagent As New frmAgent()
@@ -135,7 +124,7 @@ Public Class ReportTests
     ' A scheduled run prints the report with the saved filter as its selection formula.
     <Fact>
     Public Sub AScheduledRunPrintsWithTheSavedFilter()
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             Dim ls_Group As String = ""
             SaveWeeklyHours(ls_Group).Dispose()
             Environment.SetEnvironmentVariable("AGENT_PRINT_DIR", Path.Combine(_folder, "print"))
@@ -152,27 +141,15 @@ Public Class ReportTests
     <Fact>
     Public Sub AScheduledReportIsEmailedWithTheReportAttached()
         Dim ls_Mailbox As String = Path.Combine(_folder, "mail")
-        Dim llisten As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        llisten.Start()
-        Dim ls_Port As String = CType(llisten.LocalEndpoint, Net.IPEndPoint).Port.ToString()
-        llisten.Stop()
-        Dim lsmtp As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & ls_Port & " -c aiosmtpd.handlers.Mailbox """ & ls_Mailbox & """") With {.UseShellExecute = False})
+        Dim lsmtp As Process = Nothing
+        Dim ls_Port As String = CStr(TestSupport.StartSmtp(ls_Mailbox, lsmtp))
         Try
-            For li As Integer = 1 To 50
-                Try
-                    Using New Net.Sockets.TcpClient("127.0.0.1", CInt(ls_Port))
-                    End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
             AgentAlertDll2015.regDeclarations.gp_WritetoReg("SMTPServer", "127.0.0.1")
             AgentAlertDll2015.regDeclarations.gp_WritetoReg("SMTPPort", ls_Port)
             AgentAlertDll2015.regDeclarations.gp_WritetoReg("EmailFrom", "agent@example.com")
             AgentAlertDll2015.regDeclarations.gp_WritetoReg("Authenticate", "False")
             GenDeclerations.gs_EmailUsing = "SMTP"
-            Using New MessageBoxCloser()
+            Using New DialogCloser()
                 Dim ls_Group As String = ""
                 SaveWeeklyHours(ls_Group).Dispose()
                 Dim lds As New DataSet
@@ -195,7 +172,7 @@ Public Class ReportTests
     <Fact>
     Public Sub ScheduledRecipientsAndGroupMembersComeFromTheBillingDatabase()
         MakeBillingDB()
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             Dim lagent As New frmAgent()
             Assert.Equal({"alice.adams@example.com", "brian.baker@example.com"}, Sorted(lagent.ff_groupEmailAddresses("MGMT")))
             Assert.Equal({"brian.baker@example.com", "carol.clark@example.com", "frank.fisher@example.com"}, Sorted(lagent.ff_titleEmpAddresses("Engineer, Principal")))
@@ -280,25 +257,5 @@ Public Class ReportTests
         Return pList.Split(","c).OrderBy(Function(s) s).ToArray()
     End Function
 
-    ''' <summary>Closes the message boxes the code shows while it is in use (they would wait for a user).</summary>
-    Private Class MessageBoxCloser
-        Implements IDisposable
-        Private ReadOnly _timer As New System.Windows.Forms.Timer With {.Interval = 200}
-
-        Public Sub New()
-            AddHandler _timer.Tick, AddressOf CloseBoxes
-            _timer.Start()
-        End Sub
-
-        Private Sub CloseBoxes(ByVal sender As Object, ByVal e As EventArgs)
-            For Each lForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
-                If lForm.Modal Then lForm.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
 
 End Class

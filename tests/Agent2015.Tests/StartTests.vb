@@ -27,22 +27,7 @@ Public Class StartTests
         Directory.Delete(_folder, True)
     End Sub
 
-    Private Shared Function RepoRoot() As String
-        Dim ls_Dir As String = AppContext.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(ls_Dir, "stubs", "billing"))
-            ls_Dir = Path.GetDirectoryName(ls_Dir.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Return ls_Dir
-    End Function
 
-    ''' <summary>The billing database stand-in, made in the test's folder; its path.</summary>
-    Private Function MakeBillingDB() As String
-        Dim ls_Bill As String = Path.Combine(_folder, "bill")
-        Dim lpsi As New ProcessStartInfo("/bin/sh", """" & Path.Combine(RepoRoot(), "stubs", "billing", "make-billing-db.sh") & """ """ & ls_Bill & """") With {.UseShellExecute = False}
-        lpsi.EnvironmentVariables("AGENT_SQLSERVER_DIR") = Path.Combine(_folder, "sql")
-        Process.Start(lpsi).WaitForExit()
-        Return Path.Combine(ls_Bill, "Sample.mdb")
-    End Function
 
     ''' <summary>A new Agent database made by the program (in the program's path form, folder\Agent.mdb).</summary>
     Private Function MakeAgentDB() As String
@@ -85,7 +70,7 @@ Public Class StartTests
         Assert.Equal("2009", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
         Assert.False(mdlMain.CheckAgentDB(AgentConnect(ls_Agent), False, False))
 
-        Assert.Equal("", mdlMain.gf_CheckAgentVersion(AgentConnect(MakeBillingDB())))
+        Assert.Equal("", mdlMain.gf_CheckAgentVersion(AgentConnect(MakeBillingDB(_folder))))
     End Sub
 
     ' Upgrading an older (2010) Agent database: the program copies it to Agent2015.mdb and adds
@@ -97,7 +82,7 @@ Public Class StartTests
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
 
         Dim ls_Path As String = ls_Agent
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             Assert.True(mdlMain.ConvertAgentDBTo2010(ls_Path, 2010))
         End Using
         Assert.Equal(_folder & "\Agent2015.mdb", ls_Path)
@@ -109,7 +94,7 @@ Public Class StartTests
     ' billing database of another version is refused.
     <Fact>
     Public Sub BillingDatabaseMustBeOfVersion16()
-        Dim ls_Bill As String = MakeBillingDB()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
         GenDeclerations.gs_DataProvider = "JET"
         Assert.True(mdlMain.gf_CheckValidDB(ls_Bill))
         Assert.Equal("16.00", Repdeclarations.gs_versionNum)
@@ -131,7 +116,7 @@ Public Class StartTests
     ' billing catalog is taken and stored; a catalog that is no billing database is refused.
     <Fact>
     Public Sub BillingDatabaseIsSwitchedToASqlCatalog()
-        MakeBillingDB()
+        MakeBillingDB(_folder)
         File.Copy(MakeAgentDB().Replace("\", "/"), Path.Combine(_folder, "sql", "Other.db"))
         Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Path.Combine(_folder, "sql"))
         GenDeclerations.gs_DataProvider = "JET"
@@ -150,7 +135,7 @@ Public Class StartTests
         GenDeclerations.gi_ReturnStatus = False
         lForm = frmOpenDataBase.DefInstance
         lForm.cmbDatabase.Text = "Other"
-        Using New MessageBoxCloser()
+        Using New DialogCloser()
             ClickTool(lForm, "kOK")
         End Using
         Assert.False(GenDeclerations.gi_ReturnStatus)
@@ -197,25 +182,5 @@ Public Class StartTests
         Assert.Equal("", ls_Type)
     End Sub
 
-    ''' <summary>Closes the message boxes the code shows while it is in use (they would wait for a user).</summary>
-    Private Class MessageBoxCloser
-        Implements IDisposable
-        Private ReadOnly _timer As New System.Windows.Forms.Timer With {.Interval = 200}
-
-        Public Sub New()
-            AddHandler _timer.Tick, AddressOf CloseBoxes
-            _timer.Start()
-        End Sub
-
-        Private Sub CloseBoxes(ByVal sender As Object, ByVal e As EventArgs)
-            For Each lForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
-                If lForm.Modal Then lForm.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
 
 End Class
