@@ -95,12 +95,4 @@ Partial Public Class frmAgent
         End Try
     End Function
 
-    ''' <summary>
-    ''' The scheduled-run group filter tables go into this form's own filter set, which
-    ''' gp_PrintFromTimer and gp_EmailInvoices hand to the report.
-    ''' </summary>
-    Private Sub fp_MakeGroupDiscreteDataTableTimer(ByVal pRow As DataRow, ByVal pFilterType As String, ByVal pFilterNum As Short)
-        Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(pRow, pFilterType, pFilterNum, ds_Filters)
-    End Sub
-
 End Class
