@@ -246,7 +246,7 @@ Partial Public Class frmReports
         pRow("GroupID") = pGroupID
         pRow("QueryName") = pGroup
         pRow("QueryReportName") = pReport
-        pRow("QueryString") = txtQuery.Text.Replace("'", "''")
+        pRow("QueryString") = txtQuery.Text
         pRow("QueryAppend") = chkAppend.Checked
         pRow("QueryAutomate") = chkQueryAutomate.Checked
         pRow("QSAnd") = optQSa.Checked
