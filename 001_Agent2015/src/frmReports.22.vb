@@ -438,7 +438,7 @@ Partial Public Class frmReports
                     lnew("QueryName") = pGroup
                     dSet.Tables("Qry").Rows.Add(lnew)
                 Next
-                    OleDbDataAdapter1.Update(dSet.Tables("Qry"))
+                OleDbDataAdapter1.Update(dSet.Tables("Qry"))
             End If
             cmbQueryName.Text = pGroup
             fp_SaveQuery(fs_ReportWanted)
