@@ -30,10 +30,12 @@ Public Module DAL
     Friend Sub gp_cnAGGlobal(ByVal pOpen As Boolean)
         If pOpen Then
             If cnAGGlobal.State <> ConnectionState.Open Then
-                Dim lsFile As String = ff_DataSource(clsBQAlert.pConnectStringAG)
-                Dim lbNew As Boolean = lsFile <> "" AndAlso Not IO.File.Exists(lsFile)
-                If lbNew Then IO.File.Create(lsFile).Close()
                 cnAGGlobal.ConnectionString = clsBQAlert.pConnectStringAG
+                Dim lbNew As Boolean = cnAGGlobal.DataSource <> "" AndAlso Not IO.File.Exists(cnAGGlobal.DataSource)
+                If lbNew Then
+                    Dim lCatalog As New ADOX.Catalog
+                    lCatalog.Create(clsBQAlert.pConnectStringAG)
+                End If
                 cnAGGlobal.Open()
                 If lbNew Then fp_CreateAlertTables()
             End If
@@ -41,17 +43,6 @@ Public Module DAL
             cnAGGlobal.Close()
         End If
     End Sub
-
-    ''' <summary>The file named by "Data Source=" in a connection string, without quotes.</summary>
-    Private Function ff_DataSource(ByVal pConnectString As String) As String
-        For Each lsPart As String In pConnectString.Split(";"c)
-            Dim liEquals As Integer = lsPart.IndexOf("="c)
-            If liEquals > 0 AndAlso lsPart.Substring(0, liEquals).Trim().ToUpper() = "DATA SOURCE" Then
-                Return lsPart.Substring(liEquals + 1).Trim().Trim(""""c, "'"c)
-            End If
-        Next
-        Return ""
-    End Function
 
     ''' <summary>
     ''' Creates the two tables of a new alert database: AlertDetails (the saved alerts, with the
