@@ -1,9 +1,8 @@
 ' Stands in for the report renderer's engine (CrystalDecisions.CrystalReports.Engine): the report
 ' document and the definitions, collections and objects the code reaches through it. Written from
 ' this code's callers. It draws no report and opens no database: it keeps what the code sets (report
-' file name, table logons, data source, parameter values, formula fields, selection formulas, printer
-' and export options) and writes those, with the data source's rows, as plain text (see ReportText)
-' when the code exports or prints. The report file itself is never read, so a loaded report starts
+' file name, table logons, parameter values, formula fields, selection formulas, printer and export
+' options) and writes those as plain text (see ReportText) when the code exports or prints. The report file itself is never read, so a loaded report starts
 ' with no tables, areas, sections, objects or parameters of its own.
 
 Imports System.Collections.ObjectModel
@@ -15,7 +14,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class ReportDocument
         Private m_FileName As String = ""
-        Private m_DataSource As Object
 
         Public ReadOnly Property DataDefinition As New DataDefinition
         Public ReadOnly Property ReportDefinition As New ReportDefinition
@@ -56,20 +54,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
             End Get
         End Property
 
-        ''' <summary>Keeps the rows to write out: a DataSet, a DataTable or any IEnumerable of rows.</summary>
-        Public Sub SetDataSource(ByVal dataSource As Object)
-            If Not (TypeOf dataSource Is DataSet OrElse TypeOf dataSource Is DataTable OrElse TypeOf dataSource Is IEnumerable) Then
-                Throw New ArgumentException("A data source must be a DataSet, a DataTable or an IEnumerable.")
-            End If
-            m_DataSource = dataSource
-        End Sub
-
-        Friend ReadOnly Property DataSource As Object
-            Get
-                Return m_DataSource
-            End Get
-        End Property
-
         ''' <summary>
         ''' Writes the report text to the destination in ExportOptions: the DiskFileName of a
         ''' DiskFileDestinationOptions, or, for a MicrosoftMailDestinationOptions, a message in the
@@ -100,7 +84,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Sub
 
         Public Sub Close()
-            m_DataSource = Nothing
         End Sub
 
         Public Sub Dispose()

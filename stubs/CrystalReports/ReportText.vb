@@ -9,11 +9,8 @@
 '   Formula: <name> = <text>                        (one line per formula field)
 '   Parameter: <name> = <value>; <value>...         (one line per parameter, its current values)
 '   Table: <name> = <server name of its logon>     (one line per table)
-'   Data: <table name>                              (per table of the data source, if one was set)
-'   <column>TAB<column>...                          (column names, DataTable only)
-'   <value>TAB<value>...                            (one line per row)
 ' Dates are written yyyy-MM-dd (with HH:mm:ss when they have a time), other values in the invariant
-' culture; tabs and line breaks inside a value become spaces. Passwords are not written.
+' culture; line breaks inside a value become spaces. Passwords are not written.
 
 Imports System.Globalization
 Imports System.IO
@@ -46,50 +43,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             For Each t In report.Database.Tables
                 text.Append("Table: ").Append(t.Name).Append(" = ").Append(t.LogOnInfo.ConnectionInfo.ServerName).Append(vbCrLf)
             Next
-            AppendData(text, report.DataSource)
             Return text.ToString
-        End Function
-
-        Private Sub AppendData(ByVal text As StringBuilder, ByVal source As Object)
-            If source Is Nothing Then Exit Sub
-            If TypeOf source Is DataSet Then
-                For Each table As DataTable In CType(source, DataSet).Tables
-                    AppendData(text, table)
-                Next
-            ElseIf TypeOf source Is DataTable Then
-                Dim table As DataTable = CType(source, DataTable)
-                text.Append("Data: ").Append(table.TableName).Append(vbCrLf)
-                Dim names As New List(Of String)
-                For Each column As DataColumn In table.Columns
-                    names.Add(Cell(column.ColumnName))
-                Next
-                text.Append(String.Join(vbTab, names)).Append(vbCrLf)
-                For Each row As DataRow In table.Rows
-                    If row.RowState <> DataRowState.Deleted Then text.Append(RowText(row.ItemArray)).Append(vbCrLf)
-                Next
-            Else
-                text.Append("Data: ").Append(source.GetType.Name).Append(vbCrLf)
-                For Each item In CType(source, IEnumerable)
-                    If TypeOf item Is DataRow Then
-                        text.Append(RowText(CType(item, DataRow).ItemArray))
-                    ElseIf TypeOf item Is DataRowView Then
-                        text.Append(RowText(CType(item, DataRowView).Row.ItemArray))
-                    ElseIf TypeOf item Is IEnumerable AndAlso Not TypeOf item Is String Then
-                        text.Append(RowText(CType(item, IEnumerable)))
-                    Else
-                        text.Append(Cell(item))
-                    End If
-                    text.Append(vbCrLf)
-                Next
-            End If
-        End Sub
-
-        Private Function RowText(ByVal values As IEnumerable) As String
-            Dim cells As New List(Of String)
-            For Each v In values
-                cells.Add(Cell(v))
-            Next
-            Return String.Join(vbTab, cells)
         End Function
 
         Private Function Cell(ByVal value As Object) As String
@@ -99,7 +53,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 If d.TimeOfDay = TimeSpan.Zero Then Return d.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture)
                 Return d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
             End If
-            Return OneLine(Convert.ToString(value, CultureInfo.InvariantCulture)).Replace(vbTab, " ")
+            Return OneLine(Convert.ToString(value, CultureInfo.InvariantCulture))
         End Function
 
         Private Function OneLine(ByVal value As String) As String
