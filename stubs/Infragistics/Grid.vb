@@ -915,12 +915,10 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class InitializeRowEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal row As UltraGridRow, ByVal reInitialize As Boolean)
+        Public Sub New(ByVal row As UltraGridRow)
             Me.Row = row
-            Me.ReInitialize = reInitialize
         End Sub
         Public ReadOnly Property Row As UltraGridRow
-        Public ReadOnly Property ReInitialize As Boolean
     End Class
 
     Public Class ClickCellEventArgs
@@ -1097,7 +1095,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Private Sub RaiseInitializeRow(ByVal r As DataGridViewRow)
             If r.IsNewRow OrElse Not EventManager.IsEnabled(GridEventIds.InitializeRow) Then Return
-            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(WrapRow(r), False))
+            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(WrapRow(r)))
         End Sub
 
         Protected Overrides Sub OnRowsAdded(ByVal e As DataGridViewRowsAddedEventArgs)
