@@ -158,11 +158,9 @@ Namespace Infragistics.Win.UltraWinTabControl
 
     Public Class SelectedTabChangedEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal previous As UltraTab, ByVal tab As UltraTab)
-            PreviousSelectedTab = previous
+        Public Sub New(ByVal tab As UltraTab)
             Me.Tab = tab
         End Sub
-        Public ReadOnly Property PreviousSelectedTab As UltraTab
         Public ReadOnly Property Tab As UltraTab
     End Class
 
@@ -217,12 +215,11 @@ Namespace Infragistics.Win.UltraWinTabControl
             Set(ByVal value As UltraTab)
                 ' A tab chosen only because it came first is selected again, with the event, when the code asks.
                 If value Is _selected AndAlso Not _firstChosen Then Return
-                Dim previous As UltraTab = _selected
                 _selected = value
                 _firstChosen = False
                 ShowSelectedPage()
                 RefreshHeader()
-                If Not _initializing Then RaiseEvent SelectedTabChanged(Me, New SelectedTabChangedEventArgs(previous, value))
+                If Not _initializing Then RaiseEvent SelectedTabChanged(Me, New SelectedTabChangedEventArgs(value))
             End Set
         End Property
 
