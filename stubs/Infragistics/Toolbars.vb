@@ -211,10 +211,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Inherits ToolBase
         Public Sub New(ByVal key As String, Optional ByVal optionSetKey As String = "")
             MyBase.New(key)
-            Me.OptionSetKey = optionSetKey
         End Sub
-
-        Public ReadOnly Property OptionSetKey As String
 
         Public Property Checked As Boolean
             Get
