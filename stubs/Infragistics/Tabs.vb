@@ -158,10 +158,6 @@ Namespace Infragistics.Win.UltraWinTabControl
 
     Public Class SelectedTabChangedEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal tab As UltraTab)
-            Me.Tab = tab
-        End Sub
-        Public ReadOnly Property Tab As UltraTab
     End Class
 
     ''' <summary>Tabs over pages; the Wizard style hides the tab row.</summary>
@@ -219,7 +215,7 @@ Namespace Infragistics.Win.UltraWinTabControl
                 _firstChosen = False
                 ShowSelectedPage()
                 RefreshHeader()
-                If Not _initializing Then RaiseEvent SelectedTabChanged(Me, New SelectedTabChangedEventArgs(value))
+                If Not _initializing Then RaiseEvent SelectedTabChanged(Me, New SelectedTabChangedEventArgs)
             End Set
         End Property
 
