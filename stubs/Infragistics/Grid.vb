@@ -923,10 +923,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class ClickCellEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal cell As UltraGridCell)
-            Me.Cell = cell
-        End Sub
-        Public ReadOnly Property Cell As UltraGridCell
     End Class
 
     Public Class AfterSelectChangeEventArgs
@@ -935,10 +931,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class BandEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal band As UltraGridBand)
-            Me.Band = band
-        End Sub
-        Public ReadOnly Property Band As UltraGridBand
     End Class
 #End Region
 
@@ -1217,12 +1209,12 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Overrides Sub OnCellClick(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellClick(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not EventManager.IsEnabled(GridEventIds.ClickCell) Then Return
-            RaiseEvent ClickCell(Me, New ClickCellEventArgs(New UltraGridCell(WrapRow(MyBase.Rows(e.RowIndex)), e.ColumnIndex)))
+            RaiseEvent ClickCell(Me, New ClickCellEventArgs)
         End Sub
 
         Protected Overrides Sub OnSorted(ByVal e As EventArgs)
             MyBase.OnSorted(e)
-            If EventManager.IsEnabled(GridEventIds.AfterSortChange) Then RaiseEvent AfterSortChange(Me, New BandEventArgs(DisplayLayout.Bands(0)))
+            If EventManager.IsEnabled(GridEventIds.AfterSortChange) Then RaiseEvent AfterSortChange(Me, New BandEventArgs)
         End Sub
 
         ''' <summary>Shows a column's ValueList: its text, or its picture for picture lists.</summary>
