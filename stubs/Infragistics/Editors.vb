@@ -31,17 +31,10 @@ Namespace Infragistics.Win.UltraWinEditors
 
     Public Class EditorButtonEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal button As EditorButtonBase)
-            Me.Button = button
-        End Sub
-        Public ReadOnly Property Button As EditorButtonBase
     End Class
 
     Public Class BeforeEditorButtonDropDownEventArgs
         Inherits EditorButtonEventArgs
-        Public Sub New(ByVal button As EditorButtonBase)
-            MyBase.New(button)
-        End Sub
         Public Property Cancel As Boolean
     End Class
 
@@ -81,12 +74,12 @@ Namespace Infragistics.Win.UltraWinEditors
 
         ''' <summary>Asks the form first, then shows the button's control below the box until it closes.</summary>
         Private Sub DropDown(ByVal button As EditorButtonBase)
-            Dim args As New BeforeEditorButtonDropDownEventArgs(button)
+            Dim args As New BeforeEditorButtonDropDownEventArgs
             RaiseEvent BeforeEditorButtonDropDown(Me, args)
             If args.Cancel Then Return
             Dim dd As DropDownEditorButton = TryCast(button, DropDownEditorButton)
             If dd Is Nothing OrElse dd.Control Is Nothing Then
-                RaiseEvent AfterEditorButtonCloseUp(Me, New EditorButtonEventArgs(button))
+                RaiseEvent AfterEditorButtonCloseUp(Me, New EditorButtonEventArgs)
                 Return
             End If
             Dim shown As Control = dd.Control
@@ -106,7 +99,7 @@ Namespace Infragistics.Win.UltraWinEditors
                                         If oldParent IsNot Nothing Then oldParent.Controls.Add(shown)
                                         shown.Bounds = oldBounds
                                         shown.Visible = wasVisible
-                                        RaiseEvent AfterEditorButtonCloseUp(Me, New EditorButtonEventArgs(button))
+                                        RaiseEvent AfterEditorButtonCloseUp(Me, New EditorButtonEventArgs)
                                     End Sub
             menu.Show(Me, New Point(0, Height))
         End Sub
