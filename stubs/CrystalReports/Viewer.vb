@@ -16,12 +16,7 @@ Namespace CrystalDecisions.Windows.Forms
     Public Class ExceptionEventArgs
         Inherits EventArgs
 
-        Public ReadOnly Property Exception As Exception
         Public Property Handled As Boolean
-
-        Public Sub New(ByVal exception As Exception)
-            Me.Exception = exception
-        End Sub
     End Class
 
     Public Class ViewerEventArgs
@@ -133,8 +128,8 @@ Namespace CrystalDecisions.Windows.Forms
                 Else
                     m_Page.ShowText(New ReportDocumentBase(report.FileName), ReportText.Build(report, ""))
                 End If
-            Catch ex As Exception
-                Dim args As New ExceptionEventArgs(ex)
+            Catch
+                Dim args As New ExceptionEventArgs
                 RaiseEvent [Error](Me, args)
                 If Not args.Handled Then Throw
                 Exit Sub
