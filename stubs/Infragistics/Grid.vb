@@ -21,8 +21,6 @@ Namespace Infragistics.Win.UltraWinGrid
         [Default] = 0
         Edit = 1
         EditAndSelectText = 2
-        RowSelect = 3
-        CellSelect = 4
     End Enum
 
     Public Enum ScrollBounds
@@ -33,13 +31,11 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Enum ScrollStyle
         [Default] = 0
         Immediate = 1
-        Deferred = 2
     End Enum
 
     Public Enum HeaderClickAction
         [Default] = 0
         [Select] = 1
-        SortSingle = 2
         SortMulti = 3
     End Enum
 
@@ -68,7 +64,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Enum Activation
         AllowEdit = 0
-        ActivateOnly = 1
         NoEdit = 2
         Disabled = 3
     End Enum

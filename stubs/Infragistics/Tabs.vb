@@ -15,8 +15,6 @@ Namespace Infragistics.Win.UltraWinTabs
 
     Public Enum TabLayoutStyle
         [Default] = 0
-        SingleRowAutoSize = 1
-        SingleRowFixed = 2
     End Enum
 
 End Namespace

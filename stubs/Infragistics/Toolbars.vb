@@ -13,7 +13,6 @@ Namespace Infragistics.Win.UltraWinToolbars
         DefaultForToolType = 0
         ImageOnlyOnToolbars = 1
         ImageAndText = 2
-        TextOnlyAlways = 3
     End Enum
 
     Public Enum DockedPosition

@@ -76,7 +76,6 @@ Namespace Infragistics.Win
 
     Public Enum Alpha
         [Default] = 0
-        Opaque = 1
         Transparent = 2
     End Enum
 
