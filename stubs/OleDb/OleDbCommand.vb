@@ -22,10 +22,6 @@ Namespace Global.System.Data.OleDb
         Public Sub New()
         End Sub
 
-        Public Sub New(ByVal cmdText As String)
-            _commandText = cmdText
-        End Sub
-
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             _commandText = cmdText
             _connection = connection
