@@ -864,10 +864,6 @@ Namespace Infragistics.Win.UltraWinGrid
             _grid.ClearSelection()
         End Sub
 
-        Public Sub Add(ByVal row As UltraGridRow)
-            row.Selected = True
-        End Sub
-
         Public Function GetEnumerator() As IEnumerator(Of UltraGridRow) Implements IEnumerable(Of UltraGridRow).GetEnumerator
             Return List.GetEnumerator
         End Function
