@@ -21,8 +21,6 @@ Namespace Infragistics.Win.UltraWinGrid
         [Default] = 0
         Edit = 1
         EditAndSelectText = 2
-        RowSelect = 3
-        CellSelect = 4
     End Enum
 
     Public Enum ScrollBounds
@@ -33,13 +31,11 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Enum ScrollStyle
         [Default] = 0
         Immediate = 1
-        Deferred = 2
     End Enum
 
     Public Enum HeaderClickAction
         [Default] = 0
         [Select] = 1
-        SortSingle = 2
         SortMulti = 3
     End Enum
 
@@ -68,7 +64,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Enum Activation
         AllowEdit = 0
-        ActivateOnly = 1
         NoEdit = 2
         Disabled = 3
     End Enum
@@ -869,10 +864,6 @@ Namespace Infragistics.Win.UltraWinGrid
             _grid.ClearSelection()
         End Sub
 
-        Public Sub Add(ByVal row As UltraGridRow)
-            row.Selected = True
-        End Sub
-
         Public Function GetEnumerator() As IEnumerator(Of UltraGridRow) Implements IEnumerable(Of UltraGridRow).GetEnumerator
             Return List.GetEnumerator
         End Function
@@ -915,20 +906,14 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class InitializeRowEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal row As UltraGridRow, ByVal reInitialize As Boolean)
+        Public Sub New(ByVal row As UltraGridRow)
             Me.Row = row
-            Me.ReInitialize = reInitialize
         End Sub
         Public ReadOnly Property Row As UltraGridRow
-        Public ReadOnly Property ReInitialize As Boolean
     End Class
 
     Public Class ClickCellEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal cell As UltraGridCell)
-            Me.Cell = cell
-        End Sub
-        Public ReadOnly Property Cell As UltraGridCell
     End Class
 
     Public Class AfterSelectChangeEventArgs
@@ -937,10 +922,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Class BandEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal band As UltraGridBand)
-            Me.Band = band
-        End Sub
-        Public ReadOnly Property Band As UltraGridBand
     End Class
 #End Region
 
@@ -1097,7 +1078,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Private Sub RaiseInitializeRow(ByVal r As DataGridViewRow)
             If r.IsNewRow OrElse Not EventManager.IsEnabled(GridEventIds.InitializeRow) Then Return
-            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(WrapRow(r), False))
+            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(WrapRow(r)))
         End Sub
 
         Protected Overrides Sub OnRowsAdded(ByVal e As DataGridViewRowsAddedEventArgs)
@@ -1219,12 +1200,12 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Overrides Sub OnCellClick(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellClick(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not EventManager.IsEnabled(GridEventIds.ClickCell) Then Return
-            RaiseEvent ClickCell(Me, New ClickCellEventArgs(New UltraGridCell(WrapRow(MyBase.Rows(e.RowIndex)), e.ColumnIndex)))
+            RaiseEvent ClickCell(Me, New ClickCellEventArgs)
         End Sub
 
         Protected Overrides Sub OnSorted(ByVal e As EventArgs)
             MyBase.OnSorted(e)
-            If EventManager.IsEnabled(GridEventIds.AfterSortChange) Then RaiseEvent AfterSortChange(Me, New BandEventArgs(DisplayLayout.Bands(0)))
+            If EventManager.IsEnabled(GridEventIds.AfterSortChange) Then RaiseEvent AfterSortChange(Me, New BandEventArgs)
         End Sub
 
         ''' <summary>Shows a column's ValueList: its text, or its picture for picture lists.</summary>

@@ -13,7 +13,6 @@ Namespace Infragistics.Win.UltraWinToolbars
         DefaultForToolType = 0
         ImageOnlyOnToolbars = 1
         ImageAndText = 2
-        TextOnlyAlways = 3
     End Enum
 
     Public Enum DockedPosition
@@ -211,10 +210,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Inherits ToolBase
         Public Sub New(ByVal key As String, Optional ByVal optionSetKey As String = "")
             MyBase.New(key)
-            Me.OptionSetKey = optionSetKey
         End Sub
-
-        Public ReadOnly Property OptionSetKey As String
 
         Public Property Checked As Boolean
             Get
