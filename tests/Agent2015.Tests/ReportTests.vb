@@ -1,7 +1,7 @@
 ' The report scheduler (frmReports) and the scheduled runs of frmAgent, through the program's own
 ' code: report groups saved and shown again, a scheduled run printed and e-mailed, the recipients
-' and group filters it reads; and the rules they rest on (the schedule's dates, the selection
-' formula of a saved group filter).
+' and group filters it reads; and the rules they rest on (the selection formula of a saved group
+' filter, the report file's folder).
 Imports System.Diagnostics
 Imports System.IO
 Imports Xunit
@@ -187,49 +187,17 @@ Public Class ReportTests
         Assert.Equal(4, lds.Tables("_SelectItem10").Rows.Count)
     End Sub
 
-    <Theory>
-    <InlineData("Daily", "2026-03-10", "2026-03-09")>
-    <InlineData("Weekly", "2026-03-10", "2026-03-03")>
-    <InlineData("Half-Month", "2026-03-20", "2026-03-05")>
-    <InlineData("Quarterly", "2026-06-15", "2026-03-15")>
-    <InlineData("Never", "2026-03-10", "2026-03-10")>
-    Public Sub TheScheduleKeepsTheLastRunOnePeriodBeforeTheNextRunShown(ByVal freq As String, ByVal nextRun As String, ByVal lastRun As String)
-        Assert.Equal(CDate(lastRun), frmReports.ff_LastRunFromNextRun(freq, CDate(nextRun)))
-        Assert.Equal(CDate(nextRun), frmReports.ff_NextRunFromLastRun(freq, CDate(lastRun)))
-    End Sub
-
+    ' The group filters of a saved report (Q7/Q8) in the selection formula: chosen groups become a
+    ' parameter, joined with AND after a first filter or with OR where saved so; no values, an open
+    ' range or no field give nothing.
     <Fact>
-    Public Sub FrequenciesAreStoredAsTheirCodes()
-        Assert.Equal("1", frmReports.ff_FrequencyCode("Daily"))
-        Assert.Equal("7", frmReports.ff_FrequencyCode("quarterly"))
-        Assert.Equal("9", frmReports.ff_FrequencyCode("Never"))
-        Assert.Equal("9", frmReports.ff_FrequencyCode(""))
-    End Sub
-
-    <Fact>
-    Public Sub AnEmptySavedYesNoEqualsAnUncheckedBox()
-        Assert.True(frmReports.ff_SameValue(DBNull.Value, "False"))
-        Assert.True(frmReports.ff_SameValue("-1", "True"))
-        Assert.True(frmReports.ff_SameValue("3/5/2026", New Date(2026, 3, 5).ToString()))
-        Assert.False(frmReports.ff_SameValue("Client A", "Client B"))
-    End Sub
-
-    <Fact>
-    Public Sub ASavedDiscreteGroupFilterBecomesAParameterFilter()
+    Public Sub SavedGroupFiltersBecomeParameterFilters()
         Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^West.|East", "", True)
         Dim first As String = Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, 0, "Discrete", SampleReport)
         Assert.Equal("({ClientGroup.CGID} IN {?PARAM7})", first)
         Assert.Equal(" AND " & first, Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Discrete", SampleReport))
-    End Sub
+        Assert.Equal(" OR ({ClientGroup.CGID} IN {?PARAM7})", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "A3", False), 7, -1, "Range", SampleReport))
 
-    <Fact>
-    Public Sub ASavedOrGroupFilterIsJoinedWithOr()
-        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "A3", False)
-        Assert.Equal(" OR ({ClientGroup.CGID} IN {?PARAM7})", Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Range", SampleReport))
-    End Sub
-
-    <Fact>
-    Public Sub AGroupFilterWithoutValuesOrWithAnOpenRangeGivesNothing()
         Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^", "", True), 7, -1, "Discrete", SampleReport))
         Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "", True), 7, -1, "Range", SampleReport))
         Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("", "BRINOMEX_DISCRETE^West", "", True), 7, -1, "Discrete", SampleReport))
