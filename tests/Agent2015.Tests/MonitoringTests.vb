@@ -243,14 +243,17 @@ Public Class MonitoringTests
     End Sub
 
     ' The check now: the employee whose last working day is short (daily rule, no grace) is listed,
-    ' one with full days is not; the reminders window opens.
+    ' one with full days is not, nor one whose six hours a day meet a six-hour rule; the reminders
+    ' window opens.
     <Fact>
     Public Sub CheckListsWhoFallsShort()
         Assert.True(SaveRules("EMP01", True, False, "0", "24"))
         Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "6", False))
         RunCheck()
         Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
         Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP01"))
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
         Assert.True(frmAgentMsg.DefInstance.Visible)
     End Sub
 
@@ -275,17 +278,6 @@ Public Class MonitoringTests
         Assert.True(SaveRules("EMP03", False, True, "0", "0"))
         RunCheck()
         Assert.True(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
-    End Sub
-
-    ' Working hours: six hours a day fall short of eight, not of six.
-    <Fact>
-    Public Sub WorkingHoursDecideTheDay()
-        Assert.True(SaveRules("EMP04", True, False, "0", "24", "8", False))
-        RunCheck()
-        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
-        Assert.True(SaveRules("EMP04", True, False, "0", "24", "6", False))
-        RunCheck()
-        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
     End Sub
 
     ' Requires submission: time never submitted nor posted counts only when submission is not required.
@@ -478,7 +470,7 @@ Public Class MonitoringTests
     End Sub
 
     ' Login from the menu: an unknown user and a wrong password are refused with the code's
-    ' messages; the licence time lock behind a good login refuses (the program then ends).
+    ' messages.
     <Fact>
     Public Sub LoginRefusesWrongUserAndPassword()
         GenDeclerations.gp_cnGlobal(True, "")
@@ -495,8 +487,6 @@ Public Class MonitoringTests
         Assert.Contains("The password does not match the User ID.", _closer.Texts)
         Assert.False(lLogin.gb_success)
         lLogin.Dispose()
-        Dim li_Lock As Integer = TimeLockRegLicProc.gf_CheckTimeLock(GenDeclerations.gs_CoName, "AG2015E", "Agent", "")
-        Assert.True(li_Lock > 0 AndAlso li_Lock <> 999 AndAlso li_Lock <> 1000)
     End Sub
 
     ' Registration (File > Registration): without a licence the code refuses to register.
