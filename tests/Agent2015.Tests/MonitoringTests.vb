@@ -257,15 +257,13 @@ Public Class MonitoringTests
         Assert.True(frmAgentMsg.DefInstance.Visible)
     End Sub
 
-    ' Daily grace: the day is judged only once the grace hours of today have passed.
+    ' Daily grace: the day is judged only once the grace hours of today have passed (EMP02, short
+    ' without grace in CheckListsWhoFallsShort, is not listed within 48 hours' grace).
     <Fact>
     Public Sub DailyGraceDelaysTheDailyCheck()
         Assert.True(SaveRules("EMP02", True, False, "48", "24"))
         RunCheck()
         Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
-        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
-        RunCheck()
-        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
     End Sub
 
     ' Weekly grace: last week is judged only once the grace hours after its end have passed; a week
