@@ -436,6 +436,15 @@ Public Class MonitoringTests
         lNext.Dispose()
     End Sub
 
+    ' Tools > Turn off scheduled reports: the state is kept in the settings, on and off again.
+    <Fact>
+    Public Sub ScheduledReportsAreTurnedOffAndOn()
+        ToolItem("kScheduledReportsOff").PerformClick()
+        Assert.Equal("True", regDeclarations.gf_GetRegSetting("ScheduledReportsOff", ""))
+        ToolItem("kScheduledReportsOff").PerformClick()
+        Assert.Equal("False", regDeclarations.gf_GetRegSetting("ScheduledReportsOff", ""))
+    End Sub
+
     ' Licensing and user management: the supervisor gets the user-management window, another user
     ' is told why not.
     <Fact>
