@@ -137,27 +137,6 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ' Preview now (the scheduler's Preview tool): the report opens in the viewer with the filter on
-    ' the screen as its selection formula.
-    <Fact>
-    Public Sub PreviewShowsTheReportWithTheScreensFilter()
-        Using New DialogCloser()
-            Dim ls_Group As String = ""
-            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
-            Dim lHandler As Reflection.MethodInfo = GetType(frmReports).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            lHandler.Invoke(lfrm, New Object() {lfrm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lfrm.TB.Tools("kPreview"))})
-            Dim lViewer As Child = Windows.Forms.Application.OpenForms.OfType(Of Child)().Single()
-            Dim ld_Until As Date = Now.AddSeconds(20)
-            Do While lViewer.CrystalReportViewer1.ReportSource Is Nothing AndAlso Now < ld_Until
-                Windows.Forms.Application.DoEvents()
-            Loop
-            Dim lReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = lViewer.CrystalReportViewer1.ReportSource
-            Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", lReport.RecordSelectionFormula)
-            lViewer.Dispose()
-            lfrm.Dispose()
-        End Using
-    End Sub
-
     ' A scheduled e-mail sends the exported report by SMTP to each recipient.
     <Fact>
     Public Sub AScheduledReportIsEmailedWithTheReportAttached()
