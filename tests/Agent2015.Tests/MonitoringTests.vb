@@ -65,8 +65,10 @@ Public Class MonitoringTests
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
         If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
         Directory.Delete(_folder, True)
+        ' Values the test added are deleted one by one (deleting the keys races with Mono's delayed
+        ' write of the key files).
         For Each lRoot In RegistryRoots()
-            lRoot.Item1.DeleteSubKeyTree(lRoot.Item2, False)
+            ClearRegistry(lRoot.Item1, lRoot.Item2)
         Next
         For Each lValue In _registry
             Using lKey As Microsoft.Win32.RegistryKey = lValue.Item1.CreateSubKey(lValue.Item2)
@@ -90,6 +92,18 @@ Public Class MonitoringTests
         Next
         Return lRoots
     End Function
+
+    Private Sub ClearRegistry(ByVal pHive As Microsoft.Win32.RegistryKey, ByVal pPath As String)
+        Using lKey As Microsoft.Win32.RegistryKey = pHive.OpenSubKey(pPath, True)
+            If lKey Is Nothing Then Return
+            For Each ls_Name As String In lKey.GetValueNames()
+                If Not _registry.Exists(Function(v) v.Item1 Is pHive AndAlso v.Item2 = pPath AndAlso v.Item3 = ls_Name) Then lKey.DeleteValue(ls_Name, False)
+            Next
+            For Each ls_Sub As String In lKey.GetSubKeyNames()
+                ClearRegistry(pHive, pPath & "\" & ls_Sub)
+            Next
+        End Using
+    End Sub
 
     Private Sub SaveRegistry(ByVal pHive As Microsoft.Win32.RegistryKey, ByVal pPath As String)
         Using lKey As Microsoft.Win32.RegistryKey = pHive.OpenSubKey(pPath)
