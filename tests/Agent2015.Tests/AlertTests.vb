@@ -50,6 +50,9 @@ Public Class AlertTests
         clsBQAlert.pUseForEmail = "SMTP"
         clsBQAlert.pSMTPServer = "127.0.0.1"
         clsBQAlert.pSMTPFromEmailAddress = "agent@example.com"
+        ' The alert types are loaded into a new alert database only when their XML is newer than
+        ' the last load an earlier test noted.
+        regDeclarations.gf_SaveRegSetting("AL2015", "GENERAL", "XMLLastUpdated", "01/01/2009")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
