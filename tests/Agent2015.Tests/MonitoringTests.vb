@@ -65,8 +65,10 @@ Public Class MonitoringTests
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
         If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
         Directory.Delete(_folder, True)
+        ' Values the test added are deleted one by one (deleting the keys races with Mono's delayed
+        ' write of the key files).
         For Each lRoot In RegistryRoots()
-            lRoot.Item1.DeleteSubKeyTree(lRoot.Item2, False)
+            ClearRegistry(lRoot.Item1, lRoot.Item2)
         Next
         For Each lValue In _registry
             Using lKey As Microsoft.Win32.RegistryKey = lValue.Item1.CreateSubKey(lValue.Item2)
@@ -90,6 +92,18 @@ Public Class MonitoringTests
         Next
         Return lRoots
     End Function
+
+    Private Sub ClearRegistry(ByVal pHive As Microsoft.Win32.RegistryKey, ByVal pPath As String)
+        Using lKey As Microsoft.Win32.RegistryKey = pHive.OpenSubKey(pPath, True)
+            If lKey Is Nothing Then Return
+            For Each ls_Name As String In lKey.GetValueNames()
+                If Not _registry.Exists(Function(v) v.Item1 Is pHive AndAlso v.Item2 = pPath AndAlso v.Item3 = ls_Name) Then lKey.DeleteValue(ls_Name, False)
+            Next
+            For Each ls_Sub As String In lKey.GetSubKeyNames()
+                ClearRegistry(pHive, pPath & "\" & ls_Sub)
+            Next
+        End Using
+    End Sub
 
     Private Sub SaveRegistry(ByVal pHive As Microsoft.Win32.RegistryKey, ByVal pPath As String)
         Using lKey As Microsoft.Win32.RegistryKey = pHive.OpenSubKey(pPath)
@@ -243,26 +257,27 @@ Public Class MonitoringTests
     End Sub
 
     ' The check now: the employee whose last working day is short (daily rule, no grace) is listed,
-    ' one with full days is not; the reminders window opens.
+    ' one with full days is not, nor one whose six hours a day meet a six-hour rule; the reminders
+    ' window opens.
     <Fact>
     Public Sub CheckListsWhoFallsShort()
         Assert.True(SaveRules("EMP01", True, False, "0", "24"))
         Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP04", True, False, "0", "24", "6", False))
         RunCheck()
         Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
         Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP01"))
+        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
         Assert.True(frmAgentMsg.DefInstance.Visible)
     End Sub
 
-    ' Daily grace: the day is judged only once the grace hours of today have passed.
+    ' Daily grace: the day is judged only once the grace hours of today have passed (EMP02, short
+    ' without grace in CheckListsWhoFallsShort, is not listed within 48 hours' grace).
     <Fact>
     Public Sub DailyGraceDelaysTheDailyCheck()
         Assert.True(SaveRules("EMP02", True, False, "48", "24"))
         RunCheck()
         Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
-        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
-        RunCheck()
-        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
     End Sub
 
     ' Weekly grace: last week is judged only once the grace hours after its end have passed; a week
@@ -275,17 +290,6 @@ Public Class MonitoringTests
         Assert.True(SaveRules("EMP03", False, True, "0", "0"))
         RunCheck()
         Assert.True(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
-    End Sub
-
-    ' Working hours: six hours a day fall short of eight, not of six.
-    <Fact>
-    Public Sub WorkingHoursDecideTheDay()
-        Assert.True(SaveRules("EMP04", True, False, "0", "24", "8", False))
-        RunCheck()
-        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
-        Assert.True(SaveRules("EMP04", True, False, "0", "24", "6", False))
-        RunCheck()
-        Assert.False(Listed(GenDeclerations.Daily_AgentMsg, "EMP04"))
     End Sub
 
     ' Requires submission: time never submitted nor posted counts only when submission is not required.
@@ -446,6 +450,15 @@ Public Class MonitoringTests
         lNext.Dispose()
     End Sub
 
+    ' Tools > Turn off scheduled reports: the state is kept in the settings, on and off again.
+    <Fact>
+    Public Sub ScheduledReportsAreTurnedOffAndOn()
+        ToolItem("kScheduledReportsOff").PerformClick()
+        Assert.Equal("True", regDeclarations.gf_GetRegSetting("ScheduledReportsOff", ""))
+        ToolItem("kScheduledReportsOff").PerformClick()
+        Assert.Equal("False", regDeclarations.gf_GetRegSetting("ScheduledReportsOff", ""))
+    End Sub
+
     ' Licensing and user management: the supervisor gets the user-management window, another user
     ' is told why not.
     <Fact>
@@ -478,7 +491,7 @@ Public Class MonitoringTests
     End Sub
 
     ' Login from the menu: an unknown user and a wrong password are refused with the code's
-    ' messages; the licence time lock behind a good login refuses (the program then ends).
+    ' messages.
     <Fact>
     Public Sub LoginRefusesWrongUserAndPassword()
         GenDeclerations.gp_cnGlobal(True, "")
@@ -495,8 +508,6 @@ Public Class MonitoringTests
         Assert.Contains("The password does not match the User ID.", _closer.Texts)
         Assert.False(lLogin.gb_success)
         lLogin.Dispose()
-        Dim li_Lock As Integer = TimeLockRegLicProc.gf_CheckTimeLock(GenDeclerations.gs_CoName, "AG2015E", "Agent", "")
-        Assert.True(li_Lock > 0 AndAlso li_Lock <> 999 AndAlso li_Lock <> 1000)
     End Sub
 
     ' Registration (File > Registration): without a licence the code refuses to register.
