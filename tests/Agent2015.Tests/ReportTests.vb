@@ -203,6 +203,22 @@ Public Class ReportTests
         Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("", "BRINOMEX_DISCRETE^West", "", True), 7, -1, "Discrete", SampleReport))
     End Sub
 
+    ' A filter's pick list on a report database that is a SQL Server catalog takes the SQL Server
+    ' form of its query (CASE where the Jet form has IIF).
+    <Fact>
+    Public Sub APickListOnASqlServerCatalogTakesItsCaseForm()
+        MakeBillingDB()
+        Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Path.Combine(_folder, "sql"))
+        Try
+            Dim ls_SQL As String = Repdeclarations.fp_SetSQL(mdlGCustomLabels.gs_ActivityCode_CusLabels(0) & " Billable", "1", "SQL")(0)
+            Assert.StartsWith("SELECT DISTINCT CASE", ls_SQL)
+            Dim ldt As DataTable = mdlMain.gf_GetDataTable(ls_SQL, "Provider=SQLOLEDB;Data Source=(local);Initial Catalog=Sample;Integrated Security = SSPI;")
+            Assert.Contains("Yes (Billable Activities Only)", ldt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+        Finally
+            Environment.SetEnvironmentVariable("AGENT_SQLSERVER_DIR", Nothing)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AReportFileIsFoundInTheReportsFolderOrItsSubfolders()
         Directory.CreateDirectory(Path.Combine(_folder, "Billing"))
