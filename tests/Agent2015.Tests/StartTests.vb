@@ -149,6 +149,53 @@ Public Class StartTests
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
 
+    ' The start-up wizard run to Finish as a user would: Access, the billing database, the new
+    ' Agent database, a user with daily reminders and Saturday hours. Finish stores the settings
+    ' and adds the user's Agent row. Next on the company step runs the licence check, so the test
+    ' goes from there to the Agent database step itself.
+    <Fact>
+    Public Sub StartupWizardFinishStoresSettingsAndUser()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
+        MakeAgentDB()
+        Dim lForm As New FrmStartUp
+        Using New DialogCloser()
+            lForm.Show()
+            ClickWizard(lForm, "kNext")
+            lForm.optOpenAccess.Checked = True
+            ClickWizard(lForm, "kNext")
+            lForm.txtBQFile.Text = ls_Bill
+            ClickWizard(lForm, "kNext")
+            Assert.Equal("CoName", lForm.UltraTabControl1.SelectedTab.Key)
+            lForm.UltraTabControl1.SelectedTab = lForm.UltraTabControl1.Tabs("AgentDF")
+            ClickWizard(lForm, "kNext")
+            lForm.cmbAPUsers.Text = "EMP02"
+            ClickWizard(lForm, "kNext")
+            lForm.chkDaily.Checked = True
+            lForm.txtDailyGrace.Text = "2"
+            ClickWizard(lForm, "kNext")
+            lForm.chkDaySat.Checked = True
+            lForm.txtSatHrs.Text = "4"
+            For li_Step As Integer = 1 To 4
+                ClickWizard(lForm, "kNext")
+            Next
+            Assert.Equal("Finish", lForm.UltraTabControl1.SelectedTab.Key)
+            ClickWizard(lForm, "kFinish")
+        End Using
+        Assert.Equal(ls_Bill, AgentAlertDll2015.regDeclarations.gf_GetRegSetting("Database", ""))
+        Assert.Equal("JET", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("DataProvider", ""))
+        Assert.Equal("1", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("Load_Wizard", "0"))
+        Assert.Equal("EMP02", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("UserID", ""))
+        Dim lRows As DataTable = mdlMain.gf_GetDataTable("SELECT EmployeeID, frequency, DailyGrace, WeeklyGrace, wdSaturday, HrsOnSat, HrsOnMon FROM Agent", GenDeclerations.ConAG)
+        Assert.Equal(1, lRows.Rows.Count)
+        Assert.Equal("EMP02|3|2|24|1|4|8", String.Join("|", lRows.Rows(0).ItemArray))
+    End Sub
+
+    ''' <summary>A click of a toolbar tool of the start-up wizard, as its toolbar hands it to the form.</summary>
+    Private Shared Sub ClickWizard(ByVal pForm As FrmStartUp, ByVal pKey As String)
+        Dim lHandler As Reflection.MethodInfo = GetType(FrmStartUp).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
+    End Sub
+
     ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
     ' no rule) go in the first list, the others in the second.
     <Fact>
