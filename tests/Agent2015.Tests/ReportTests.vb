@@ -4,6 +4,7 @@
 ' filter, the report file's folder).
 Imports System.Diagnostics
 Imports System.IO
+Imports System.Windows.Forms
 Imports Xunit
 Imports Agent2015
 
@@ -24,6 +25,14 @@ Public Class ReportTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The viewers and the scheduler the test opened (disposed, not closed, so the scheduler's
+        ' open flag is cleared here), and the main window the code made on its own.
+        For Each lForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f Is Child OrElse TypeOf f Is frmReports).ToList()
+            If TypeOf lForm Is Child Then lForm.Close()
+            lForm.Dispose()
+        Next
+        GenDeclerations.gb_FrmReports = False
+        Agent2015.My.MyProject.Forms.frmAgent = Nothing
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
         If GenDeclerations.cnGlobal.State <> ConnectionState.Closed Then GenDeclerations.cnGlobal.Close()
         Directory.Delete(_folder, True)
@@ -225,6 +234,64 @@ Public Class ReportTests
         File.WriteAllText(Path.Combine(_folder, "Billing", "Invoice.rpt"), "")
         Assert.Equal(Path.Combine(_folder, "Billing", "Invoice.rpt"), Repdeclarations.gf_GetCorrectPath(_folder, "\Invoice.rpt"))
         Assert.Equal("", Repdeclarations.gf_GetCorrectPath(_folder, "\Missing.rpt"))
+    End Sub
+
+    ' Database Options: another billing database (Access) applied to the chosen group's report is
+    ' saved in its Report row (DBName, IsBQDB 1) and the report's saved filter values are cleared.
+    <Fact>
+    Public Sub AnAccessDatabaseAppliedToAGroupIsSavedForItsReport()
+        Using New DialogCloser()
+            Dim ls_Group As String = ""
+            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
+            Dim ls_Other As String = TestSupport.MakeBillingDB(Path.Combine(_folder, "other"))
+            lfrm.ssTab.Tabs("Database Options").Selected = True
+            lfrm.txtDBName.Text = ls_Other
+            lfrm.ApplyAccess.PerformClick()
+            Dim ldt As DataTable = mdlMain.gf_GetDataTable("SELECT DBName, IsBQDB, Q3From FROM Report WHERE GroupID=" & ls_Group, GenDeclerations.gs_ConnectAgent)
+            Assert.Equal(ls_Other, CStr(ldt.Rows(0)("DBName")))
+            Assert.Equal(1, CInt(ldt.Rows(0)("IsBQDB")))
+            Assert.Equal("", CStr(ldt.Rows(0)("Q3From")))
+        End Using
+    End Sub
+
+    ' The search box of the scheduler's toolbar finds a report file in the file list.
+    <Fact>
+    Public Sub TheSearchBoxFindsAReportFile()
+        Directory.CreateDirectory(Path.Combine(_folder, "Reports"))
+        File.WriteAllText(Path.Combine(_folder, "Reports", "Invoice.rpt"), "")
+        Using New DialogCloser()
+            Dim ls_Group As String = ""
+            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
+            lfrm.gridFileList.ActiveRow = lfrm.gridFileList.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) r.Cells(0).Text = "Hours.rpt")
+            CType(lfrm.TB.Tools("kSearch"), Infragistics.Win.UltraWinToolbars.TextBoxTool).Text = "Invoice"
+            ClickTool(lfrm, "kSearch")
+            Assert.Equal("Invoice.rpt", lfrm.gridFileList.ActiveRow.Cells(0).Text)
+        End Using
+    End Sub
+
+    ' Preview shows the report in the viewer window with the screen's filter as its selection formula.
+    <Fact>
+    Public Sub PreviewShowsTheReportWithTheScreensFilter()
+        Using New DialogCloser()
+            Dim ls_Group As String = ""
+            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
+            ClickTool(lfrm, "kPreview")
+            Dim lviewer As CrystalDecisions.Windows.Forms.CrystalReportViewer = Nothing
+            Dim ld_Until As Date = Now.AddSeconds(20)
+            Do Until (lviewer IsNot Nothing AndAlso lviewer.Controls(0).Text <> "") OrElse Now > ld_Until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+                Dim lchild As Child = Application.OpenForms.OfType(Of Child)().FirstOrDefault()
+                If lchild IsNot Nothing Then lviewer = lchild.CrystalReportViewer1
+            Loop
+            Assert.Contains("Hours.rpt", lviewer.Controls(0).Text)
+            Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", lviewer.Controls(0).Text)
+        End Using
+    End Sub
+
+    Private Shared Sub ClickTool(ByVal pForm As frmReports, ByVal pKey As String)
+        Dim lHandler As Reflection.MethodInfo = GetType(frmReports).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
 
     ''' <summary>A saved Report row with group filter 7 only (not read from a database).</summary>
