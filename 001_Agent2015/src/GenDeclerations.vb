@@ -267,6 +267,7 @@ Friend Module GenDeclerations
                 Return lCmd.ExecuteScalar() & ""
             End Using
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "gf_GetSettings", False)
             Return ""
         End Try
     End Function
@@ -292,6 +293,7 @@ Friend Module GenDeclerations
             If li_Pos = 0 Then Return False
             Return Mid(ls_Settings, li_Pos + 1, 1) = "1"
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "isSecurityOn", False)
             Return False
         End Try
     End Function

@@ -139,10 +139,10 @@ Partial Module Repdeclarations
     ''' <summary>
     ''' Scheduled-run form of frmReports.fp_MakeGroupDiscreteDataTable: from a saved Report row it
     ''' fills the member IDs of the chosen groups of filter 7 (table _SelectItem10) or 8
-    ''' (_SelectItem11) into pDSFilters, on the report database (ls_ConnectStringForReports). The
+    ''' (_SelectItem11) into ds_Filters, on the report database (ls_ConnectStringForReports). The
     ''' row's QnFrom holds "BRINOMEX_RANGE^from" (with QnTo) or "BRINOMEX_DISCRETE^id.|id...".
     ''' </summary>
-    Public Sub fp_MakeGroupDiscreteDataTableTimer(ByVal pRow As DataRow, ByVal pFilterType As String, ByVal pFilterNum As Short, ByRef pDSFilters As DataSet)
+    Public Sub fp_MakeGroupDiscreteDataTableTimer(ByVal pRow As DataRow, ByVal pFilterType As String, ByVal pFilterNum As Short)
         Dim ls_TableName As String = If(pFilterNum = 7, "_SelectItem10", "_SelectItem11")
         Dim ls_Field As String = gf_GetReportFieldEasyName(pRow("Q" & pFilterNum & "Field") & "", "") & ""
         Dim ls_Values() As String = ff_SavedFilterValues(pRow("Q" & pFilterNum & "From") & "")
@@ -190,9 +190,8 @@ Partial Module Repdeclarations
             Dim lTable As New DataTable(ls_TableName)
             Dim lAdapter As New OleDbDataAdapter(lCmd)
             lAdapter.Fill(lTable)
-            If pDSFilters Is Nothing Then pDSFilters = New DataSet
-            If pDSFilters.Tables(ls_TableName) IsNot Nothing Then pDSFilters.Tables.Remove(ls_TableName)
-            pDSFilters.Tables.Add(lTable)
+            If ds_Filters.Tables(ls_TableName) IsNot Nothing Then ds_Filters.Tables.Remove(ls_TableName)
+            ds_Filters.Tables.Add(lTable)
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, "fp_MakeGroupDiscreteDataTableTimer", False)
         Finally
@@ -230,6 +229,7 @@ Partial Module Repdeclarations
             End If
             Return ls_Filter
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "ff_CheckFilterStringTimer_GROUP", False)
             Return ""
         End Try
     End Function

@@ -1584,9 +1584,4 @@ Exit_Function:
         End Try
     End Sub
 
-    ''' <summary>The group filter tables of a scheduled report go into ds_Filters.</summary>
-    Public Sub fp_MakeGroupDiscreteDataTableTimer(ByVal pRow As DataRow, ByVal pFilterType As String, ByVal pFilterNum As Short)
-        fp_MakeGroupDiscreteDataTableTimer(pRow, pFilterType, pFilterNum, ds_Filters)
-    End Sub
-
 End Module

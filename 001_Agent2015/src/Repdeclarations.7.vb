@@ -117,8 +117,7 @@ EXIT_FUNCTION:
         Dim bIsNumeric As Boolean
 
         Dim g As Guid
-        ' Each object is created from its COM class ID. The cast throws if the ID does not produce
-        ' the named type.
+        ' Each object is created new; the Guid before it names its COM class.
         g = New Guid("59014BBC-B7AC-4320-95D1-8CE01872C196")
         paramField = New CrystalDecisions.ReportAppServer.DataDefModel.ParameterField
         g = New Guid("DE663703-0A3B-4A9E-85C1-785C3FD8C61A")

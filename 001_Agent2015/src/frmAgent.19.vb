@@ -35,18 +35,33 @@ Partial Public Class frmAgent
     ''' commas; empty addresses are left out. Nothing for blank input or after an error.
     ''' </summary>
     Public Function ff_groupEmailAddresses(ByVal ls_EmailGroups As String) As String
+        Return ff_EmpEmailAddresses("SELECT Employee.EmpEmail FROM Employee INNER JOIN EmployeeGroupDetail ON Employee.EmployeeID = EmployeeGroupDetail.EmployeeID " & _
+                                    "WHERE EmployeeGroupDetail.EGID IN ({0});", ls_EmailGroups, "ff_groupEmailAddresses")
+    End Function
+
+    ''' <summary>
+    ''' The e-mail addresses of the employees holding any of the comma-separated titles, joined
+    ''' with commas. Nothing for blank input or after an error.
+    ''' </summary>
+    Public Function ff_titleEmpAddresses(ByVal ls_EmailTitles As String) As String
+        Return ff_EmpEmailAddresses("SELECT Employee.EmpEmail FROM Employee WHERE EmpTitle IN ({0});", ls_EmailTitles, "ff_titleEmpAddresses")
+    End Function
+
+    ''' <summary>
+    ''' The non-empty EmpEmail values that pSQL reads, its IN list ({0}) filled from the
+    ''' comma-separated values of pList, joined with commas; errors are shown under pTitle.
+    ''' </summary>
+    Private Function ff_EmpEmailAddresses(ByVal pSQL As String, ByVal pList As String, ByVal pTitle As String) As String
         Dim rs As OleDbDataReader = Nothing
         Try
-            If MyTrim(ls_EmailGroups) = "" Then Exit Function
-            Dim larr_Groups As String() = Split(ls_EmailGroups, ",")
+            If MyTrim(pList) = "" Then Exit Function
             Dim ls_InClause As String = ""
             Dim lcmd As New OleDbCommand("", cnGlobal)
-            For Each ls_Group As String In larr_Groups
+            For Each ls_Value As String In Split(pList, ",")
                 ls_InClause = ls_InClause & If(ls_InClause = "", "?", ",?")
-                lcmd.Parameters.AddWithValue("?", ls_Group.Trim())
+                lcmd.Parameters.AddWithValue("?", ls_Value.Trim())
             Next
-            lcmd.CommandText = "SELECT Employee.EmpEmail FROM Employee INNER JOIN EmployeeGroupDetail ON Employee.EmployeeID = EmployeeGroupDetail.EmployeeID " & _
-                               "WHERE EmployeeGroupDetail.EGID IN (" & ls_InClause & ");"
+            lcmd.CommandText = String.Format(pSQL, ls_InClause)
             If cnGlobal.State <> ConnectionState.Open Then cnGlobal.Open()
             Dim ls_AddressList As String = ""
             rs = lcmd.ExecuteReader()
@@ -58,38 +73,7 @@ Partial Public Class frmAgent
             lcmd.Dispose()
             Return ls_AddressList
         Catch ex As Exception
-            gp_ExceptionHandler(ex, False, "ff_groupEmailAddresses", True)
-        Finally
-            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' The e-mail addresses of the employees holding any of the comma-separated titles, in the
-    ''' order of the titles, joined with commas. Nothing for blank input or after an error.
-    ''' </summary>
-    Public Function ff_titleEmpAddresses(ByVal ls_EmailTitles As String) As String
-        Dim rs As OleDbDataReader = Nothing
-        Try
-            If MyTrim(ls_EmailTitles) = "" Then Exit Function
-            Dim ls_AddressList As String = ""
-            Dim lcmd As New OleDbCommand("SELECT Employee.EmpEmail FROM Employee WHERE EmpTitle = ?;", cnGlobal)
-            If cnGlobal.State <> ConnectionState.Open Then cnGlobal.Open()
-            For Each ls_Title As String In Split(ls_EmailTitles, ",")
-                lcmd.Parameters.Clear()
-                lcmd.Parameters.AddWithValue("?", ls_Title.Trim())
-                rs = lcmd.ExecuteReader()
-                Do While rs.Read()
-                    If Not IsDBNull(rs("EmpEmail")) AndAlso rs("EmpEmail") & "" <> "" Then
-                        ls_AddressList = ls_AddressList & If(ls_AddressList = "", "", ",") & rs("EmpEmail")
-                    End If
-                Loop
-                rs.Close()
-            Next
-            lcmd.Dispose()
-            Return ls_AddressList
-        Catch ex As Exception
-            gp_ExceptionHandler(ex, False, "ff_titleEmpAddresses", True)
+            gp_ExceptionHandler(ex, False, pTitle, True)
         Finally
             If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
         End Try

@@ -31,6 +31,7 @@ Partial Class frmAgent
         Dim ButtonTool5 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kSave")
         Dim ButtonTool6 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kRefresh")
         Dim ButtonTool7 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("mnuExit")
+        Dim ButtonTool66 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("kDelete")
         Dim ButtonTool8 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("mnuStartupWizard")
         Dim Appearance6 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
         Dim ButtonTool9 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("mnuLicUsr")
@@ -2428,7 +2429,7 @@ Partial Class frmAgent
         ButtonTool2.InstanceProps.IsFirstInGroup = True
         ButtonTool4.InstanceProps.IsFirstInGroup = True
         ButtonTool5.InstanceProps.IsFirstInGroup = True
-        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, PopupMenuTool6, ButtonTool2, ButtonTool3, ButtonTool4, ButtonTool5, New Infragistics.Win.UltraWinToolbars.ButtonTool("kDelete"), ButtonTool6, ButtonTool7})
+        UltraToolbar2.NonInheritedTools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, PopupMenuTool6, ButtonTool2, ButtonTool3, ButtonTool4, ButtonTool5, ButtonTool66, ButtonTool6, ButtonTool7})
         UltraToolbar2.Settings.CaptionPlacement = Infragistics.Win.TextPlacement.Left
         UltraToolbar2.Settings.FillEntireRow = Infragistics.Win.DefaultableBoolean.[True]
         UltraToolbar2.Text = "Toolbar"

@@ -132,7 +132,7 @@ Partial Public Class frmAgent
 #End Region
 
     ''' <summary>
-    ''' Adapter and DataSet fields are Nothing until assigned, so any use before that point throws.
+    ''' Adapter fields and dsGeneral are Nothing until assigned; l_dtSet_Report is created here.
     ''' </summary>
     Private dAdapter_Report As OleDbDataAdapter
     Private l_dtSet_Report As New DataSet

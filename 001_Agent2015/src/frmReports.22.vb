@@ -186,6 +186,7 @@ Partial Public Class frmReports
                ff_NextRunFromLastRun(cmbFreq.Text, CDate(lsched(0)("ProcessOn")).Date) <> CDate(cmbProcessOn.Value).Date Then Return True
             Return False
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "fp_DetectChanges", False)
             Return False
         End Try
     End Function
@@ -218,7 +219,7 @@ Partial Public Class frmReports
     ''' Two stored values are the same when both are empty (an empty saved yes/no counts as no),
     ''' both are the same date, or they are equal as text (yes/no values as True/False).
     ''' </summary>
-    Friend Shared Function ff_SameValue(ByVal pSaved As Object, ByVal pScreen As Object) As Boolean
+    Private Shared Function ff_SameValue(ByVal pSaved As Object, ByVal pScreen As Object) As Boolean
         Dim ls_Saved As String = If(pSaved Is DBNull.Value Or pSaved Is Nothing, "", CStr(pSaved)).Trim
         Dim ls_Screen As String = If(pScreen Is DBNull.Value Or pScreen Is Nothing, "", CStr(pScreen)).Trim
         If ls_Saved = ls_Screen Then Return True
@@ -331,7 +332,7 @@ Partial Public Class frmReports
     ''' <summary>
     ''' The stored code "1" (Daily) to "9" (Never) of a frequency name; "9" for a blank or unknown name.
     ''' </summary>
-    Friend Shared Function ff_FrequencyCode(ByVal pFrequency As String) As String
+    Private Shared Function ff_FrequencyCode(ByVal pFrequency As String) As String
         For li As Integer = 0 To fs_Frequencies.Length - 1
             If String.Compare(fs_Frequencies(li), pFrequency.Trim, True) = 0 Then Return CStr(li + 1)
         Next
@@ -343,7 +344,7 @@ Partial Public Class frmReports
     ''' (Daily 1 day, Weekly 7, Bi-Weekly 14, Half-Month 15, Monthly 1 month ... Yearly 12 months).
     ''' Never keeps the date.
     ''' </summary>
-    Friend Shared Function ff_LastRunFromNextRun(ByVal pFrequency As String, ByVal pNextRun As Date) As Date
+    Private Shared Function ff_LastRunFromNextRun(ByVal pFrequency As String, ByVal pNextRun As Date) As Date
         Select Case pFrequency.Trim.ToUpper
             Case "DAILY" : Return pNextRun.AddDays(-1)
             Case "WEEKLY" : Return pNextRun.AddDays(-7)
@@ -361,7 +362,7 @@ Partial Public Class frmReports
     ''' The next run fp_RetrieveQuery shows for a last run: one period later; a blank frequency
     ''' shows a year earlier.
     ''' </summary>
-    Friend Shared Function ff_NextRunFromLastRun(ByVal pFrequency As String, ByVal pLastRun As Date) As Date
+    Private Shared Function ff_NextRunFromLastRun(ByVal pFrequency As String, ByVal pLastRun As Date) As Date
         Select Case pFrequency.Trim.ToUpper
             Case "DAILY" : Return pLastRun.AddDays(1)
             Case "WEEKLY" : Return pLastRun.AddDays(7)

@@ -40,6 +40,7 @@ Module mdlGeneral
                 lo_Player.Play()
             End If
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "gp_playSound", False)
         End Try
     End Sub
 

@@ -577,8 +577,8 @@ Partial Module Repdeclarations
 
                 Dim excelType As Guid = New System.Guid("D3E15E5A-9A3E-43A2-8A81-ECA7D3BB78CB")
 
-                ' The object created from this CLSID is cast to ExcelExportFormatOptions. It sets
-                ' per-page areas for Excel export from the viewer.
+                ' ExcelExportFormatOptions (the class of this CLSID) sets per-page areas for Excel
+                ' export from the viewer.
                 Dim formatOptions As CrystalDecisions.ReportAppServer.ReportDefModel.ExcelExportFormatOptions = New CrystalDecisions.ReportAppServer.ReportDefModel.ExcelExportFormatOptions
 
                 Dim clientDoc As CrystalDecisions.ReportAppServer.ClientDoc.ISCDReportClientDocument = Report.ReportClientDocument

@@ -89,6 +89,7 @@ Public Module DAL
             End Using
             Return lDataTable
         Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "gf_GetDataTable", False)
             Return Nothing
         End Try
     End Function

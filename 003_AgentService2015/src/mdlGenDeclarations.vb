@@ -196,6 +196,7 @@ Module mdlGenDeclarations
             End Using
             Return ldt
         Catch ex As Exception
+            WriteToEventLog("gf_GetDataTable - " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "Application")
             Return Nothing
         End Try
     End Function

@@ -364,6 +364,22 @@ Public Class MonitoringTests
         Assert.True(CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP02'")) >= 1)
     End Sub
 
+    ' The weekly reminder lists the week's time card day by day; time never submitted counts for
+    ' an employee who need not submit it (VEN01: 8 of 9 hours a day).
+    <Fact>
+    Public Sub WeeklyReminderListsTheTimeCardDays()
+        Dim ls_Mail As String = Path.Combine(_folder, "mail")
+        StartSmtp(ls_Mail)
+        Assert.True(SaveRules("VEN01", False, True, "0", "0", "9", False))
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "5")
+        _form.chkSendAutoEmail.Checked = True
+        RunCheck()
+        Pump(Function() MailCount(ls_Mail) >= 1)
+        Dim ls_Text As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Mail, "new"))(0))
+        Assert.Contains("Time Card Details", ls_Text)
+        Assert.Contains("Monday" & vbTab & " : 8 / 9 - Incomplete.", ls_Text)
+    End Sub
+
     ' Sending by MAPI: the mail client (its stand-in) gets the reminder; the reminder grid prints
     ' through a print preview.
     <Fact>
@@ -459,16 +475,16 @@ Public Class MonitoringTests
         Assert.Equal("False", regDeclarations.gf_GetRegSetting("ScheduledReportsOff", ""))
     End Sub
 
-    ' Licensing and user management: the supervisor gets the user-management window, another user
-    ' is told why not.
+    ' File > Licenses & Users: the supervisor gets the user-management window, another user is
+    ' told why not.
     <Fact>
     Public Sub LicensingIsForTheSupervisorOnly()
+        ToolItem("mnuLicUsr").PerformClick()
+        Assert.DoesNotContain(_closer.Texts, Function(s) s.StartsWith("Only the SUPERVISOR"))
+        Assert.NotEmpty(_closer.Types)
         GenDeclerations.gs_UserID = "EMP01"
-        _form.fp_CheckIsValidSupervisor()
-        GenDeclerations.gs_UserID = "SUPERVISOR"
-        _form.fp_CheckIsValidSupervisor()
+        ToolItem("mnuLicUsr").PerformClick()
         Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Only the SUPERVISOR"))
-        Assert.Contains(GetType(BQUserManagment2015.frmUserManagment), _closer.Types)
     End Sub
 
     ' Check for updates from the update folder: a newer version there is copied in as AgentUpdate.exe

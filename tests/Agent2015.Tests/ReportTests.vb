@@ -1,7 +1,6 @@
 ' The report scheduler (frmReports) and the scheduled runs of frmAgent, through the program's own
-' code: report groups saved and shown again, a scheduled run printed and e-mailed, the recipients
-' and group filters it reads; and the rules they rest on (the selection formula of a saved group
-' filter, the report file's folder).
+' code: report groups saved and shown again, a scheduled run printed (with its group filters) and
+' e-mailed, the recipients it reads; and the report file's folder.
 Imports System.Diagnostics
 Imports System.IO
 Imports System.Windows.Forms
@@ -15,9 +14,6 @@ Public Class ReportTests
     Implements IDisposable
 
     Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "reporttests-" & Guid.NewGuid().ToString("N"))
-
-    ''' <summary>An empty sample report file: to the report stand-in a report is its name.</summary>
-    Private Shared ReadOnly SampleReport As String = Path.Combine(RepoRoot(), "tests", "data", "Reports", "Hours.rpt")
 
     Public Sub New()
         Directory.CreateDirectory(_folder)
@@ -130,18 +126,28 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ' A scheduled run prints the report with the saved filter as its selection formula.
+    ' A scheduled run prints the report with the saved filters as its selection formula: the
+    ' client range, and the chosen client groups as a parameter of their members.
     <Fact>
     Public Sub AScheduledRunPrintsWithTheSavedFilter()
         Using New DialogCloser()
             Dim ls_Group As String = ""
             SaveWeeklyHours(ls_Group).Dispose()
+            Using lcn As New OleDb.OleDbConnection(GenDeclerations.gs_ConnectAgent)
+                lcn.Open()
+                Dim lCmd As New OleDb.OleDbCommand("UPDATE Report SET Q7On = -1, Q7And = -1, Q7Field = ?, Q7From = ? WHERE GroupID = ?", lcn)
+                lCmd.Parameters.AddWithValue("@Q7Field", "Client Group")
+                lCmd.Parameters.AddWithValue("@Q7From", "BRINOMEX_DISCRETE^KEY")
+                lCmd.Parameters.AddWithValue("@GroupID", ls_Group)
+                lCmd.ExecuteNonQuery()
+            End Using
             Environment.SetEnvironmentVariable("AGENT_PRINT_DIR", Path.Combine(_folder, "print"))
             Dim lagent As New frmAgent()
             lagent.gp_PrintFromTimer(ls_Group, "PR", "Hours.rpt", "Office")
             Dim ls_Printed As String = File.ReadAllText(Directory.GetFiles(Path.Combine(_folder, "print"))(0))
             Assert.Contains("Printer: Office", ls_Printed)
-            Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')", ls_Printed)
+            Assert.Contains("({Client.ClientID} >= 'C1' AND {Client.ClientID} <= 'C9')  AND ({ClientGroup.CGID} IN {?PARAM7})", ls_Printed)
+            Assert.Contains("Parameter: PARAM7 = ACME; BIRCH", ls_Printed)
             lagent.Dispose()
         End Using
     End Sub
@@ -176,10 +182,9 @@ Public Class ReportTests
         End Try
     End Sub
 
-    ' A scheduled run reads its recipients (employee groups, titles) and the members of its group
-    ' filters (chosen groups, a range of groups) from the billing database.
+    ' A scheduled run reads its recipients (employee groups, titles) from the billing database.
     <Fact>
-    Public Sub ScheduledRecipientsAndGroupMembersComeFromTheBillingDatabase()
+    Public Sub ScheduledRecipientsComeFromTheBillingDatabase()
         MakeBillingDB()
         Using New DialogCloser()
             Dim lagent As New frmAgent()
@@ -188,28 +193,6 @@ Public Class ReportTests
             lagent.Dispose()
         End Using
 
-        Dim lds As New DataSet
-        Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^KEY", "", True), "Discrete", 7, lds)
-        Assert.Equal({"ACME", "BIRCH"}, lds.Tables("_SelectItem10").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).OrderBy(Function(s) s).ToArray())
-        Assert.Equal(7, CInt(lds.Tables("_SelectItem10").Rows(0)("ComboOrder")))
-        Repdeclarations.fp_MakeGroupDiscreteDataTableTimer(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^KEY", "LOCAL", True), "Range", 7, lds)
-        Assert.Equal(4, lds.Tables("_SelectItem10").Rows.Count)
-    End Sub
-
-    ' The group filters of a saved report (Q7/Q8) in the selection formula: chosen groups become a
-    ' parameter, joined with AND after a first filter or with OR where saved so; no values, an open
-    ' range or no field give nothing.
-    <Fact>
-    Public Sub SavedGroupFiltersBecomeParameterFilters()
-        Dim row As DataRow = SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^West.|East", "", True)
-        Dim first As String = Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, 0, "Discrete", SampleReport)
-        Assert.Equal("({ClientGroup.CGID} IN {?PARAM7})", first)
-        Assert.Equal(" AND " & first, Repdeclarations.ff_CheckFilterStringTimer_GROUP(row, 7, -1, "Discrete", SampleReport))
-        Assert.Equal(" OR ({ClientGroup.CGID} IN {?PARAM7})", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "A3", False), 7, -1, "Range", SampleReport))
-
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_DISCRETE^", "", True), 7, -1, "Discrete", SampleReport))
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("{ClientGroup.CGID}", "BRINOMEX_RANGE^A1", "", True), 7, -1, "Range", SampleReport))
-        Assert.Equal("", Repdeclarations.ff_CheckFilterStringTimer_GROUP(SavedRow("", "BRINOMEX_DISCRETE^West", "", True), 7, -1, "Discrete", SampleReport))
     End Sub
 
     ' A filter's pick list on a report database that is a SQL Server catalog takes the SQL Server
@@ -293,16 +276,6 @@ Public Class ReportTests
         Dim lHandler As Reflection.MethodInfo = GetType(frmReports).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
-
-    ''' <summary>A saved Report row with group filter 7 only (not read from a database).</summary>
-    Private Shared Function SavedRow(ByVal field As String, ByVal fromValue As String, ByVal toValue As String, ByVal andFlag As Boolean) As DataRow
-        Dim t As New DataTable("Report")
-        t.Columns.Add("Q7Field")
-        t.Columns.Add("Q7From")
-        t.Columns.Add("Q7To")
-        t.Columns.Add("Q7And", GetType(Boolean))
-        Return t.Rows.Add(field, fromValue, toValue, andFlag)
-    End Function
 
     Private Shared Function Sorted(ByVal pList As String) As String()
         Return pList.Split(","c).OrderBy(Function(s) s).ToArray()

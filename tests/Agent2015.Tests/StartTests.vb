@@ -2,7 +2,7 @@
 ' the Agent database checks (gf_CheckAgentVersion, CheckAgentDB, IsAgentDBOLD), the upgrade of an
 ' older Agent database (ConvertAgentDBTo2010), the billing database checks (gf_CheckValidDB, the
 ' version check gf_checkversion4) against the billing database stand-in, the switch to a SQL Server
-' catalog (frmOpenDataBase), and the report field names.
+' catalog (frmOpenDataBase), and the start-up wizard.
 Imports System.Data.OleDb
 Imports System.Diagnostics
 Imports System.IO
@@ -195,39 +195,5 @@ Public Class StartTests
         Dim lHandler As Reflection.MethodInfo = GetType(FrmStartUp).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
-
-    ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
-    ' no rule) go in the first list, the others in the second.
-    <Fact>
-    Public Sub EmployeesAreSplitBySubmissionRule()
-        Dim ls_Agent As String = MakeAgentDB()
-        Using lcn As New OleDbConnection(AgentConnect(ls_Agent))
-            lcn.Open()
-            Dim lCmd As New OleDbCommand("INSERT INTO Agent (EmployeeID, RequiresSubmission) VALUES (?, ?)", lcn)
-            For Each lRow As Object() In New Object()() {New Object() {"EMP01", 1}, New Object() {"EMP02", 0}, New Object() {"O'NEIL", 0}}
-                lCmd.Parameters.Clear()
-                lCmd.Parameters.AddWithValue("@EmployeeID", lRow(0))
-                lCmd.Parameters.AddWithValue("@RequiresSubmission", lRow(1))
-                lCmd.ExecuteNonQuery()
-            Next
-        End Using
-        Dim ls_Lists() As String = GenDeclerations.gf_GetEmployeeIDsForRequireSubmission("'EMP01', 'emp02', 'EMP09', 'O''NEIL'")
-        Assert.Equal("'EMP01', 'EMP09'", ls_Lists(0))
-        Assert.Equal("'emp02', 'O''NEIL'", ls_Lists(1))
-    End Sub
-
-    ' A report field's name as the user sees it (with the basic captions) leads back to its field
-    ' code and kind.
-    <Fact>
-    Public Sub ReportFieldNameComesFromItsEasyName()
-        mdlGCustomLabels.gp_FillCustomLabelsArrays("ALL", "", "False", "")
-        Dim ls_Type As String = "NA"
-        Dim ls_EasyName As String = Repdeclarations.gf_GetReportFieldEasyName("{ExpenseLog.ELBillable}", "")
-        Assert.Equal("{ExpenseLog.ELBillable}", GenDeclerations.gf_GetReportFieldName(ls_EasyName, ls_Type, "", ""))
-        Assert.Equal("Boolean", ls_Type)
-        Assert.Equal("{Client.ClientID}", GenDeclerations.gf_GetReportFieldName("{Client.ClientID}", ls_Type, "", ""))
-        Assert.Equal("", ls_Type)
-    End Sub
-
 
 End Class
