@@ -848,10 +848,10 @@ CloseOff:
 
             SQLStr = " SELECT EmployeeID From WebUsers WHERE Left(Misc1,4)= ?;"
 
-            gp_cnGlobal(True, "")
+            gp_cnGlobal(True, clsBQAlert.pConnectString)
 
             Dim cmd As New OleDbCommand(SQLStr, cnGlobal)
-            cmd.Parameters.AddWithValue("@ProdCode", gs_Prodcode.Substring(0, 4))
+            cmd.Parameters.AddWithValue("@ProdCode", My.Resources.ProductCode.Substring(0, 4))
             Dim lObjScalar As Object = cmd.ExecuteScalar() 'contains value of EmployeeID thats offline
             EmpID = lObjScalar.ToString
             If Not cmd Is Nothing Then

@@ -196,6 +196,28 @@ Public Class StartTests
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
     End Sub
 
+    ' "Agent database not found" > Yes at the start, right after the wizard stored the billing
+    ' database: the start's branch (gf_CreateNewFile, then gp_SaveData), before the start has built
+    ' the billing connection, gives the new database the default Agent row of the first employee of
+    ' the product, with no error box.
+    <Fact>
+    Public Sub NewAgentDatabaseAtTheStartGetsItsAgentRow()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
+        For Each ls_Pair As String() In New String()() {New String() {"Database", ls_Bill}, New String() {"DataProvider", "JET"}, New String() {"CHKSQLSERVER", "0"}}
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg(ls_Pair(0), ls_Pair(1))
+        Next
+        GenDeclerations.gs_ConnectString = ""
+        TimeLockRegLicProc.gs_ProdCode = Nothing
+        AgentAlertDll2015.clsBQAlert.pConnectString = ""
+        Using lCloser As New DialogCloser()
+            MakeAgentDB()
+            mdlMain.gp_SaveData()
+            Assert.Empty(lCloser.Texts)
+        End Using
+        Dim lRows As DataTable = mdlMain.gf_GetDataTable("SELECT EmployeeID, Frequency, WeeklyGrace, wdMonday, HrsOnFri, wdSaturday FROM Agent", GenDeclerations.ConAG)
+        Assert.Equal("EMP01|2|24|1|8|0", String.Join("|", lRows.Rows(0).ItemArray))
+    End Sub
+
     ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
     ' no rule) go in the first list, the others in the second.
     <Fact>
