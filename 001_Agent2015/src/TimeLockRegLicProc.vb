@@ -37,6 +37,7 @@ Module TimeLockRegLicProc
     '                             2 If parameters are incorrect
 
 
+#If NATIVE_TIMELOCK Then ' the vendor's native time lock; without it, stubs/Libraries/BQTimeLock2015.vb
     Declare Function gf_WriteRegKey Lib "BQTimeLock2015.dll" (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef strRegKey As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef strAppCode As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef strAppendChars As String) As Integer
     ''' <summary>
     ''' These Declare functions pass strings as ANSI by reference, so the DLL may write back into
@@ -69,6 +70,7 @@ Module TimeLockRegLicProc
                                                 <MarshalAs(UnmanagedType.VBByRefStr)> ByRef strCoName As String,
                                                 <MarshalAs(UnmanagedType.VBByRefStr)> ByRef strAppCode As String,
                                                 <MarshalAs(UnmanagedType.VBByRefStr)> ByRef strAppendChars As String) As Integer
+#End If
 
 
 #End Region

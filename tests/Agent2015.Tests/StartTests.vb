@@ -218,6 +218,31 @@ Public Class StartTests
         Assert.Equal("EMP01|2|24|1|8|0", String.Join("|", lRows.Rows(0).ItemArray))
     End Sub
 
+    ' File > Registration with a licence key stored in the billing database: the licence check asks
+    ' the time lock, which refuses, so the program says the product must be licensed first (no
+    ' exception box).
+    <Fact>
+    Public Sub RegistrationWithAStoredLicenceIsRefused()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
+        Using lcn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & ls_Bill)
+            lcn.Open()
+            Using lCmd As New Mono.Data.Sqlite.SqliteCommand("INSERT INTO BQLicense (ProductCode, LicKey) VALUES (@p, @k)", lcn)
+                lCmd.Parameters.AddWithValue("@p", "AG2015E")
+                lCmd.Parameters.AddWithValue("@k", "KEY-1234")
+                lCmd.ExecuteNonQuery()
+            End Using
+        End Using
+        GenDeclerations.gp_cnGlobal(True, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password=")
+        GenDeclerations.gp_GetCompanyInfo(GenDeclerations.cnGlobal)
+        Dim lForm As New frmAgent
+        Using lCloser As New DialogCloser()
+            Dim lHandler As Reflection.MethodInfo = GetType(frmAgent).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            lHandler.Invoke(lForm, New Object() {lForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lForm.TB.Tools("mnuRegistration"))})
+            Assert.Contains("Licensing cannot be validated! To Register product needs to be licensed first.", lCloser.Texts)
+        End Using
+        lForm.Dispose()
+    End Sub
+
     ' Time-card totals: employees whose rule requires submitted time (RequiresSubmission not 0, or
     ' no rule) go in the first list, the others in the second.
     <Fact>
