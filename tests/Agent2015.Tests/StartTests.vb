@@ -2,8 +2,7 @@
 ' the Agent database checks (gf_CheckAgentVersion, CheckAgentDB, IsAgentDBOLD), the upgrade of an
 ' older Agent database (ConvertAgentDBTo2010), the billing database checks (gf_CheckValidDB, the
 ' version check gf_checkversion4) against the billing database stand-in, the switch to a SQL Server
-' catalog (frmOpenDataBase), and the start-up wizard.
-Imports System.Data.OleDb
+' catalog (frmOpenDataBase), the start-up wizard, and the time lock's refusal of a stored licence.
 Imports System.Diagnostics
 Imports System.IO
 Imports Xunit
@@ -194,6 +193,53 @@ Public Class StartTests
     Private Shared Sub ClickWizard(ByVal pForm As FrmStartUp, ByVal pKey As String)
         Dim lHandler As Reflection.MethodInfo = GetType(FrmStartUp).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
+    End Sub
+
+    ' "Agent database not found" > Yes at the start, right after the wizard stored the billing
+    ' database: the start's branch (gf_CreateNewFile, then gp_SaveData), before the start has built
+    ' the billing connection, gives the new database the default Agent row of the first employee of
+    ' the product, with no error box.
+    <Fact>
+    Public Sub NewAgentDatabaseAtTheStartGetsItsAgentRow()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
+        For Each ls_Pair As String() In New String()() {New String() {"Database", ls_Bill}, New String() {"DataProvider", "JET"}, New String() {"CHKSQLSERVER", "0"}}
+            AgentAlertDll2015.regDeclarations.gp_WritetoReg(ls_Pair(0), ls_Pair(1))
+        Next
+        GenDeclerations.gs_ConnectString = ""
+        TimeLockRegLicProc.gs_ProdCode = Nothing
+        AgentAlertDll2015.clsBQAlert.pConnectString = ""
+        Using lCloser As New DialogCloser()
+            MakeAgentDB()
+            mdlMain.gp_SaveData()
+            Assert.Empty(lCloser.Texts)
+        End Using
+        Dim lRows As DataTable = mdlMain.gf_GetDataTable("SELECT EmployeeID, Frequency, WeeklyGrace, wdMonday, HrsOnFri, wdSaturday FROM Agent", GenDeclerations.ConAG)
+        Assert.Equal("EMP01|2|24|1|8|0", String.Join("|", lRows.Rows(0).ItemArray))
+    End Sub
+
+    ' File > Registration with a licence key stored in the billing database: the licence check asks
+    ' the time lock, which refuses, so the program says the product must be licensed first (no
+    ' exception box).
+    <Fact>
+    Public Sub RegistrationWithAStoredLicenceIsRefused()
+        Dim ls_Bill As String = MakeBillingDB(_folder)
+        Using lcn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & ls_Bill)
+            lcn.Open()
+            Using lCmd As New Mono.Data.Sqlite.SqliteCommand("INSERT INTO BQLicense (ProductCode, LicKey) VALUES (@p, @k)", lcn)
+                lCmd.Parameters.AddWithValue("@p", "AG2015E")
+                lCmd.Parameters.AddWithValue("@k", "KEY-1234")
+                lCmd.ExecuteNonQuery()
+            End Using
+        End Using
+        GenDeclerations.gp_cnGlobal(True, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Bill & ";Jet OLEDB:Database Password=")
+        GenDeclerations.gp_GetCompanyInfo(GenDeclerations.cnGlobal)
+        Dim lForm As New frmAgent
+        Using lCloser As New DialogCloser()
+            Dim lHandler As Reflection.MethodInfo = GetType(frmAgent).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            lHandler.Invoke(lForm, New Object() {lForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lForm.TB.Tools("mnuRegistration"))})
+            Assert.Contains("Licensing cannot be validated! To Register product needs to be licensed first.", lCloser.Texts)
+        End Using
+        lForm.Dispose()
     End Sub
 
 End Class
