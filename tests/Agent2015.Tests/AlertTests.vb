@@ -110,16 +110,17 @@ Public Class AlertTests
         Return mail
     End Function
 
+    ' Alerts > Set Alerts of a fresh build, as the main window runs it: the alert database ships in
+    ' the Agent program's output folder, so the alert window opens at once, without asking for a file.
     <Fact>
-    Public Sub ShowUICreatesTheMissingAlertDatabaseAndLoadsTheAlertTypes()
-        OpenAlertWindow()
-
-        Assert.True(File.Exists(_alertDB))
-        Assert.Equal(0, AlertRows("SELECT * FROM AlertDetails").Rows.Count)
-        Assert.Equal(16, AlertRows("SELECT * FROM AlertBaseTable").Rows.Count)
-        Dim types As DataTable = AlertRows("SELECT * FROM AlertBaseTable WHERE AlertID = 4")
-        Assert.Equal("Time entries waiting for approval", types.Rows(0)("AlertDescription"))
-        Assert.Equal("Employee.EmpManager", types.Rows(0)("Filter4FieldName"))
+    Public Sub SetAlertsOfAFreshBuildOpensTheAlertWindowWithoutAPrompt()
+        regDeclarations.AppPath = Path.Combine(RepoRoot(), "001_Agent2015", "src", "bin", Path.GetFileName(AppContext.BaseDirectory.TrimEnd("/"c)))
+        Agent2015.GenDeclerations.gs_ConnectString = clsBQAlert.pConnectString
+        Using lCloser As New DialogCloser(), lAgent As New Agent2015.frmAgent()
+            GetType(Agent2015.frmAgent).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lAgent,
+                New Object() {lAgent.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(lAgent.TB.Tools("mnuAlert"))})
+            Assert.Equal(New Type() {GetType(frmAgentAlert)}, lCloser.Types.ToArray())
+        End Using
     End Sub
 
     <Fact>
