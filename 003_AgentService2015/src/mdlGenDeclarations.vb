@@ -112,6 +112,9 @@ Module mdlGenDeclarations
             Agent2015.GenDeclerations.gs_ConnectString = gs_ConnectString
             Agent2015.GenDeclerations.gp_cnGlobal(True, gs_ConnectString)
             Agent2015.GenDeclerations.gp_cnGlobal(False)
+            ' The Agent database too, where they read a report's saved parameters (AGSTable).
+            Agent2015.GenDeclerations.ConAG.ConnectionString = fo_conAG.ConnectionString
+            Agent2015.GenDeclerations.ConAG.Open()
             mdlGCustomLabels.gp_FillCustomLabelsArrays("ALL", "REPORTS", True, gs_ConnectString)
 
             ' Any value other than "MAPI" selects SMTP, as in the desktop program.
