@@ -214,6 +214,7 @@ Partial Module Repdeclarations
         Try
             Dim FromAdr As String = gf_GetRegSetting("EmailFrom", "")
             If FromAdr.Trim = "" Then
+                gp_CheckUserInteractive()
                 MessageBox.Show("Please specify the Outgoing Email Address in the SMTP Settings form!", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
@@ -226,6 +227,7 @@ Partial Module Repdeclarations
             Dim TempSetting As String
             FromAdr = gf_GetRegSetting("EmailFrom", "")
             If FromAdr.Trim = "" Then
+                gp_CheckUserInteractive()
                 MessageBox.Show("Please specify the Outgoing Email Address in the SMTP Settings form!", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
@@ -285,12 +287,14 @@ Partial Module Repdeclarations
                 ' handler.
                 oClient.Send(oMsg)
             Catch ex As Exception
+                gp_CheckUserInteractive()
                 MessageBox.Show("Unable to send email, Please ensure your internet connection is up and credentials are correct", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Try
             End Try
         Catch ExcepType As Exception
             ' The address format error is recognised by its message text.
             If ExcepType.Message.IndexOf("not in the form required ") <> -1 Then
+                gp_CheckUserInteractive()
                 MessageBox.Show("Report cannot be emailed as the email address/addresses provided is/are not in correct email format." & vbCrLf & _
                   "You can provide correct email addresses in report screen.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else

@@ -685,8 +685,10 @@ L1:
         ' Login failures get a credentials message that names the report file. Messages containing
         ' "Invalid" are not shown at all.
         If ls_Msg.IndexOf("Login failed for user") <> -1 Then
+            gp_CheckUserInteractive()
             MessageBox.Show("Database credentials selected for the report" & Chr(13) & Chr(10) & "  (" & ls_ReportFile & ") are incorrect" & Chr(13) & Chr(10) & "Please make sure database credentials selected in " & Chr(34) & "Reports Scheduler-> Database Options Section" & Chr(34) & " for this report are valid.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         ElseIf ls_Msg.IndexOf("Invalid") = -1 Then
+            gp_CheckUserInteractive()
             MessageBox.Show(ls_Msg, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 

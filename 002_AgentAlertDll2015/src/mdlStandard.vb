@@ -30,6 +30,18 @@ Public Module mdlStandard
     End Function
 
     ''' <summary>
+    ''' False in the service (setValues clears it). A service on Windows cannot show a message box:
+    ''' the framework refuses it there (SystemInformation.UserInteractive is False) with the exception
+    ''' gp_CheckUserInteractive throws. Mono reports UserInteractive False everywhere and shows the box.
+    ''' </summary>
+    Public gb_UserInteractive As Boolean = True
+
+    ''' <summary>Called before a message box: throws what the framework throws when gb_UserInteractive is False.</summary>
+    Public Sub gp_CheckUserInteractive()
+        If Not gb_UserInteractive Then Throw New InvalidOperationException("Showing a modal dialog box or form when the application is not running in UserInteractive mode is not a valid operation. Specify the ServiceNotification or DefaultDesktopOnly style to display a notification from a service application.")
+    End Sub
+
+    ''' <summary>
     ''' Reports an error. pDetails adds the source and stack trace; pShowMessage shows it in a
     ''' message box titled pTitle, otherwise it goes to the trace listeners.
     ''' </summary>
@@ -39,6 +51,7 @@ Public Module mdlStandard
             lsMessage = lsMessage & vbNewLine & pException.Source & vbNewLine & pException.StackTrace
         End If
         If pShowMessage Then
+            gp_CheckUserInteractive()
             MessageBox.Show(lsMessage, pTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else
             Trace.WriteLine(pTitle & ": " & lsMessage)

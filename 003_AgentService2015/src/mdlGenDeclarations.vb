@@ -70,6 +70,8 @@ Module mdlGenDeclarations
     ''' </summary>
     Public Function setValues() As Boolean
         Try
+            ' A service shows no message box (see gb_UserInteractive).
+            gb_UserInteractive = False
             gs_ServiceAcc = System.Security.Principal.WindowsIdentity.GetCurrent().Name
 
             ' The billing database, as the desktop program chose it (CHKSQLSERVER "1" = SQL Server).
