@@ -70,6 +70,8 @@ Module mdlGenDeclarations
     ''' </summary>
     Public Function setValues() As Boolean
         Try
+            ' A service shows no message box (see gb_UserInteractive).
+            gb_UserInteractive = False
             gs_ServiceAcc = System.Security.Principal.WindowsIdentity.GetCurrent().Name
 
             ' The billing database, as the desktop program chose it (CHKSQLSERVER "1" = SQL Server).
@@ -112,6 +114,9 @@ Module mdlGenDeclarations
             Agent2015.GenDeclerations.gs_ConnectString = gs_ConnectString
             Agent2015.GenDeclerations.gp_cnGlobal(True, gs_ConnectString)
             Agent2015.GenDeclerations.gp_cnGlobal(False)
+            ' The Agent database too, where they read a report's saved parameters (AGSTable).
+            Agent2015.GenDeclerations.ConAG.ConnectionString = fo_conAG.ConnectionString
+            Agent2015.GenDeclerations.ConAG.Open()
             mdlGCustomLabels.gp_FillCustomLabelsArrays("ALL", "REPORTS", True, gs_ConnectString)
 
             ' Any value other than "MAPI" selects SMTP, as in the desktop program.
