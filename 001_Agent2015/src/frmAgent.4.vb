@@ -112,6 +112,7 @@ Partial Public Class frmAgent
         Dim ll_UserCount As Integer
         Dim lcmd_count As New OleDb.OleDbCommand
         Try
+            gp_cnGlobal(True, "")
             With lcmd_count
                 .Connection = cnGlobal
                 .CommandType = CommandType.Text

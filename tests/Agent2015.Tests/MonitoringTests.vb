@@ -529,11 +529,11 @@ Public Class MonitoringTests
         Assert.True(_form.Visible)
     End Sub
 
-    ' Application Info: the billing application's logged-in users are counted and listed; the
-    ' e-mail method and the application settings reach the registry.
+    ' Application Info: the billing application's logged-in users are counted (the window closed
+    ' the billing connection on load) and listed; the e-mail method and the application settings
+    ' reach the registry.
     <Fact>
     Public Sub ApplicationInfoSettings()
-        GenDeclerations.gp_cnGlobal(True, "")
         _form.TabMain.SelectedTab = _form.TabMain.Tabs("Application Info")
         Assert.Equal("3", _form.txtUsers.Text)
         _form.cmdUsers.PerformClick()
