@@ -44,6 +44,7 @@ Partial Public Class frmAgent
             Dim lfBrowse As New FolderBrowserDialog
             If lfBrowse.ShowDialog() = DialogResult.OK Then
                 txtAutoUpdatefolder.Text = lfBrowse.SelectedPath
+                gs_AutoUpdateFolder = txtAutoUpdatefolder.Text
                 ' The chosen folder is saved right away and again from the text box when the form
                 ' closes.
                 regDeclarations.gf_SaveRegSetting("AG2015", "GENERAL", "UPDATE_FOLDER", txtAutoUpdatefolder.Text.Trim)

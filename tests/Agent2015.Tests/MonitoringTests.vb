@@ -471,8 +471,8 @@ Public Class MonitoringTests
         Assert.Contains(GetType(BQUserManagment2015.frmUserManagment), _closer.Types)
     End Sub
 
-    ' Check for updates from the update folder: a newer version there is copied in as AgentUpdate.exe
-    ' and set to run at the next start.
+    ' Check for updates (Help menu) from the update folder just chosen with the folder button: a
+    ' newer version there is copied in as AgentUpdate.exe and set to run at the next start.
     <Fact>
     Public Sub UpdateIsCopiedFromTheUpdateFolder()
         Dim ls_Updates As String = Path.Combine(_folder, "updates")
@@ -481,10 +481,25 @@ Public Class MonitoringTests
         Dim ls_Lines As String() = {"Major", "99", "Minor", "99", "Build", "99", "URL", "", "Download", "0", "Critical", "0", "Name", "", "List", "", "Detail", "", "New1", "", "New2", "", "New3", ""}
         File.WriteAllText(Path.Combine(ls_Updates, Agent2015.My.Resources.CompactProductCode & "Updates.txt"), String.Join(vbCrLf, ls_Lines))
         regDeclarations.gf_SaveRegSetting("AG2015", "GENERAL", "RunUpdate", "0")
-        mdlMain.gs_AutoUpdateFolder = ls_Updates
         Dim ls_Target As String = Path.Combine(Path.GetDirectoryName(GetType(frmAgent).Assembly.Location), "AgentUpdate.exe")
         If File.Exists(ls_Target) Then File.Delete(ls_Target)
-        mdlMain.gp_GetUpdates(False)
+        ' The folder dialog is answered (the folder chosen, OK) instead of closed.
+        _closer.Dispose()
+        Dim lPick As New Timer With {.Interval = 100}
+        AddHandler lPick.Tick, Sub()
+                                   Dim lDialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                   If lDialog Is Nothing Then Return
+                                   lPick.Dispose()
+                                   Dim lTree As TreeView = lDialog.Controls.OfType(Of TreeView)().First()
+                                   CType(lTree.GetType().GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(lTree), FolderBrowserDialog).SelectedPath = ls_Updates
+                                   lDialog.AcceptButton.PerformClick()
+                               End Sub
+        lPick.Start()
+        _form.TabMain.SelectedTab = _form.TabMain.Tabs("Application Info")
+        CType(_form.Controls.Find("cmdAutoUpdate", True)(0), Button).PerformClick()
+        Using New DialogCloser()
+            ToolItem("mnuCheckUpdates").PerformClick()
+        End Using
         Assert.True(File.Exists(ls_Target))
         Assert.Equal("1", regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "RunUpdate", ""))
         File.Delete(ls_Target)
