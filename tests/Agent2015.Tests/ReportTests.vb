@@ -39,13 +39,15 @@ Public Class ReportTests
     End Sub
 
 
-    ''' <summary>The billing database stand-in, made in the test's folder; its connection string.</summary>
+    ''' <summary>
+    ''' The billing database stand-in, made in the test's folder and named in the settings; the
+    ''' start's fp_Restart sets its connection strings. Returns its connection string.
+    ''' </summary>
     Private Function MakeBillingDB() As String
-        GenDeclerations.gs_DataProvider = "JET"
-        GenDeclerations.gs_DBDir = TestSupport.MakeBillingDB(_folder)
-        GenDeclerations.gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GenDeclerations.gs_DBDir & ";Jet OLEDB:Database Password="
-        GenDeclerations.cnGlobal.ConnectionString = GenDeclerations.gs_ConnectString
-        Repdeclarations.ls_ConnectStringForReports = GenDeclerations.gs_ConnectString
+        AgentAlertDll2015.regDeclarations.gp_WritetoReg("CHKSQLSERVER", "0")
+        AgentAlertDll2015.regDeclarations.gp_WritetoReg("Database", TestSupport.MakeBillingDB(_folder))
+        Assert.True(mdlMain.fp_Restart())
+        GenDeclerations.gp_cnGlobal(True, "")
         Return GenDeclerations.gs_ConnectString
     End Function
 
@@ -307,6 +309,23 @@ Public Class ReportTests
     Private Shared Function Sorted(ByVal pList As String) As String()
         Return pList.Split(","c).OrderBy(Function(s) s).ToArray()
     End Function
+
+    ' A filter field picked in the scheduler after the start fills its From and To lists from the
+    ' billing database the start named.
+    <Fact>
+    Public Sub AFilterFieldPickFillsItsListsAfterTheStart()
+        Using New DialogCloser()
+            GenDeclerations.gs_AgentDir = _folder & "\Agent.mdb"
+            Assert.True(GenDeclerations.gf_CreateNewFile())
+            MakeBillingDB()
+            Dim lfrm As frmReports = frmReports.DefInstance
+            lfrm.Show()
+            lfrm.cmbField4.DroppedDown = True
+            lfrm.cmbField4.Text = "Client ID"
+            lfrm.cmbField4.DroppedDown = False
+            Assert.Contains("ACME", CType(lfrm.cmbTo4.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+        End Using
+    End Sub
 
 
 End Class
