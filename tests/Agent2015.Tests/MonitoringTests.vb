@@ -365,7 +365,7 @@ Public Class MonitoringTests
     End Sub
 
     ' Sending by MAPI: the mail client (its stand-in) gets the reminder; the reminder grid prints
-    ' through a print preview.
+    ' through a print preview; Print > Email Tracking finds its report file beside the program.
     <Fact>
     Public Sub RemindersGoByMapiAndPrint()
         Dim ls_Out As String = Path.Combine(_folder, "mapi")
@@ -382,6 +382,8 @@ Public Class MonitoringTests
         _closer.Clear()
         ToolItem("kPrint", frmAgentMsg.DefInstance).PerformClick()
         Assert.NotEmpty(_closer.Types)
+        ToolItem("kPET", frmAgentMsg.DefInstance).PerformClick()
+        Assert.DoesNotContain("The report file or path is not correct.", _closer.Texts)
     End Sub
 
     ' The reminder text: an edited text is kept when the reminders window closes, Reset puts the
