@@ -381,7 +381,7 @@ Public Class MonitoringTests
     End Sub
 
     ' Sending by MAPI: the mail client (its stand-in) gets the reminder; the reminder grid prints
-    ' through a print preview.
+    ' through a print preview; Print > Email Tracking finds its report file beside the program.
     <Fact>
     Public Sub RemindersGoByMapiAndPrint()
         Dim ls_Out As String = Path.Combine(_folder, "mapi")
@@ -398,6 +398,8 @@ Public Class MonitoringTests
         _closer.Clear()
         ToolItem("kPrint", frmAgentMsg.DefInstance).PerformClick()
         Assert.NotEmpty(_closer.Types)
+        ToolItem("kPET", frmAgentMsg.DefInstance).PerformClick()
+        Assert.DoesNotContain("The report file or path is not correct.", _closer.Texts)
     End Sub
 
     ' The reminder text: an edited text is kept when the reminders window closes, Reset puts the
@@ -487,8 +489,8 @@ Public Class MonitoringTests
         Assert.Contains(_closer.Texts, Function(s) s.StartsWith("Only the SUPERVISOR"))
     End Sub
 
-    ' Check for updates from the update folder: a newer version there is copied in as AgentUpdate.exe
-    ' and set to run at the next start.
+    ' Check for updates (Help menu) from the update folder just chosen with the folder button: a
+    ' newer version there is copied in as AgentUpdate.exe and set to run at the next start.
     <Fact>
     Public Sub UpdateIsCopiedFromTheUpdateFolder()
         Dim ls_Updates As String = Path.Combine(_folder, "updates")
@@ -497,10 +499,25 @@ Public Class MonitoringTests
         Dim ls_Lines As String() = {"Major", "99", "Minor", "99", "Build", "99", "URL", "", "Download", "0", "Critical", "0", "Name", "", "List", "", "Detail", "", "New1", "", "New2", "", "New3", ""}
         File.WriteAllText(Path.Combine(ls_Updates, Agent2015.My.Resources.CompactProductCode & "Updates.txt"), String.Join(vbCrLf, ls_Lines))
         regDeclarations.gf_SaveRegSetting("AG2015", "GENERAL", "RunUpdate", "0")
-        mdlMain.gs_AutoUpdateFolder = ls_Updates
         Dim ls_Target As String = Path.Combine(Path.GetDirectoryName(GetType(frmAgent).Assembly.Location), "AgentUpdate.exe")
         If File.Exists(ls_Target) Then File.Delete(ls_Target)
-        mdlMain.gp_GetUpdates(False)
+        ' The folder dialog is answered (the folder chosen, OK) instead of closed.
+        _closer.Dispose()
+        Dim lPick As New Timer With {.Interval = 100}
+        AddHandler lPick.Tick, Sub()
+                                   Dim lDialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                   If lDialog Is Nothing Then Return
+                                   lPick.Dispose()
+                                   Dim lTree As TreeView = lDialog.Controls.OfType(Of TreeView)().First()
+                                   CType(lTree.GetType().GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(lTree), FolderBrowserDialog).SelectedPath = ls_Updates
+                                   lDialog.AcceptButton.PerformClick()
+                               End Sub
+        lPick.Start()
+        _form.TabMain.SelectedTab = _form.TabMain.Tabs("Application Info")
+        CType(_form.Controls.Find("cmdAutoUpdate", True)(0), Button).PerformClick()
+        Using New DialogCloser()
+            ToolItem("mnuCheckUpdates").PerformClick()
+        End Using
         Assert.True(File.Exists(ls_Target))
         Assert.Equal("1", regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "RunUpdate", ""))
         File.Delete(ls_Target)
@@ -545,11 +562,11 @@ Public Class MonitoringTests
         Assert.True(_form.Visible)
     End Sub
 
-    ' Application Info: the billing application's logged-in users are counted and listed; the
-    ' e-mail method and the application settings reach the registry.
+    ' Application Info: the billing application's logged-in users are counted (the window closed
+    ' the billing connection on load) and listed; the e-mail method and the application settings
+    ' reach the registry.
     <Fact>
     Public Sub ApplicationInfoSettings()
-        GenDeclerations.gp_cnGlobal(True, "")
         _form.TabMain.SelectedTab = _form.TabMain.Tabs("Application Info")
         Assert.Equal("3", _form.txtUsers.Text)
         _form.cmdUsers.PerformClick()
