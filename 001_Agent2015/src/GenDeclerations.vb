@@ -180,7 +180,11 @@ Friend Module GenDeclerations
         End Try
     End Function
 
-    ''' <summary>Returns the first value of a query; pConn Nothing means the billing database (cnGlobal).</summary>
+    ''' <summary>
+    ''' Returns the first value of a query; pConn Nothing means the billing database (cnGlobal).
+    ''' Nothing when the query fails, as gf_GetDataTable: the report code asks a report's database
+    ''' for billing settings it may not hold (Email Tracking runs on Agent.mdb).
+    ''' </summary>
     Public Function gf_ExecuteQueryScalar(ByVal pSQL As String, ByVal pConn As OleDbConnection) As Object
         If pConn Is Nothing Then pConn = cnGlobal
         Dim lb_WasClosed As Boolean = (pConn.State = ConnectionState.Closed)
@@ -189,6 +193,9 @@ Friend Module GenDeclerations
             Using lCmd As New OleDbCommand(pSQL, pConn)
                 Return lCmd.ExecuteScalar()
             End Using
+        Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "gf_ExecuteQueryScalar", False)
+            Return Nothing
         Finally
             If lb_WasClosed Then pConn.Close()
         End Try

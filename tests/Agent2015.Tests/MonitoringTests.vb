@@ -381,7 +381,8 @@ Public Class MonitoringTests
     End Sub
 
     ' Sending by MAPI: the mail client (its stand-in) gets the reminder; the reminder grid prints
-    ' through a print preview; Print > Email Tracking finds its report file beside the program.
+    ' through a print preview; Print > Email Tracking shows the report shipped with the program on
+    ' the Agent database beside it.
     <Fact>
     Public Sub RemindersGoByMapiAndPrint()
         Dim ls_Out As String = Path.Combine(_folder, "mapi")
@@ -398,8 +399,16 @@ Public Class MonitoringTests
         _closer.Clear()
         ToolItem("kPrint", frmAgentMsg.DefInstance).PerformClick()
         Assert.NotEmpty(_closer.Types)
-        ToolItem("kPET", frmAgentMsg.DefInstance).PerformClick()
-        Assert.DoesNotContain("The report file or path is not correct.", _closer.Texts)
+        Dim ls_AppPath As String = regDeclarations.AppPath
+        regDeclarations.AppPath = _folder
+        Try
+            File.Copy(Path.Combine(RepoRoot(), "001_Agent2015", "src", "bin", "Debug", "Email Tracking.rpt"), Path.Combine(_folder, "Email Tracking.rpt"))
+            ToolItem("kPET", frmAgentMsg.DefInstance).PerformClick()
+            Pump(Function() Application.OpenForms.OfType(Of Child)().Any(Function(f) f.CrystalReportViewer1.Controls(0).Text <> ""))
+            Assert.Contains("Email Tracking.rpt", Application.OpenForms.OfType(Of Child)().First().CrystalReportViewer1.Controls(0).Text)
+        Finally
+            regDeclarations.AppPath = ls_AppPath
+        End Try
     End Sub
 
     ' The reminder text: an edited text is kept when the reminders window closes, Reset puts the
