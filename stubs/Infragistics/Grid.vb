@@ -1427,6 +1427,21 @@ Namespace Infragistics.Win.UltraWinGrid
             End Set
         End Property
 
+        ''' <summary>Empty text (or Nothing) leaves no row chosen, as on the real combo.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                If String.IsNullOrEmpty(value) Then
+                    ' Twice: the first moves the bound list's position to row 0, which chooses that row again.
+                    SelectedIndex = -1
+                    SelectedIndex = -1
+                End If
+                MyBase.Text = value
+            End Set
+        End Property
+
         Public Property SelectedRow As UltraGridRow
             Get
                 Return If(SelectedIndex >= 0, Rows(SelectedIndex), Nothing)

@@ -563,4 +563,14 @@ Public Class MonitoringTests
     End Sub
 
 
+    ' An employee without expense-log rules, picked after one with them, shows no frequency and
+    ' is saved without one.
+    <Fact>
+    Public Sub EmployeeWithoutExpenseRulesShowsNoFrequency()
+        SaveExpenseRules("EMP01", "Monthly", 50, True)
+        Assert.True(SaveRules("EMP02", False, True, "0", "24"))
+        Assert.Equal("", _form.cmbFreq.Text)
+        Assert.Equal("", CStr(Scalar("SELECT MonitorFrequency FROM ExpenseMonitor WHERE EmployeeID = 'EMP02'")))
+    End Sub
+
 End Class
