@@ -1340,6 +1340,8 @@ Namespace Infragistics.Win.UltraWinGrid
                 _quiet = True
                 _source = value
                 If TypeOf value Is DataSet AndAlso CType(value, DataSet).Tables.Count > 0 Then list = CType(value, DataSet).Tables(0)
+                ' A list of texts binds its Nothing entries as empty ones.
+                If TypeOf list Is String() Then list = Array.ConvertAll(CType(list, String()), Function(s) If(s, ""))
                 MyBase.DataSource = Nothing
                 If list IsNot Nothing Then
                     DisplayLayout.Bands(0).Columns.Fill(ListBindingHelper.GetListItemProperties(list))

@@ -309,4 +309,21 @@ Public Class ReportTests
     End Function
 
 
+    ' Reports > Report Scheduling: the scheduler opens, before any report is chosen, with no error box.
+    <Fact>
+    Public Sub TheSchedulerOpensWithNoErrorBox()
+        GenDeclerations.gs_AgentDir = _folder & "\Agent.mdb"
+        Assert.True(GenDeclerations.gf_CreateNewFile())
+        MakeBillingDB()
+        Directory.CreateDirectory(Path.Combine(_folder, "Reports"))
+        GenDeclerations.gs_ReportDir = _folder & "\Reports\"
+        Using lcloser As New DialogCloser()
+            Dim lagent As New frmAgent()
+            lagent.fp_Reports(False)
+            Assert.True(frmReports.DefInstance.Visible)
+            Assert.Equal("", String.Join(" | ", lcloser.Texts))
+            lagent.Dispose()
+        End Using
+    End Sub
+
 End Class
