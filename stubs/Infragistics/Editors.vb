@@ -121,6 +121,16 @@ Namespace Infragistics.Win.UltraWinEditors
             End Set
         End Property
 
+        ''' <summary>Takes any date text the framework parses; empty text leaves the date as it is.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                If Not String.IsNullOrEmpty(value) Then Me.Value = Date.Parse(value)
+            End Set
+        End Property
+
         Public Property FormatString As String
             Get
                 Return CustomFormat

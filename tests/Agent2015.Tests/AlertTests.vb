@@ -6,6 +6,8 @@ Imports System.IO
 Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports AgentAlertDll2015
+Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinTabControl
 Imports Xunit
 
 Public Class AlertTests
@@ -161,6 +163,78 @@ Public Class AlertTests
         ' Once today is the limit: a second run sends nothing.
         clsBQAlert.SendAlerts("")
         Assert.Equal(3, Directory.GetFiles(Path.Combine(mail, "new")).Length)
+    End Sub
+
+    ' Clicks a tool of the alert window's toolbar or menu.
+    Private Shared Sub ClickTool(ByVal window As Form, ByVal key As String)
+        Dim controls As New List(Of Control) From {window}
+        Dim i As Integer = 0
+        Do While i < controls.Count
+            controls.AddRange(controls(i).Controls.Cast(Of Control)())
+            i += 1
+        Loop
+        controls.OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(item) item.Name = key).PerformClick()
+    End Sub
+
+    ' Fills a bound box of the alert window as the user does: the value reaches the alert's row
+    ' when the box is left.
+    Private Shared Sub Enter(ByVal window As Form, ByVal name As String, ByVal member As String, ByVal value As Object)
+        Dim box As Control = window.Controls.Find(name, True)(0)
+        CallByName(box, member, CallType.Let, value)
+        box.DataBindings(0).WriteValue()
+    End Sub
+
+    ' Alerts with a date range (set on the Refine tab once the new alert is saved), where dates
+    ' are written in the invariant culture (a machine without a locale): the window closes and
+    ' opens again showing them; deleting the first leaves the second, in AlertDB.mdb too. Message
+    ' boxes are answered Yes or closed.
+    <Fact>
+    Public Sub AlertsWithADateRangeAreSavedReopenedAndDeleted()
+        OpenAlertWindow()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Dim answer As New Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                        Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Yes"))
+                                        If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            Using window As New frmAgentAlert
+                window.Show()
+                For Each name As String In New String() {"First", "Second"}
+                    ClickTool(window, "kNew")
+                    Enter(window, "cmbAlertType", "Value", 4)
+                    Enter(window, "txtAlertName", "Text", name)
+                    Enter(window, "txtValue", "Text", "1")
+                    ClickTool(window, "kSave")
+                Next
+                Dim grid As UltraGrid = CType(window.Controls.Find("gdViewAlerts", True)(0), UltraGrid)
+                For Each row As UltraGridRow In grid.Rows
+                    grid.ActiveRow = row
+                    CType(window.Controls.Find("UTabMain", True)(0), UltraTabControl).Tabs("RefineanAlert").Selected = True
+                    Enter(window, "chkDateOn", "Checked", True)
+                    Enter(window, "cmbDateFrom", "Value", New Date(2026, 12, 1))
+                    Enter(window, "cmbDateTo", "Value", New Date(2026, 12, 7))
+                    ClickTool(window, "kSave")
+                Next
+                ClickTool(window, "kClose")
+            End Using
+            Assert.Equal(2, AlertRows("SELECT * FROM AlertDetails WHERE DateOn <> 0 AND DateTo IS NOT NULL").Rows.Count)
+            Using window As New frmAgentAlert
+                window.Show()
+                Assert.Equal("First", window.Controls.Find("txtAlertName", True)(0).Text)
+                Assert.Equal(New Date(2026, 12, 7), CType(window.Controls.Find("cmbDateTo", True)(0), DateTimePicker).Value)
+                ClickTool(window, "kDelete")
+                ClickTool(window, "kClose")
+            End Using
+        Finally
+            answer.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("Second", AlertRows("SELECT AlertName FROM AlertDetails").Rows.Cast(Of DataRow)().Single()(0))
     End Sub
 
 End Class
