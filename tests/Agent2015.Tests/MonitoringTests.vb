@@ -573,4 +573,24 @@ Public Class MonitoringTests
         Assert.Equal("", CStr(Scalar("SELECT MonitorFrequency FROM ExpenseMonitor WHERE EmployeeID = 'EMP02'")))
     End Sub
 
+    ' The reminder text edited in the reminders window is shown again when a weekly check opens
+    ' the window anew (after a start: no view chosen yet) and goes out in the reminder.
+    <Fact>
+    Public Sub EditedReminderTextIsShownAgainAndMailed()
+        Dim ls_Mail As String = Path.Combine(_folder, "mail")
+        StartSmtp(ls_Mail)
+        Assert.True(SaveRules("EMP03", False, True, "0", "0"))
+        RunCheck()
+        frmAgentMsg.DefInstance.MessageTextBox.Text = "Please fill in your time card."
+        frmAgentMsg.DefInstance.Close()
+        GenDeclerations.DailyView = False
+        GenDeclerations.WeeklyView = False
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "5")
+        _form.chkSendAutoEmail.Checked = True
+        RunCheck()
+        Assert.Equal("Please fill in your time card. ", frmAgentMsg.DefInstance.MessageTextBox.Text)
+        Pump(Function() MailCount(ls_Mail) >= 1)
+        Assert.Contains("Please fill in your time card.", File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Mail, "new"))(0)))
+    End Sub
+
 End Class
