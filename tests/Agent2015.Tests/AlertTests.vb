@@ -209,6 +209,7 @@ Public Class AlertTests
                     Enter(window, "cmbAlertType", "Value", 4)
                     Enter(window, "txtAlertName", "Text", name)
                     Enter(window, "txtValue", "Text", "1")
+                    Enter(window, "txtMaxNoAlerts", "Text", "5")
                     ClickTool(window, "kSave")
                 Next
                 Dim grid As UltraGrid = CType(window.Controls.Find("gdViewAlerts", True)(0), UltraGrid)
