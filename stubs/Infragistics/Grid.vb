@@ -1340,6 +1340,8 @@ Namespace Infragistics.Win.UltraWinGrid
                 _quiet = True
                 _source = value
                 If TypeOf value Is DataSet AndAlso CType(value, DataSet).Tables.Count > 0 Then list = CType(value, DataSet).Tables(0)
+                ' A list of texts binds its Nothing entries as empty ones.
+                If TypeOf list Is String() Then list = Array.ConvertAll(CType(list, String()), Function(s) If(s, ""))
                 MyBase.DataSource = Nothing
                 If list IsNot Nothing Then
                     DisplayLayout.Bands(0).Columns.Fill(ListBindingHelper.GetListItemProperties(list))
@@ -1424,6 +1426,21 @@ Namespace Infragistics.Win.UltraWinGrid
                 _unmatched = value
                 If MyBase.DropDownStyle <> ComboBoxStyle.DropDownList Then Text = value.ToString
                 CheckValueChanged()
+            End Set
+        End Property
+
+        ''' <summary>Empty text (or Nothing) leaves no row chosen, as on the real combo.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(ByVal value As String)
+                If String.IsNullOrEmpty(value) Then
+                    ' Twice: the first moves the bound list's position to row 0, which chooses that row again.
+                    SelectedIndex = -1
+                    SelectedIndex = -1
+                End If
+                MyBase.Text = value
             End Set
         End Property
 
