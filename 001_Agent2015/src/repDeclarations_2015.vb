@@ -33,6 +33,7 @@ Partial Module Repdeclarations
 
         info = New System.IO.FileInfo(ls_ReportFile)
         If Not info.Exists Then
+            gp_CheckUserInteractive()
             MsgBox("The report file or path is not correct.", MsgBoxStyle.Critical, "Message")
             Exit Sub
         End If
@@ -43,6 +44,7 @@ Partial Module Repdeclarations
                 ' Any value other than "0" selects integrated security, including an empty string.
                 If strUsesWinAuth <> "0" Then
                     If dataSrc = "" Or dbName = "" Then
+                        gp_CheckUserInteractive()
                         System.Windows.Forms.MessageBox.Show("Please provide a SQL server and database name for the report.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -53,6 +55,7 @@ Partial Module Repdeclarations
                     ' SQL authentication needs all four values. An empty password is rejected
                     ' here, while the Jet branch accepts one.
                     If dataSrc = "" Or dbName = "" Or userID = "" Or conPwd = "" Then
+                        gp_CheckUserInteractive()
                         System.Windows.Forms.MessageBox.Show("Please provide a SQL server, user id, password and database name for the report.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -63,6 +66,7 @@ Partial Module Repdeclarations
             ' connection string. Here dbName is the database file path.
             Case Else '"JET"
                 If dbName = "" Then
+                    gp_CheckUserInteractive()
                     System.Windows.Forms.MessageBox.Show("Please provide a database name and password for the report.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -99,6 +103,7 @@ Partial Module Repdeclarations
                 ' scalar result lets the report run.
                 If lsPermission <> "0" And lsPermission <> "" Then
                     '    You do not have permission
+                    gp_CheckUserInteractive()
                     MsgBox("You do not have permission to run this report.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Security Message")
                     Exit Sub
                 End If
@@ -134,6 +139,7 @@ Partial Module Repdeclarations
 
                 ls_Msg = ls_Msg & vbLf & " to the correct file." & vbLf & vbLf
 
+                gp_CheckUserInteractive()
                 MsgBox(ls_Msg, MsgBoxStyle.Information, "File not found")
                 Exit Sub
             End If
@@ -162,6 +168,7 @@ Partial Module Repdeclarations
                     Dim strErr2 As String
                     strErr2 = "Not a BillQuick compatible Report file"
                     strErr2 = strErr2 & ".Please ask your system administrator to contact technical support immediately."
+                    gp_CheckUserInteractive()
                     System.Windows.Forms.MessageBox.Show(strErr2, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
@@ -457,7 +464,10 @@ Partial Module Repdeclarations
                 s1 = s1 & "To view this report, either decrease the number of filters selected or upsize to a MS SQL Server database." & vbNewLine & vbNewLine
                 s1 = s1 & "For further information on how to upsize to a MS SQL Server database, please call " & My.Resources.PhoneSupport & " or send an email to " & My.Resources.EmailSupport & vbNewLine & vbNewLine
                 s1 = s1 & "Thanks."
-                System.Windows.Forms.MessageBox.Show(s1, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ' Resume Next is in force here: in a service the refused box is skipped (gb_UserInteractive).
+                If gb_UserInteractive Then
+                    System.Windows.Forms.MessageBox.Show(s1, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
                 DsFilters.Dispose()
                 Report.Dispose()
                 Report.Close()
