@@ -71,7 +71,7 @@ Partial Friend Class Child
 #End Region
 
     Private Sub Child_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Dim xReport As New ReportDocument
+        Dim xReport As ReportDocument
         Try
             'kill the background viewing if it is still going.
             If BGReportProcess.IsBusy Then
@@ -111,7 +111,7 @@ Partial Friend Class Child
             ' Closing while maximized sets this flag to -1. The next Resize clears it and returns
             ' without moving the inner window, and only that one Resize is skipped.
             If gi_ResizeProblem = -1 Then gi_ResizeProblem = 0 : Exit Sub
-            ReturnValue = GetWindow(Me.Handle.ToInt32, -1)
+            ReturnValue = GetWindow(Me.Handle.ToInt32, 5)
             If ReturnValue Then
                 Call MoveWindow(ReturnValue, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width, Me.ClientRectangle.Height, 1)
             End If
@@ -174,9 +174,10 @@ Partial Friend Class Child
     ''' anything throws.
     ''' </summary>
     Private Function SetViewer(ByRef pBG As System.ComponentModel.BackgroundWorker, ByVal pE As System.ComponentModel.DoWorkEventArgs) As CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim tmpReportViewer As CrystalReportViewer = Nothing
         Try
 
-            Dim tmpReportViewer As New CrystalReportViewer
+            tmpReportViewer = New CrystalReportViewer
             Dim tmpReport As ReportDocument
             Dim bRunReport As Boolean
             AddHandler tmpReportViewer.Error, AddressOf cRptCtrl_Error
@@ -211,6 +212,8 @@ Partial Friend Class Child
             tmpReport = tmpReportViewer.ReportSource
             Return tmpReport
         Catch ex As Exception
+        Finally
+            If tmpReportViewer IsNot Nothing Then tmpReportViewer.Dispose()
         End Try
     End Function
 
