@@ -168,6 +168,7 @@ Partial Public Class frmAgent
                     strErrMsg = ex.Message & vbCrLf & "(" & ex.StackTrace & ")" & vbCrLf
                 End Try
             End If
+            lo_cmd.Dispose()
             lo_cmd = Nothing
         Catch ex As Exception
             strErrMsg = ex.Message & vbCrLf & "(" & ex.StackTrace & ")" & vbCrLf
