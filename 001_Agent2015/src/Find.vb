@@ -175,7 +175,7 @@ Public Class Find
 				_ugrdFind.Width = 350
 
 
-				If _ugrdFind.Rows.FilteredInRowCount >= 0 Then
+				If _ugrdFind.Rows.FilteredInRowCount > 0 Then
 					_ugrdFind.Visible = True
 
 					_ugrdFind.ActiveRow = Nothing
@@ -304,9 +304,9 @@ Public Class Find
 
 	Private Sub _txtFind_ToolKeyUp(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolKeyEventArgs) Handles _txtFind.ToolKeyUp
 		If e.Tool.Key = _ToolKey Then
-			' 17, 16 and 262144 are the Control key, the Shift key and the Alt modifier. Modifier
+			' 17, 16 and 18 are the Control key, the Shift key and the Alt key. Modifier
 			' keys, Ctrl combinations, Enter, empty text and the placeholder never start a search.
-			If e.KeyValue <> 17 And e.KeyValue <> 16 And e.KeyValue <> 262144 AndAlso Not e.Control _
+			If e.KeyValue <> 17 And e.KeyValue <> 16 And e.KeyValue <> 18 AndAlso Not e.Control _
 			  And Not CType(e.Tool, Infragistics.Win.UltraWinToolbars.TextBoxTool).Text = "" And Not CType(e.Tool, Infragistics.Win.UltraWinToolbars.TextBoxTool).Text = "Search Item..." And Not e.KeyCode = Keys.Enter Then
 				KeyPress = e.KeyCode
 				Display(CType(e.Tool, Infragistics.Win.UltraWinToolbars.TextBoxTool).Text)
@@ -387,11 +387,11 @@ Public Class Find
 		End If
 
 		If _GridReference.FindForm.Name = "frmExpLog" OrElse _GridReference.FindForm.Name = "frmTimeCard" Then
-			' This needs a selected row in the drop-down with at least two cells. Cells(1) is the
+			' This needs an active row in the drop-down with at least two cells. Cells(1) is the
 			' second search column.
-			_txtFind.Text = _ugrdFind.Selected.Rows(0).Cells(1).Text
+			_txtFind.Text = _ugrdFind.ActiveRow.Cells(1).Text
 		ElseIf _GridReference.FindForm.Name = "frmReviewer" Then
-			_txtFind.Text = _ugrdFind.Selected.Rows(0).Cells(1).Text
+			_txtFind.Text = _ugrdFind.ActiveRow.Cells(1).Text
 		Else
 			_txtFind.Text = SearchText
 
@@ -464,8 +464,8 @@ Public Class Find
 
 			' When the pointer is within the list's bounds, focus moves to the list instead of
 			' hiding it.
-			If (cursorX <= rightBounds) AndAlso
-			(cursorY <= bottomBounds) Then
+			If (cursorX >= Math.Abs(_ugrdFind.RectangleToClient(sRect).X)) AndAlso (cursorX <= rightBounds) AndAlso
+			(cursorY >= Math.Abs(_ugrdFind.RectangleToClient(sRect).Y)) AndAlso (cursorY <= bottomBounds) Then
 				_ugrdFind.Focus()
 			Else
 				_ugrdFind.Visible = False
@@ -495,7 +495,7 @@ Public Class Find
 	End Sub
 
 	''' <summary>
-	''' Orders SearchProximity cells numerically. A DBNull value on the left always sorts first.
+	''' Orders SearchProximity cells numerically. A DBNull value sorts first; two DBNull values are equal.
 	''' </summary>
 	Public Class intSortComparer
 		Implements System.Collections.IComparer
@@ -503,7 +503,9 @@ Public Class Find
 			' Compare the Integer values of both cells.
 			Dim i1 As Object = CType(x, Infragistics.Win.UltraWinGrid.UltraGridCell).Value
 			Dim i2 As Object = CType(y, Infragistics.Win.UltraWinGrid.UltraGridCell).Value
-			If (IsDBNull(i1)) Then
+			If (IsDBNull(i1) AndAlso IsDBNull(i2)) Then
+				Return 0
+			ElseIf (IsDBNull(i1)) Then
 				Return -1
 			ElseIf (IsDBNull(i2)) Then
 				Return 1
