@@ -615,8 +615,8 @@ Partial Public Class FrmStartUp
                   ' gs_ProdCode must be at least four characters long. This line runs outside the
                   ' Try below, so a shorter code is not caught there.
                   Dim ls_ProdPrefix As String = TimeLockRegLicProc.gs_ProdCode.Substring(0, 4)
-                  ' A read error is swallowed. The list keeps whatever was added before it, so an
-                  ' early error looks the same as having no users.
+                  ' A read error is reported. The list keeps whatever was added before it, so an
+                  ' early error then goes on as having no users.
                   Try
                      cmd = New OleDbCommand(ls_ChkWebUsers, cnGlobal)
                      ' OLE DB binds "?" parameters by position, so the "@ProdCode" name plays no
@@ -629,7 +629,7 @@ Partial Public Class FrmStartUp
                      End While
                      cmd = Nothing
                   Catch ex As System.Exception
-
+                     MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                   Finally
                      If rdr IsNot Nothing Then rdr.Close()
                      rdr = Nothing
