@@ -80,7 +80,7 @@ Partial Public Class FrmStartUp
                 ' The restriction order is catalog, schema, table name, table type. A catalog
                 ' counts as eligible only if it holds a table named BQSTable.
                 dt_gettables = cnm.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {ls_CatalogName, Nothing, "BQSTable", Nothing})
-                If dt_gettables.Rows.Count > 0 Then
+                If dt_gettables IsNot Nothing AndAlso dt_gettables.Rows.Count > 0 Then
                     ' The name is added in its original case, not the upper-cased copy used for
                     ' the tests.
                     cmbDatabaseName.Items.Add(dt_Databases.Rows(cnt).Item("CATALOG_NAME").ToString)
@@ -443,6 +443,8 @@ Label_222:
                     ls_ConnectString = "Provider=SQLOLEDB;Data Source=" & gs_ServerName & ";Initial Catalog=" & gs_InitialCatalog & ";User ID=" & gs_DBUserid & ";Password=<DB_PASSWORD>"
                 End If
 
+                DBReader.Close()
+                SQLConn.Close()
                 GoTo ReadVersion
             End While
             ' This is reached only when BQSTable has no BQDBPassword row. The function then
