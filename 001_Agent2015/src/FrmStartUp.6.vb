@@ -62,7 +62,7 @@ Partial Public Class FrmStartUp
 
         Try
             Dim ofldr As FolderBrowserDialog = New FolderBrowserDialog
-            ofldr.ShowDialog()
+            If ofldr.ShowDialog() <> DialogResult.OK Then Exit Sub
             ' The folder is written to the registry as soon as it is picked, not when the wizard
             ' finishes.
             txtAutoUpdatefolder.Text = ofldr.SelectedPath
@@ -87,6 +87,7 @@ Partial Public Class FrmStartUp
             ' Close runs in Finally so the settings form is released even if ShowDialog throws.
             ' The exception itself is ignored.
             ofrmEmailSettings.Close()
+            ofrmEmailSettings.Dispose()
         End Try
 
     End Sub
