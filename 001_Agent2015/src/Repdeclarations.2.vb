@@ -11,6 +11,7 @@ Partial Module Repdeclarations
     ''' deletes those rows only when pIsPrint is set.
     ''' </summary>
     Private Sub fp_SendCrystalParam(ByRef pRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal pQueryID As String, ByVal pIsPrint As Boolean)
+        Dim xRd As OleDbDataReader = Nothing
         Try
             Dim xCmd As New OleDbCommand
             xCmd.Connection = ConAG
@@ -18,7 +19,6 @@ Partial Module Repdeclarations
             xSQLString = "SELECT ParamName,ParamValue FROM AGSTable WHERE INSTR(ParamName,'" & Replace(pQueryID, "'", "''") & "') > 0 ;"
             xCmd.CommandText = xSQLString
 
-            Dim xRd As OleDbDataReader
             xRd = xCmd.ExecuteReader
             Dim xRptDoc As CrystalDecisions.ReportAppServer.ClientDoc.ISCDReportClientDocument
             Dim xParam() As String
@@ -56,6 +56,7 @@ Partial Module Repdeclarations
                 gf_ExecuteQuery(xSQLString, ConAG)
             End If
         Catch ex As Exception
+            If xRd IsNot Nothing AndAlso Not xRd.IsClosed Then xRd.Close()
         End Try
     End Sub
 
