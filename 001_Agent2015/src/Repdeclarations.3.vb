@@ -218,7 +218,8 @@ Partial Module Repdeclarations
                 If Sel_Formula.Substring(J, 2) = ">=" Or Sel_Formula.Substring(J, 2) = "<=" Then
 
                     If Sel_Formula.Substring(J - 1, 1) <> " " Then
-                        Sel_Formula.Insert(J, " ")
+                        Sel_Formula = Sel_Formula.Insert(J, " ")
+                        J += 1
                     End If
                     If Sel_Formula.Substring(J + 2, 1) <> " " Then
                         Sel_Formula = Sel_Formula.Insert(J + 2, " ")
@@ -259,6 +260,7 @@ Partial Module Repdeclarations
             ' already have a handle.
             g = Graphics.FromHwnd(Child.CrystalReportViewer1.Handle)
             F = New Font("Arial", 10.0!, System.Drawing.FontStyle.Regular)
+            Try
 
             For I = 0 To Filters.Length - 1
                 ReDim Preserve FString(J)
@@ -282,7 +284,7 @@ Partial Module Repdeclarations
                         If Filters(I).IndexOf(" AND ") - (Filters(I).IndexOf(" DATE ") + 6) > 0 Then
                             SDate = Filters(I).Substring(Filters(I).IndexOf(" DATE ") + 6, Filters(I).IndexOf(" AND ") - (Filters(I).IndexOf(" DATE ") + 6))
                         End If
-                        If Filters(I).Length - Filters(I).IndexOf(" <= DATE ") - 9 <> 0 Then
+                        If Filters(I).IndexOf(" <= DATE ") >= 0 AndAlso Filters(I).Length - Filters(I).IndexOf(" <= DATE ") - 9 <> 0 Then
                             EDate = Filters(I).Substring(Filters(I).IndexOf(" <= DATE ") + 9, Filters(I).Length - (Filters(I).IndexOf(" <= DATE ") + 9))
                         End If
 
@@ -294,7 +296,7 @@ Partial Module Repdeclarations
                         If Filters(I).IndexOf(" AND ") - (Filters(I).IndexOf(">=") + 3) > 0 Then
                             StartValue(J) = Filters(I).Substring(Filters(I).IndexOf(">=") + 3, Filters(I).IndexOf(" AND ") - (Filters(I).IndexOf(">=") + 3))
                         End If
-                        If Filters(I).Length - (Filters(I).IndexOf("<=") + 3) > 0 Then
+                        If Filters(I).IndexOf("<=") >= 0 AndAlso Filters(I).Length - (Filters(I).IndexOf("<=") + 3) > 0 Then
                             EndValue(J) = Filters(I).Substring(Filters(I).IndexOf("<=") + 3, Filters(I).Length - (Filters(I).IndexOf("<=") + 3))
                         End If
                     End If
@@ -308,9 +310,9 @@ Partial Module Repdeclarations
                         StartValue(J) = SDate
                         EndValue(J) = EDate
                     Else
-                        If Filters(I).Length - (Filters(I).IndexOf("<") + 3) > 0 Then
+                        If Filters(I).Length - (Filters(I).IndexOf("<") + 1) > 0 Then
                             StartValue(J) = " --- "
-                            EndValue(J) = Filters(I).Substring(Filters(I).IndexOf("<") + 3, Filters(I).Length - (Filters(I).IndexOf("<") + 3))
+                            EndValue(J) = Filters(I).Substring(Filters(I).IndexOf("<") + 1).TrimStart("="c, " "c)
                         End If
                     End If
                 ElseIf Filters(I).Contains("=") Then
@@ -395,7 +397,10 @@ Partial Module Repdeclarations
                 J += 1
             Next
 
-            g.Dispose()
+            Finally
+                F.Dispose()
+                g.Dispose()
+            End Try
             I = 0
 
             ' Lines are joined with "^" and have no trailing separator.
