@@ -275,7 +275,7 @@ Partial Module Repdeclarations
                                 If TempSetting <> "" Then myNetworkCredentials.UserName = TempSetting
                                 TempSetting = gf_GetRegSetting("UserPassword", "")
                                 If TempSetting <> "" Then myNetworkCredentials.Password = DoDecrypt(TempSetting)
-                                oClient.Credentials.GetCredential(MailServer, CInt(Port), "NTLM")
+                                If myNetworkCredentials.UserName <> "" Then oClient.Credentials = myNetworkCredentials
                         End Select
                     End If
                 End If
@@ -305,6 +305,7 @@ Partial Module Repdeclarations
             ' report file is deleted after every attempt, including early exits inside the Try
             ' block, and deletion errors are ignored.
             Try
+                oClient.Dispose()
                 oAttach.Dispose()
                 Kill(AttachFile)
             Catch excep As Exception
