@@ -202,13 +202,13 @@ Partial Module Repdeclarations
 			Else
 				lds_StartDate = pStoredStartDate
 				' These two culture patterns put the day first, so the string is built day first
-				' for CDate to read back. Every other pattern is built month first.
+				' for CDate to read back. Every other pattern is built as a date in the current culture's format.
 				If System.Globalization.DateTimeFormatInfo.CurrentInfo.ShortDatePattern = "d/MM/yyyy" Then
 	                lds_StartDate = CDate(lds_StartDate).Day & "/" & CDate(lds_StartDate).Month & "/" & VB.Year(VB.Today)
 				ElseIf System.Globalization.DateTimeFormatInfo.CurrentInfo.ShortDatePattern = "d.M.yyyy" Then 
 	                lds_StartDate = CDate(lds_StartDate).Day & "." & CDate(lds_StartDate).Month & "." & VB.Year(VB.Today)
 				Else
-	                lds_StartDate = CDate(lds_StartDate).Month & "/" & CDate(lds_StartDate).Day & "/" & VB.Year(VB.Today)
+	                lds_StartDate = DateSerial(VB.Year(VB.Today), CDate(lds_StartDate).Month, CDate(lds_StartDate).Day)
 				End If
 				
 				'If FY start is in the future change it to last Year start
