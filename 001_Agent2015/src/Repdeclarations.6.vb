@@ -216,7 +216,7 @@ Partial Module Repdeclarations
 
             ld_StaticStartDate = ldt_Date
             ld_StaticEndDate = DateAdd(DateInterval.Month, -1, Today)
-            ld_StaticEndDate = DateAdd(DateInterval.Day, -Today.Day + 1, ld_StaticEndDate)
+            ld_StaticEndDate = DateAdd(DateInterval.Day, -ld_StaticEndDate.Day + 1, ld_StaticEndDate)
             ld_StaticEndDate = DateAdd(DateInterval.Month, 1, ld_StaticEndDate)
             ld_StaticEndDate = DateAdd(DateInterval.Day, -1, ld_StaticEndDate)
 
