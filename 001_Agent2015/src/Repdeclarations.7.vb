@@ -92,6 +92,7 @@ ERROR_HANDLER:
         ' After the message, execution falls through to EXIT_FUNCTION, so the function returns
         ' False.
         MessageBox.Show(Err.Number & " " & Err.Description & ".", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        If rpt IsNot Nothing Then rpt.Close()
 
 EXIT_FUNCTION:
     End Function
