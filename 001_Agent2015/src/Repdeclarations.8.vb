@@ -225,6 +225,8 @@ Partial Module Repdeclarations
                             FldName = gs_Client_CusLabels(0) & " " & gs_Client_CusLabels(3)
                         Case "ClientOther4".ToUpper
                             FldName = gs_Client_CusLabels(0) & " " & gs_Client_CusLabels(4)
+                        Case "ClientOther5".ToUpper
+                            FldName = gs_Client_CusLabels(0) & " " & gs_Client_CusLabels(5)
                     End Select
                 Case ("ProjectOther1".ToUpper), ("ProjectOther2".ToUpper), ("ProjectOther3".ToUpper), ("ProjectOther4".ToUpper), ("ProjectOther5".ToUpper), ("ProjectOther6".ToUpper), ("ProjectOther7".ToUpper)
                     Select Case FilterName.Trim.ToUpper
@@ -348,7 +350,7 @@ Partial Module Repdeclarations
             pobj_RSCursor.MoveLast()
             ' Adding 1 treats the value read at the last row as a zero-based position, so a value
             ' of 41 gives a total of 42.
-            lRecCount = pobj_RSCursor.CurrentRecord(pobj_RSCursor.CurrentRecord.Count - 1) + 1
+            lRecCount = pobj_RSCursor.CurrentRecordNumber + 1
             fp_GetTotalRecords = lRecCount
 
         Catch ex As Exception

@@ -159,14 +159,10 @@ Namespace CrystalDecisions.ReportAppServer.Controllers
     End Class
 
     Public Class RowsetCursor
-        Public ReadOnly Property CurrentRecord As New Record
+        Public ReadOnly Property CurrentRecordNumber As Integer = -1
 
         Public Sub MoveLast()
         End Sub
-    End Class
-
-    Public Class Record
-        Inherits Collection(Of Object)
     End Class
 
 End Namespace
