@@ -1291,6 +1291,7 @@ Partial Module Repdeclarations
                         ls_SQL = ls_SQL & " WHEN  10 THEN 'CCCREDIT' "
                         ls_SQL = ls_SQL & "WHEN 11 THEN 'Discount' "
                         ls_SQL = ls_SQL & "WHEN 12 THEN   'Invoice' "
+                        ls_SQL = ls_SQL & "WHEN 13 THEN 'ITEMRCPT' "
                         ls_SQL = ls_SQL & "WHEN 14 THEN 'LIABCHK' "
                         ls_SQL = ls_SQL & "WHEN 15 THEN   'PAYCHK' "
                         ls_SQL = ls_SQL & "WHEN 16 THEN  'Payment'  "
@@ -1330,10 +1331,11 @@ Partial Module Repdeclarations
                         ls_SQL = ls_SQL & ",0 As Sel, " & pComboOrder & " as ComboOrder, " & CStr(li_customValues) & " as CustomValues, " & CStr(li_IsBooleanValue) & " as IsNumericValue "
                         ls_SQL = ls_SQL & "FROM CheckDetails WHERE PrintStatus IS NOT NULL ORDER BY PrintStatus DESC "
                     Else
-                        ' In the SQL Server branch, -1 reads "Yes", 0 reads "No", and any other
+                        ' In the SQL Server branch, -1 or 1 reads "Yes", 0 reads "No", and any other
                         ' value gives NULL.
                         ls_SQL = "Select DISTINCT CASE PrintStatus "
                         ls_SQL = ls_SQL & "WHEN  -1 THEN 'Yes' "
+                        ls_SQL = ls_SQL & "WHEN 1 THEN 'Yes' "
                         ls_SQL = ls_SQL & "WHEN 0 THEN 'No' "
                         ls_SQL = ls_SQL & "END "
                         ls_SQL = ls_SQL & " AS [To Print],PrintStatus"
