@@ -86,11 +86,15 @@ Public Class bqusers
 
     Private Sub bqusers_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
 
-        gf_SaveRegSetting("AG2015", Me.Name, "Top", Me.Top)
-        gf_SaveRegSetting("AG2015", Me.Name, "Height", Me.Height)
-        gf_SaveRegSetting("AG2015", Me.Name, "Width", Me.Width)
-        gf_SaveRegSetting("AG2015", Me.Name, "Left", Me.Left)
-        gf_SaveRegSetting("AG2015", Me.Name, "State", "0")
+        If Me.WindowState = Windows.Forms.FormWindowState.Maximized Then
+            gf_SaveRegSetting("AG2015", Me.Name, "State", "2")
+        Else
+            gf_SaveRegSetting("AG2015", Me.Name, "Top", Me.Top)
+            gf_SaveRegSetting("AG2015", Me.Name, "Height", Me.Height)
+            gf_SaveRegSetting("AG2015", Me.Name, "Width", Me.Width)
+            gf_SaveRegSetting("AG2015", Me.Name, "Left", Me.Left)
+            gf_SaveRegSetting("AG2015", Me.Name, "State", "0")
+        End If
         ' CheckState is saved as its numeric value, so the load step can assign it straight back.
         gf_SaveRegSetting("AG2015", Me.Name, "AFC", chkAutoFitColumnsBQU.CheckState)
 
