@@ -32,7 +32,7 @@ Partial Public Class frmAgent
             Text.Text = CStr(0)
         End Try
     End Sub
-    Private Sub txtSunHrs_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMonHrs.Enter, txtTueHrs.Enter, _
+    Private Sub txtSunHrs_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSunHrs.Enter, txtMonHrs.Enter, txtTueHrs.Enter, _
         txtWedHrs.Enter, txtThuHrs.Enter, txtFriHrs.Enter, txtSatHrs.Enter
         Dim Text As TextBox
         Text = CType(sender, TextBox)
