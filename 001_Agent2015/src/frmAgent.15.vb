@@ -440,8 +440,8 @@ Partial Public Class frmAgent
                     runAlertsAtTime = gf_GetRegSetting("RunAlertsAtTime", "9:00")
                 End If
             End If
-            ' A stored time that the current culture cannot parse throws here, and the empty Catch
-            ' ends the load silently, leaving later controls at their designer values.
+            ' A stored time that the current culture cannot parse throws here, and the Catch
+            ' reports it and ends the load, leaving later controls at their designer values.
             dtpRunAt.Value = CDate(CStr(Now.Date) & " " & runAtTime)
             dtpRunAlertsAt.Value = CDate(CStr(Now.Date) & " " & runAlertsAtTime)
 
@@ -476,7 +476,7 @@ Partial Public Class frmAgent
             End If
 
         Catch ex As Exception
-            ' no need to code here
+            Call gp_ExceptionHandler(ex, False, "BillQuick Agent", True)
         End Try
     End Sub
 
