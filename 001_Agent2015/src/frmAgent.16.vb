@@ -68,6 +68,7 @@ Partial Public Class frmAgent
 					End If
 			End If
 		Catch e As Exception
+			Call mdlStandard.gp_ExceptionHandler(e, False, "BillQuick Agent", True)
 		End Try
 		
 	End Sub
@@ -213,7 +214,7 @@ Partial Public Class frmAgent
 	End Sub
 	
 	Private Sub txtIdleMins_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIdleMins.Leave
-		' If txtNotifyMinutes is empty, non-numeric or above 32767, CShort fails and is skipped.
+		' If txtIdleMins is empty, non-numeric or above 32767, CShort fails and is skipped.
 		' PauseTime then gets the text unchanged.
 		On Error Resume Next
 		
@@ -221,8 +222,8 @@ Partial Public Class frmAgent
 			txtIdleMins.Text = "5"
 		End If
 		' CShort normalizes the text, for example "007" becomes "7".
-		txtNotifyMinutes.Text = CStr(CShort(txtNotifyMinutes.Text))
-		Call regDeclarations.gp_WritetoReg("PauseTime", txtNotifyMinutes.Text)
+		txtIdleMins.Text = CStr(CShort(txtIdleMins.Text))
+		Call regDeclarations.gp_WritetoReg("PauseTime", txtIdleMins.Text)
 		
 	End Sub
 End Class
