@@ -45,6 +45,7 @@ Partial Public Class frmAgent
                 If ldtADO.Rows.Count > 0 Then
                     For iRow = 0 To ldtADO.Rows.Count - 1
                         lsFreq = ldtADO.Rows(iRow).Item("MonitorFrequency") & ""
+                        lb_HasWorkingday = False
 
                         lsEmpId = ldtADO.Rows(iRow).Item("EmployeeID") & ""
                         ' When IncludeRemb is true, every expense is summed. When it is false,
@@ -365,7 +366,7 @@ Partial Public Class frmAgent
 
     Private Sub txtELMaxEmail_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtELMaxEmail.Leave
         If Not txtELMaxEmail.Text.Trim = "" Then
-            If IsNumeric(Val(txtELMaxEmail.Text)) Then
+            If IsNumeric(txtELMaxEmail.Text.Trim) Then
                 gp_WritetoReg("MAXELEMAILS", txtELMaxEmail.Text)
 
             Else
