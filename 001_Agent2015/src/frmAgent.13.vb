@@ -25,7 +25,8 @@ Partial Public Class frmAgent
 
         Try
 
-            ' This flag is set before the settings dialog opens and is not cleared in this method.
+            ' This flag is set before the settings dialog opens and cleared in Finally, so no timer
+            ' pass runs while the dialog is open.
             gi_TimerinProgress = True
 
             Dim myFormRun As New FrmStartUp
@@ -47,6 +48,7 @@ Partial Public Class frmAgent
         Finally
             ' This runs on success, on error and after Exit Sub alike.
             gp_cnGlobal(True, "")
+            gi_TimerinProgress = False
         End Try
 
     End Sub

@@ -144,11 +144,11 @@ Partial Public Class frmAgent
         Dim newDiff As Object
         Dim lsAgentRunEvery As Object
 
+        ' This guard is needed because Application.DoEvents in the Finally block can let
+        ' another tick run while a check is still in progress; the flag is cleared only in
+        ' that Finally.
+        If gi_TimerinProgress = True Then Exit Sub
         Try
-            ' This guard is needed because Application.DoEvents in the Finally block can let
-            ' another tick run while a check is still in progress; the flag is cleared only in
-            ' that Finally.
-            If gi_TimerinProgress = True Then Exit Sub
             If IsNumeric(txtNotifyMinutes.Text) = False Then Exit Sub
             lsAgentRunEvery = Trim(txtNotifyMinutes.Text)
             If lsAgentRunEvery = "" Or lsAgentRunEvery = "0" Then Exit Sub
@@ -337,9 +337,8 @@ Partial Public Class frmAgent
             End While
             lcmd_Report1.Dispose()
             lcmd_Report1 = Nothing
-        Catch ex As Exception
         Finally
-            lrs_Report1.Close()
+            If lrs_Report1 IsNot Nothing Then lrs_Report1.Close()
             lrs_Report1 = Nothing
         End Try
         Try
@@ -355,9 +354,8 @@ Partial Public Class frmAgent
             End While
             lcmd_Report2.Dispose()
             lcmd_Report2 = Nothing
-        Catch ex As Exception
         Finally
-            lrs_Report2.Close()
+            If lrs_Report2 IsNot Nothing Then lrs_Report2.Close()
             lrs_Report2 = Nothing
         End Try
         Try
@@ -377,9 +375,8 @@ Partial Public Class frmAgent
             If IsNumeric(txtBillHrs.Text) Then txtBillHrs.Text = Decimal.Round(CType(txtBillHrs.Text.Trim(), Decimal), 2, MidpointRounding.AwayFromZero)
             lcmd_Report3.Dispose()
             lcmd_Report3 = Nothing
-        Catch ex As Exception
         Finally
-            lrs_Report3.Close()
+            If lrs_Report3 IsNot Nothing Then lrs_Report3.Close()
             lrs_Report3 = Nothing
         End Try
         ' When both totals are zero, the percentages are set directly, because the division below
