@@ -42,8 +42,12 @@ Partial Public Class frmAgent
             Dim cmd As New System.Data.OleDb.OleDbCommand(iSQL, cnGlobal)
             iRs = cmd.ExecuteReader()
 
-            ' If no employee row matches, the loop never runs and the allowance labels keep their
-            ' previous text. The balance steps below then subtract from that old text.
+            ' If no employee row matches, the loop never runs and the allowance labels stay at the
+            ' "0" and today's date set here. The balance steps below then subtract from zero.
+            txtVAC.Text = "0"
+            txtSic.Text = "0"
+            txtHol.Text = "0"
+            txtHireDate.Text = FormatDateTime(Now, DateFormat.ShortDate)
             While iRs.Read
 
                 ' A NULL allowance is shown as "0" so the Val() subtractions below still have a
@@ -84,7 +88,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs.Close()
+            If iRs IsNot Nothing Then iRs.Close()
             iRs = Nothing
         End Try
 
