@@ -420,6 +420,7 @@ EventExitSub:
     ''************************************************************
     Private Function ff_getSecuritySettings(ByVal moduleID As Short, ByVal EmpID As String, ByRef strResult As String, ByRef strErrMsg As String, Optional ByRef GetUpassword As Boolean = False) As Short
         Dim cmd As OleDbCommand = Nothing
+        Dim conn As OleDb.OleDbConnection = Nothing
 
         Try
             Dim strCmdString As String
@@ -430,7 +431,7 @@ EventExitSub:
 
             ' Create a temporary OleDbConnection object
 
-            Dim conn As New OleDb.OleDbConnection
+            conn = New OleDb.OleDbConnection
             With conn
                 .ConnectionString = gs_ConnectString
                 .Open()
@@ -505,6 +506,9 @@ EventExitSub:
             strResult = String.Empty
             Return 1
         Finally
+            If conn IsNot Nothing Then
+                conn.Close()
+            End If
             If cmd IsNot Nothing Then
                 cmd = Nothing
             End If
