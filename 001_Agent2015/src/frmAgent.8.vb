@@ -35,6 +35,8 @@ Partial Public Class frmAgent
         Dim ls_UpdateDate As String
         Dim cmdUpdateDailyCount As OleDbCommand
 
+        If fi_InProcess <> 0 Then Exit Sub
+
         Try
 
             Dim dAdapter As New OleDbDataAdapter
@@ -99,11 +101,11 @@ Partial Public Class frmAgent
 
                     'to prevent unlinked Report from running on the unixtimestamp date 01/01/1970
                     If IsDBNull(.Rows(li_lastRow).Item("EndDate")) = False Then
-                        ' A missing EndDate is replaced by a fixed date. A setting whose end date
+                        ' A missing EndDate means the setting has no end. A setting whose end date
                         ' is already past is skipped.
                         ldt_Run = .Rows(li_lastRow).Item("EndDate")
                     Else
-                        ldt_Run = DateValue("1/1/2020")
+                        ldt_Run = DateTime.MaxValue
                     End If
 
                     If DateDiff(DateInterval.Day, DateValue(Now), ldt_Run) < 0 Then
