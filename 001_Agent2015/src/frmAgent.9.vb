@@ -171,7 +171,7 @@ Partial Public Class frmAgent
 
                         ' This check applies only to Jet types (0 and 1), because only those name
                         ' a file. SQL types go on to the connection test below.
-                        If Not System.IO.File.Exists(.Rows(ll_Index).Item("DBName")) And (.Rows(ll_Index).Item("IsBQDB") = 0 Or .Rows(ll_Index).Item("IsBQDB") = 1) Then
+                        If lsTempFilterDataBase <> "" AndAlso Not System.IO.File.Exists(lsTempFilterDataBase) And (.Rows(ll_Index).Item("IsBQDB") = 0 Or .Rows(ll_Index).Item("IsBQDB") = 1) Then
                             MessageBox.Show("Agent can not find the database: (" & .Rows(ll_Index).Item("DBName") & ")" & vbCrLf & " selected for the report: (" & lxRepName & vbCrLf & "Please make sure database selected in ""Reports Scheduler-> Database Options Section"" for this report is still valid.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Return
                         End If
@@ -202,12 +202,14 @@ Partial Public Class frmAgent
                                         Call gp_GetCompanyInfo(lCon)
                                         Call gp_GetActivityDefaults(lCon)
                                     Catch ex As Exception
+                                        lsTempConnectionString = ""
                                         'Because we already checked is the DataBase reachable, if we go here dBRINOMEX_Options_ the table could not be reachable.
                                         If ex.Message.Contains("Server does not exist") Then
                                             System.Windows.Forms.MessageBox.Show("The scheduled report [" & lxRepName & "] is not able to connect to the [ " & .Rows(ll_Index).Item("DBName") & " ] database." & vbCrLf & "Please make sure settings for this report are correct. You can check them by going to ""Reports Scheduler-> Database Options Section"". ", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End If
 
                                     Finally
+                                        lCon.Dispose()
                                         lCon = Nothing
                                     End Try
 
