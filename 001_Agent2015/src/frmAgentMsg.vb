@@ -393,6 +393,7 @@ Public Class frmAgentMsg
             ' the send are redone for each pass, and each successful pass counts once toward the
             ' daily limit.
             While GenDeclerations.DailyView = True Or GenDeclerations.WeeklyView = True
+                Dim lb_WeeklyPass As Boolean = Not GenDeclerations.DailyView
 
                 If GenDeclerations.DailyView = True Then
                     rowstoProcess = DailymsgGrid.Selected.Rows.Count
@@ -588,7 +589,7 @@ Public Class frmAgentMsg
 
                                 ' Select(...)(0) throws when no Agent row matched. The Try then
                                 ' drops the day list for this row only.
-                                DRequest = dtEmployee.Select("EmployeeID = '" & EmpID & "'")(0)
+                                DRequest = dtEmployee.Select("EmployeeID = '" & Replace(EmpID, "'", "''") & "'")(0)
 
 
                                 ws = 0
@@ -596,7 +597,7 @@ Public Class frmAgentMsg
                                 ' with one line per day.
                                 Do
                                     StrTEDate = DDate
-                                    SelectedEntries = dtEntries.Select("EmpID='" & EmpID & "' AND TEDate='" & StrTEDate & "'")
+                                    SelectedEntries = dtEntries.Select("EmpID='" & Replace(EmpID, "'", "''") & "' AND TEDate='" & StrTEDate & "'")
 
                                     ' With vbSunday, 1 is Sunday and 7 is Saturday. This matches
                                     ' the Case numbers and the wd and HrsOn columns read in each
@@ -862,7 +863,7 @@ Public Class frmAgentMsg
                         ' Keeps one EmailTracking row per employee, date and EmailType. The first
                         ' reminder of the day inserts a count of 1, and later ones add 1. Rows
                         ' with no ID or no address are skipped.
-                        If Not (GenDeclerations.Weekly_AgentMsg Is Nothing) AndAlso GenDeclerations.Weekly_AgentMsg.Rows.Count > 0 Then
+                        If lb_WeeklyPass AndAlso Not (GenDeclerations.Weekly_AgentMsg Is Nothing) AndAlso GenDeclerations.Weekly_AgentMsg.Rows.Count > 0 Then
                             For trackIndex = 0 To WeeklymsgGrid.Selected.Rows.Count - 1
                                 EmployeeId = WeeklymsgGrid.Selected.Rows(trackIndex).Cells("EmployeeID").Text & ""
                                 Email = WeeklymsgGrid.Selected.Rows(trackIndex).Cells("EmpEmail").Text & ""
@@ -926,7 +927,7 @@ Public Class frmAgentMsg
                         End If
 
 
-                        If Not (GenDeclerations.Daily_AgentMsg Is Nothing) AndAlso GenDeclerations.Daily_AgentMsg.Rows.Count > 0 Then
+                        If Not lb_WeeklyPass AndAlso Not (GenDeclerations.Daily_AgentMsg Is Nothing) AndAlso GenDeclerations.Daily_AgentMsg.Rows.Count > 0 Then
 
                             For trackIndex = 0 To DailymsgGrid.Selected.Rows.Count - 1
                                 EmployeeId = DailymsgGrid.Selected.Rows(trackIndex).Cells("EmployeeID").Text & ""
@@ -1477,7 +1478,9 @@ Public Class frmAgentMsg
                 GenDeclerations.objBQInstrumentGlobal.StartUsageTrack(Me.Name)
             End If
             If WeeklymsgGrid.DataSource Is Nothing AndAlso DailymsgGrid.DataSource Is Nothing Then
+                Dim ls_ELMsg As String = txt_ELMessage.Text
                 utc_AlertTabs.Tabs("Expense Monitoring").Selected = True
+                txt_ELMessage.Text = ls_ELMsg
             End If
         Catch exp As Exception
             gp_ExceptionHandler(exp, False, "BillQuick Agent", True)
@@ -1641,7 +1644,8 @@ Public Class frmAgentMsg
                             Case "NTLM"
 
                                 ' Setting UseDefaultCredentials to True makes the client
-                                ' authenticate with the current Windows logon.
+                                ' authenticate with the current Windows logon unless a stored
+                                ' user name is given.
                                 SmptClient.UseDefaultCredentials = True
 
                                 Dim unStr As String = regDeclarations.gf_GetRegSetting("UserName", "")
@@ -1649,6 +1653,7 @@ Public Class frmAgentMsg
 
                                 Dim pwdStr As String = regDeclarations.gf_GetRegSetting("UserPassword", "")
                                 If pwdStr <> "" Then Credentials.Password = DoDecrypt(pwdStr)
+                                If unStr <> "" Then SmptClient.Credentials = Credentials
                                 SmptClient.Credentials.GetCredential(SmptServer, CInt(SmptPort), "NTLM")
 
                         End Select
@@ -1682,8 +1687,8 @@ Public Class frmAgentMsg
 
     ''' <summary>
     ''' Sends the batch through a Simple MAPI session, one message per recipient. Callers here pass
-    ''' empty strings for UserName and Pwd. If a failure comes before the first Send, the result
-    ''' stays 0.
+    ''' empty strings for UserName and Pwd. Returns 1 only if every Send succeeds, as the SMTP
+    ''' sender does.
     ''' </summary>
     Private Function sendBRINOMEXMessages(ByVal UserName As String, ByVal Pwd As String, ByRef recName() As String, ByRef recAddress() As String, ByVal recCount As Short, ByVal Subject As String, ByRef Body() As String, cc() As String) As Short
 
@@ -1742,9 +1747,9 @@ Public Class frmAgentMsg
                 MAPIMessages.ResolveName()
                 'Send message
                 MAPIMessages.Send()
-                sendBRINOMEXMessages = 1
 
             Next
+            sendBRINOMEXMessages = 1
             ' Sign off from the session
             MAPISession.SignOff()
 
@@ -1756,7 +1761,13 @@ Public Class frmAgentMsg
             ElseIf Not (exp.Message.ToUpper = "EXCEPTION HAS BEEN THROWN BY THE TARGET OF AN INVOCATION.") And Not (exp.Message.ToUpper = "NOT SUPPORTED") Then
                 gp_ExceptionHandler(exp, False, "Email Sending Failed!", True)
             End If
+            Try
+                If MAPISession IsNot Nothing AndAlso MAPISession.SessionID <> 0 Then MAPISession.SignOff()
+            Catch
+            End Try
         Finally
+            If MAPIMessages IsNot Nothing Then MAPIMessages.Dispose()
+            If MAPISession IsNot Nothing Then MAPISession.Dispose()
             Cursor.Current = Cursors.Default
         End Try
 
@@ -1891,10 +1902,10 @@ Public Class frmAgentMsg
 
             End If
             If GenDeclerations.gs_EmailUsing = "MAPI" Then
-                EmailSent = sendBRINOMEXMessages("", "", EmailList, AddressList, cnt, "Reminder - Your BillQuick Time Card", Body, EmailList)
+                EmailSent = sendBRINOMEXMessages("", "", EmailList, AddressList, cnt, "Reminder - Your BillQuick Time Card", Body, New String(rowstoProcess) {})
 
             Else
-                EmailSent = sendBRINOMEXMessagesViaSMTP(EmailList, AddressList, cnt, "Reminder - Your BillQuick Time Card", Body, EmailList)
+                EmailSent = sendBRINOMEXMessagesViaSMTP(EmailList, AddressList, cnt, "Reminder - Your BillQuick Time Card", Body, New String(rowstoProcess) {})
 
             End If
 
