@@ -48,7 +48,7 @@ Partial Public Class frmAgent
         Try
 
             ' Accepts English or Finnish day names and maps them to Weekday numbering with Sunday
-            ' = 1. An empty value means Monday. An unrecognised name leaves stDay at 0.
+            ' = 1. An empty or unrecognised value means Monday.
             Select Case UCase(GenDeclerations.gs_WeekDay)
                 Case "SUNDAY", "SUNNUNTAI"
                     stDay = 1
@@ -64,7 +64,7 @@ Partial Public Class frmAgent
                     stDay = 6
                 Case "SATURDAY", "LAUANTAI"
                     stDay = 7
-                Case 0, ""
+                Case Else
                     stDay = 2
             End Select
             Dim rsAGent As New OleDb.OleDbCommand("SELECT * FROM Agent", ConAG)
@@ -141,6 +141,7 @@ Partial Public Class frmAgent
                             ' the first date whose weekday is flagged as a working day and takes
                             ' that day's hours as the expectation. li_Today uses Sunday = 1 to
                             ' match the flag order below.
+                            dblExpected = 0
                             For li_DATTimes = 1 To 7
                                 ld_WeekEnd = fp_CheckDailyDay(li_Today, rs, ld_WeekEnd)
                                 li_Today = Weekday(ld_WeekEnd, vbSunday)
@@ -459,6 +460,8 @@ NextEmp:
                 ' the jump from repeating.
                 If ls_Frequency = "3" Then
                     ls_Frequency = "2"
+                    lb_SendMessage = False
+                    ls_Status = ""
                     GoTo Weekly
                 End If
 
