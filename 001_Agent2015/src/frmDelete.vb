@@ -21,8 +21,9 @@ Public Class frmDelete
     Private Sub frmDelete_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         If Me.WindowState = FormWindowState.Maximized Then
-            gf_SaveRegSetting("AG2015", Me.Name, "State", "0")
+            gf_SaveRegSetting("AG2015", Me.Name, "State", "2")
         Else
+            gf_SaveRegSetting("AG2015", Me.Name, "State", "0")
             gf_SaveRegSetting("AG2015", Me.Name, "Top", Me.Top)
             gf_SaveRegSetting("AG2015", Me.Name, "Left", Me.Left)
             gf_SaveRegSetting("AG2015", Me.Name, "Width", Me.Width)
@@ -163,13 +164,13 @@ Public Class frmDelete
                 Dim GrpCount As Integer
 
                 Dim cmReg2 As New OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
-                cmReg.ExecuteScalar()
-                GrpCount = cmReg.ExecuteScalar()
-                ' ExecuteReader needs an open connection, whereas the Fill above opens and
-                ' restores the connection state by itself.
+                ' ExecuteScalar and ExecuteReader need an open connection, whereas the Fill above
+                ' opens and restores the connection state by itself.
                 If cnGlobal.State = ConnectionState.Closed Then
                     cnGlobal.Open()
                 End If
+                cmReg2.ExecuteScalar()
+                GrpCount = cmReg2.ExecuteScalar()
                 If GrpCount > 0 Then
                     With cm1
                         .Connection = cnGlobal
@@ -367,8 +368,7 @@ Public Class frmDelete
         daGeneral.Dispose()
 
         cm = New OleDbCommand
-        ' Any error while matching is swallowed. grepstring keeps whatever was built so far, and
-        ' the deletes below use it.
+        ' Any error while matching is reported and nothing is deleted.
         Try
             With cm
                 .Connection = cnGlobal
@@ -399,7 +399,9 @@ Public Class frmDelete
                 End With
             End If
 
-        Catch
+        Catch ex As Exception
+            gp_ExceptionHandler(ex, False, "VelroVio Agent", True)
+            Exit Sub
         Finally
             rsEmp.Close()
             rsEmp = Nothing
@@ -431,8 +433,8 @@ Public Class frmDelete
                 Dim CountAgent As Integer
                 CountAgent = cmReg.ExecuteScalar()
 
-                ' When Agent is now empty, EmpGroupWhereString stays empty and the group list is
-                ' not rebuilt.
+                ' When Agent is now empty, EmpGroupWhereString stays empty and both lists are
+                ' cleared instead of rebuilt.
                 If CountAgent > 0 Then
 
                     daGeneral = New OleDbDataAdapter("SELECT * FROM AGENT", ConAG)
@@ -459,6 +461,10 @@ Public Class frmDelete
                     cmbAPEmpDel.DataSource = Nothing
                     cmbAPEmpDel.DataSource = dsGeneral.Tables("Agent")
 
+                Else
+                    cmbAPEmpDel.DataSource = Nothing
+                    cmbAPEmpDel.Text = ""
+                    cmbAPEmpDelGp.DataSource = Nothing
                 End If
             Catch
 
@@ -480,7 +486,7 @@ Public Class frmDelete
                 Dim GrpCount As Integer
                 Dim cmReg2 As New OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
                 cmReg2.ExecuteScalar()
-                GrpCount = cmReg.ExecuteScalar()
+                GrpCount = cmReg2.ExecuteScalar()
 
                 If GrpCount > 0 Then
                     daGeneral = New OleDbDataAdapter(SqlString, cnGlobal)
