@@ -134,6 +134,7 @@ Public Class frmEmpRules
                     txtSatHrs.Text = ldrDisplayRules("HrsOnSat")
                 End While
             Catch ex As Exception
+                Throw
             Finally
                 ldrDisplayRules.Close()
                 ldrDisplayRules = Nothing
@@ -231,13 +232,15 @@ Public Class frmEmpRules
                     Else
                         chkRequiresSubmission.CheckState = CheckState.Unchecked
                     End If
-                    ' Unlike fp_DisplayEmpRules, the other frequency box is not cleared here. A
-                    ' box set by an earlier row or an earlier selection stays checked.
+                    ' As in fp_DisplayEmpRules, the other frequency box is cleared for a single
+                    ' frequency.
                     Select Case UCase(ldrBQEmp("Frequency"))
                         Case "1" ' Daily only
                             chkDaily.Checked = True
+                            chkWeekly.Checked = False
                         Case "2" ' Weekly only
                             chkWeekly.Checked = True
+                            chkDaily.Checked = False
                         Case "3" ' Both
                             chkDaily.Checked = True
                             chkWeekly.Checked = True
@@ -261,6 +264,7 @@ Public Class frmEmpRules
 
                 End While
             Catch ex As Exception
+                Throw
             Finally
                 ldrBQEmp.Close()
                 ldrBQEmp = Nothing
@@ -399,6 +403,7 @@ Public Class frmEmpRules
                     strSelect = MyTrim(ldrAgent("EmployeeID"))
                     If strSelect = "" Then
                         Dim delcmd As New OleDb.OleDbCommand
+                        delcmd.Connection = ConAG
                         sqlText = "DELETE FROM Agent where EmployeeID='';"
                         delcmd.CommandText = sqlText
                         delcmd.ExecuteNonQuery()
@@ -863,22 +868,22 @@ ExitFunction:
             ' Agent row. Members without one are inserted by the loop below.
             sql = "UPDATE Agent SET "
             sql = sql & "Frequency=" & intFrequency
-            sql = sql & ",DailyGrace=" & Double.Parse(txtDailyGrace.Text)
-            sql = sql & ",WeeklyGrace=" & Double.Parse(txtWeeklyGrace.Text)
+            sql = sql & ",DailyGrace=" & ff_SqlNum(txtDailyGrace.Text)
+            sql = sql & ",WeeklyGrace=" & ff_SqlNum(txtWeeklyGrace.Text)
             sql = sql & ",wdSunday=" & CType(chkDaySun.CheckState, Integer)
-            sql = sql & ",HrsOnSun=" & Double.Parse(txtSunHrs.Text)
+            sql = sql & ",HrsOnSun=" & ff_SqlNum(txtSunHrs.Text)
             sql = sql & ",wdMonday=" & CType(chkDayMon.CheckState, Integer)
-            sql = sql & ",HrsOnMon=" & Double.Parse(txtMonHrs.Text)
+            sql = sql & ",HrsOnMon=" & ff_SqlNum(txtMonHrs.Text)
             sql = sql & ",wdTuesday=" & CType(chkDayTue.CheckState, Integer)
-            sql = sql & ",HrsOnTue=" & Double.Parse(txtTueHrs.Text)
+            sql = sql & ",HrsOnTue=" & ff_SqlNum(txtTueHrs.Text)
             sql = sql & ",wdWednesday=" & CType(chkDayWed.CheckState, Integer)
-            sql = sql & ",HrsOnWed=" & Double.Parse(txtWedHrs.Text)
+            sql = sql & ",HrsOnWed=" & ff_SqlNum(txtWedHrs.Text)
             sql = sql & ",wdThursday=" & CType(chkDayThur.CheckState, Integer)
-            sql = sql & ",HrsOnThu=" & Double.Parse(txtThuHrs.Text)
+            sql = sql & ",HrsOnThu=" & ff_SqlNum(txtThuHrs.Text)
             sql = sql & ",wdFriday=" & CType(chkDayFri.CheckState, Integer)
-            sql = sql & ",HrsOnFri=" & Double.Parse(txtFriHrs.Text)
+            sql = sql & ",HrsOnFri=" & ff_SqlNum(txtFriHrs.Text)
             sql = sql & ",wdSaturday=" & CType(chkDaySat.CheckState, Integer)
-            sql = sql & ",HrsOnSat=" & Double.Parse(txtSatHrs.Text)
+            sql = sql & ",HrsOnSat=" & ff_SqlNum(txtSatHrs.Text)
             sql = sql & ",chkEmployee=" & chkEmployee.CheckState & ""
             sql = sql & ",RequiresSubmission=" & chkRequiresSubmission.CheckState & ""
             intCount = 1
@@ -926,24 +931,24 @@ ExitFunction:
                     ' field. EmployeeID sits between HrsOnSat and chkEmployee.
                     sql = sql & "wdsaturday,HrsOnSat,EmployeeID,chkEmployee,RequiresSubmission) "
                     sql = sql & "VALUES ("
-                    sql = sql & Double.Parse(txtDailyGrace.Text) & ","
-                    sql = sql & Double.Parse(txtWeeklyGrace.Text) & ","
+                    sql = sql & ff_SqlNum(txtDailyGrace.Text) & ","
+                    sql = sql & ff_SqlNum(txtWeeklyGrace.Text) & ","
                     sql = sql & intFrequency & ","
 
                     sql = sql & chkDaySun.CheckState & ","
-                    sql = sql & Double.Parse(txtSunHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtSunHrs.Text) & ","
                     sql = sql & chkDayMon.CheckState & ","
-                    sql = sql & Double.Parse(txtMonHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtMonHrs.Text) & ","
                     sql = sql & chkDayTue.CheckState & ","
-                    sql = sql & Double.Parse(txtTueHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtTueHrs.Text) & ","
                     sql = sql & chkDayWed.CheckState & ","
-                    sql = sql & Double.Parse(txtWedHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtWedHrs.Text) & ","
                     sql = sql & chkDayThur.CheckState & ","
-                    sql = sql & Double.Parse(txtThuHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtThuHrs.Text) & ","
                     sql = sql & chkDayFri.CheckState & ","
-                    sql = sql & Double.Parse(txtFriHrs.Text) & ","
+                    sql = sql & ff_SqlNum(txtFriHrs.Text) & ","
                     sql = sql & chkDaySat.CheckState & ","
-                    sql = sql & Double.Parse(txtSatHrs.Text) & ",'"
+                    sql = sql & ff_SqlNum(txtSatHrs.Text) & ",'"
                     sql = sql & Replace(strCancel, "'", "''") & "',"
                     sql = sql & chkEmployee.CheckState & ","
                     sql = sql & chkRequiresSubmission.CheckState
@@ -960,6 +965,10 @@ next_EmpGrp:
 
     End Sub
 
+
+    Private Function ff_SqlNum(ByVal strText As String) As String
+        Return Double.Parse(strText).ToString(Globalization.CultureInfo.InvariantCulture)
+    End Function
 
     Private Sub cmdHelp_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
         Try
