@@ -99,7 +99,7 @@ Public Class frmLogin
                         gp_WritetoReg("UserPWD", "")
                     End If
                     System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
-                    ll_retval = gf_UserLog(gs_UserID, "LOGON")
+                    ll_retval = 1 'logon entry is already written by fp_CheckUser
                     If ll_retval = 0 Then
                         gs_UserID = ""
                         gs_Password = ""
@@ -241,6 +241,7 @@ Public Class frmLogin
                 ll_retval = gf_UserLog(gs_TempUserID, "LOGON")
                 If ll_retval = 0 Then
                     gs_Password = ""
+                    fp_CheckUser = False
                     Exit Function
                 End If
             Else
@@ -255,6 +256,7 @@ Public Class frmLogin
                 Exit Function
             End If
         Catch ex As Exception
+            fp_CheckUser = False
             gp_ExceptionHandler(ex, False, "BillQuick Agent", True)
         End Try
 
@@ -265,12 +267,12 @@ Public Class frmLogin
                                          ByRef strErrMsg As String, _
                                          Optional ByRef GetUpassword As Boolean = False) As Short
         Dim lCmd As System.Data.OleDb.OleDbCommand
+        Dim myconnection As New System.Data.OleDb.OleDbConnection
         Try
             Dim strSQL As String
             strSQL = "SELECT Settings FROM SecurityTable WHERE ModuleID="
             strSQL = strSQL & CType(moduleID, String)
             strSQL = strSQL & " AND EmployeeID=?;"
-            Dim myconnection As New System.Data.OleDb.OleDbConnection
             With myconnection
                 .ConnectionString = gs_ConnectString
                 .Open()
@@ -317,7 +319,12 @@ Public Class frmLogin
             Return 1
         Finally
             If lCmd IsNot Nothing Then
+                lCmd.Dispose()
                 lCmd = Nothing
+            End If
+            If myconnection IsNot Nothing Then
+                myconnection.Close()
+                myconnection = Nothing
             End If
         End Try
     End Function
