@@ -92,7 +92,7 @@ Partial Public Class frmOpenDataBase
                 If txtServerName.Text = "" Then
                     txtServerName.Text = gf_GetfromReg("SOFTWARE\BRINOMEX\BQ2015", "DataSource")
                 End If
-                chkUseWinAuth.CheckState = gf_GetRegSetting("UseWinAuth", "")
+                chkUseWinAuth.CheckState = gf_GetRegSetting("UseWinAuth", "0")
 
             End If
         Catch ex As System.Exception
@@ -223,6 +223,8 @@ Partial Public Class frmOpenDataBase
             Exit Sub
         End If
 
+        oSQLServer.Close()
+        oSQLServer = Nothing
         adoDB = New System.Data.OleDb.OleDbConnection
         On Error Resume Next
 
@@ -413,8 +415,7 @@ ErrorLabel:
                         gs_DataProvider = s_TempDataProvider
                         gs_ServerName = ls_TempServerName
                         gs_InitialCatalog = ls_TempDatabase
-                        gs_UserID = ls_TempUsrID
-                        gs_DBUserid = gs_DBUserid
+                        gs_DBUserid = ls_TempUsrID
                         gs_DBpwd = ls_TempUsrPassword
                     Else
                         gs_DataProvider = s_TempDataProvider
