@@ -132,7 +132,7 @@ Partial Public Class frmReports
             pColumnHeader = pColumnHeader.Replace("Exp Log", gs_ExpenseLog_CusLabels(0))
         End If
 
-        If pColumnHeader.Contains("Expense") Then
+        If pColumnHeader.Contains("Expense") AndAlso Not pColumnHeader.Contains(gs_ExpenseCode_CusLabels(0)) Then
             pColumnHeader = pColumnHeader.Replace("Expense", gs_ExpenseCode_CusLabels(0))
         End If
     End Sub
