@@ -19,7 +19,7 @@ Partial Public Class frmReports
     ''' </summary>
     Private Sub fp_RetrieveQuery()
         ' With On Error Resume Next, a line that throws is skipped and the next line runs. If no
-        ' saved row matches, every FoundQueryrows(0) access fails on its own, and controls not
+        ' saved row matches, loading stops right after the lookup, and controls not
         ' reset by fp_Clear keep whatever they held before.
         On Error Resume Next
 
@@ -59,7 +59,8 @@ Partial Public Class frmReports
 
             ' The saved row must match both the typed query name and the report selected in the
             ' list. Only the first match is used.
-            Dim FoundQueryrows As DataRow() = dSet.Tables("Qry").Select("QueryName='" & lstr_DeviceType & "'" & " AND QueryReportName='" & lstRepName.SelectedItem & "'")
+            Dim FoundQueryrows As DataRow() = dSet.Tables("Qry").Select("QueryName='" & lstr_DeviceType.Replace("'", "''") & "'" & " AND QueryReportName='" & CStr(lstRepName.SelectedItem & "").Replace("'", "''") & "'")
+            If FoundQueryrows Is Nothing OrElse FoundQueryrows.Length = 0 Then Exit Sub
             ls_GroupID = FoundQueryrows(0).Item("QueryID") & ""
 
             Dim lb_SQL As Boolean
@@ -246,10 +247,9 @@ Partial Public Class frmReports
                         Case 2, 3
                             FrameSelectSQLDB.Enabled = True
                             FrameSelectACCDB.Enabled = False
-                            ' Here only "0" selects SQL login. An empty value takes the
-                            ' integrated-security branch, whereas the checkbox above treats empty
-                            ' as unchecked.
-                            If FoundQueryrows(0).Item("UsesWinAuth") <> "0" Then
+                            ' The choice follows the checkbox set above, so a null, empty or "0"
+                            ' value selects SQL login.
+                            If chkUseWinAuth.CheckState = System.Windows.Forms.CheckState.Checked Then
                                 ls_ConnectStringForReports = "Provider=SQLOLEDB;" & _
                                 "Data Source=" & txtDBSQLServerName.Text & ";" & _
                                 "Initial Catalog=" & cmbSQLDB.Text & ";Integrated Security = SSPI;"
@@ -357,8 +357,8 @@ Partial Public Class frmReports
 
                 gp_selStaticDate(cmbDate1.Text, dateFrom1.Text, dateTo1.Text, conn)
 
-                FoundQueryrows(0).Item("Q1From") = dateFrom1.Text
-                FoundQueryrows(0).Item("Q1To") = dateTo1.Text
+                FoundQueryrows(0).Item("Q1From") = CDate(dateFrom1.Text).ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                FoundQueryrows(0).Item("Q1To") = CDate(dateTo1.Text).ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                 lb_ForceUpdate = True
 
             End If
@@ -399,8 +399,8 @@ Partial Public Class frmReports
             If cmbDate2.Text <> "Select..." Then
 
                 gp_selStaticDate(cmbDate2.Text, dateFrom2.Text, dateTo2.Text, conn)
-                FoundQueryrows(0).Item("Q2From") = dateFrom2.Text
-                FoundQueryrows(0).Item("Q2To") = dateTo2.Text
+                FoundQueryrows(0).Item("Q2From") = CDate(dateFrom2.Text).ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                FoundQueryrows(0).Item("Q2To") = CDate(dateTo2.Text).ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                 lb_ForceUpdate = True
 
 
