@@ -219,7 +219,7 @@ Partial Public Class frmReports
 
         Call gp_SetColorScheme(sender, True, False, False, False, 10, 0)
         Call fp_SetGridlayout(e, False)
-        gridFileList.DisplayLayout.Bands(0).Columns(0).Header.Caption = "Report File Name"
+        If IsSubDir_Reports = False Then gridFileList.DisplayLayout.Bands(0).Columns(0).Header.Caption = "Report File Name"
 
 
     End Sub
@@ -319,7 +319,7 @@ Partial Public Class frmReports
 
     Private Sub gridFileList_AfterSortChange(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.BandEventArgs) Handles gridFileList.AfterSortChange
         ' After a sort, the first row in the new order becomes the active row.
-        gridFileList.Rows(0).Activated = True
+        If gridFileList.Rows.Count > 0 Then gridFileList.Rows(0).Activated = True
     End Sub
 
 
@@ -344,7 +344,8 @@ Partial Public Class frmReports
 
             fb_SkipDDChange = False
         Catch ex As Exception
-
+            fb_SkipDDChange = False
+            Call gp_ExceptionHandler(ex, False, "VelroVio Agent", True)
         End Try
 
     End Sub
@@ -368,7 +369,8 @@ Partial Public Class frmReports
             fb_SkipDDChange = False
 
         Catch ex As Exception
-
+            fb_SkipDDChange = False
+            Call gp_ExceptionHandler(ex, False, "VelroVio Agent", True)
         End Try
 
     End Sub
@@ -493,7 +495,7 @@ Partial Public Class frmReports
 
         ' A row with children is a report group, not a report, so it cannot be used for a new
         ' query.
-        If gridFileList.Selected.Rows.Count = 0 Or gridFileList.ActiveRow.HasChild = True Then
+        If gridFileList.Selected.Rows.Count = 0 OrElse gridFileList.ActiveRow Is Nothing OrElse gridFileList.ActiveRow.HasChild = True Then
             MessageBox.Show("No report has been selected." & vbCrLf & _
         "Please select a report from the list.", My.Resources.ApplicationName, _
         System.Windows.Forms.MessageBoxButtons.OK, _
