@@ -481,7 +481,7 @@ Partial Public Class frmReports
                 ' The Tables restrictions run catalog, schema, table name, table type, so only
                 ' databases holding a table named BQSTable are listed.
                 dt = SQLColl.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {ls_tmpDB, Nothing, "BQSTable", Nothing})
-                If dt.Rows.Count > 0 Then
+                If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                     cmbSQLDB.Items.Add(rs_Coll.Rows(lyi).Item("CATALOG_NAME").ToString)
                 End If
                 dt = Nothing
