@@ -12,6 +12,7 @@ Partial Public Class frmReports
         Dim MyRow As DataRow()
         Dim sCred(6) As String
         Dim sDBType As String
+        Dim sOldCred() As String = Nothing
         Try
             ' Doubled single quotes let names containing apostrophes match inside the
             ' DataTable.Select filter. Both the query name and the report name must match, and
@@ -50,20 +51,21 @@ Partial Public Class frmReports
                 Else
                     sCred(5) = ""
                 End If
+                sOldCred = CType(sCred.Clone(), String())
                 If rbUseBQAccessDB.Checked = True Then
-                    sDBType = 0
-                ElseIf rbUseAccessDB.Checked Then
                     sDBType = 1
+                ElseIf rbUseAccessDB.Checked Then
+                    sDBType = 0
                 ElseIf rbUseBQSQLDB.Checked Then
-                    sDBType = 3
-                Else
                     sDBType = 2
+                Else
+                    sDBType = 3
                 End If
             End If
             ' The prompt appears only when the database type, the database name or the server
             ' differs from the stored row. Otherwise the change goes ahead without asking. The
             ' comparisons are made on text.
-            If sDBType <> sCred(5) Or cmbSQLDB.Text.Trim <> sCred(1) Or txtDBSQLServerName.Text.Trim <> sCred(0) Then
+            If sDBType <> sCred(5) Or If(rbUseAccessDB.Checked Or rbUseBQAccessDB.Checked, txtDBName.Text.Trim, cmbSQLDB.Text.Trim) <> sCred(1) Or txtDBSQLServerName.Text.Trim <> sCred(0) Then
                 Dim iResult As DialogResult
                 iResult = MessageBox.Show("This operation will clear all the applied filters for this report." & vbNewLine & _
                         "Do you still want to continue?", My.Resources.ApplicationName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -115,6 +117,8 @@ Partial Public Class frmReports
             sCred(5) = 0
             If rbUseBQAccessDB.Checked Then
                 sCred(5) = 1
+            ElseIf rbUseAccessDB.Checked Then
+                sCred(5) = 0
             Else
                 sCred(0) = txtDBSQLServerName.Text.Trim()
                 sCred(1) = cmbSQLDB.Text.Trim()
@@ -138,7 +142,7 @@ Partial Public Class frmReports
             Else
                 MyRow(0).Item("UsesWinAuth") = 1
             End If
-            ' The password is stored encrypted. When fp_CancelDBUdate restores Access settings, it
+            ' The password is stored encrypted. When fp_CancelDBUdate restores the settings, it
             ' decrypts this value.
             MyRow(0).Item("DBPwd") = DoEncrypt(sCred(4))
             MyRow(0).Item("IsBQDB") = sCred(5)
@@ -182,6 +186,7 @@ Partial Public Class frmReports
             MyRow(0).EndEdit()
             ' This writes the edited Qry rows back through OleDbDataAdapter1.
             OleDbDataAdapter1.Update(dSet.Tables("Qry"))
+            sOldCred = Nothing
             ' Labels are filled again after saving. They are then applied to the screen, and the
             ' filter list is reloaded from the new database.
             gp_FillCustomLabelsArrays("ALL", "REPORTS", "True", ls_ConnectStringForReports)
@@ -189,7 +194,12 @@ Partial Public Class frmReports
             fp_GetFilterListNET()
 
         Catch ex As Exception
-
+            If sOldCred IsNot Nothing Then
+                MyRow(0).RejectChanges()
+                fp_CancelDBUdate(sOldCred)
+            Else
+                MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
         End Try
 
     End Sub
@@ -206,19 +216,27 @@ Partial Public Class frmReports
         Try
             'Cancel the Changes
             If sCredArr(5) = "2" Or sCredArr(5) = "3" Then
-                rbUseBQSQLDB.Checked = True
+                If sCredArr(5) = "3" Then
+                    rbUseSQLDB.Checked = True
+                Else
+                    rbUseBQSQLDB.Checked = True
+                End If
                 txtDBSQLServerName.Text = sCredArr(0)
                 cmbSQLDB.Text = sCredArr(1)
                 txtSQLUserID.Text = sCredArr(2)
                 chkUseWinAuth.Checked = sCredArr(3)
-                txtSQLUserPwd.Text = sCredArr(4)
+                txtSQLUserPwd.Text = DoDecrypt(sCredArr(4))
                 If chkUseWinAuth.CheckState = CheckState.Checked Then 'Windows Authentication
                     ls_ConnectStringForReports = "Provider=SQLOLEDB;Data Source=" & txtDBSQLServerName.Text & ";Initial Catalog=" & cmbSQLDB.Text & ";Integrated Security = SSPI;"
                 Else 'SQL Server Authentication
                     ls_ConnectStringForReports = "Provider=SQLOLEDB;Data Source=" & txtDBSQLServerName.Text & ";Initial Catalog=" & cmbSQLDB.Text & ";User ID='" & txtSQLUserID.Text & "';Password=" & txtSQLUserPwd.Text
                 End If
             Else
-                rbUseBQAccessDB.Checked = True
+                If sCredArr(5) = "0" Then
+                    rbUseAccessDB.Checked = True
+                Else
+                    rbUseBQAccessDB.Checked = True
+                End If
                 txtDBName.Text = sCredArr(1)
 
                 txtPwd.Text = DoDecrypt(sCredArr(4))
