@@ -130,10 +130,10 @@ Partial Public Class frmReports
         ' The server name is stored globally before it is checked, so a blank name is stored too.
         GenDeclerations.gs_ServerName = ls_SQLServerName
         gs_DBpwd = gf_GetRegSetting("SQLsaPwd", "")
-            ' A stored password is decrypted; with none stored and SQL authentication chosen, a
-            ' fixed default is used instead.
+            ' A stored password is decrypted; with none stored and SQL authentication chosen, the
+            ' password typed into the form is used instead.
             If gs_DBpwd = "" Then
-                If chkUseWinAuth.CheckState = CheckState.Unchecked Then ls_DBPwd = "DEFAULT_SQL_PASSWORD"
+                If chkUseWinAuth.CheckState = CheckState.Unchecked Then ls_DBPwd = txtSQLUserPwd.Text.Trim
             Else
                 ls_DBPwd = DoDecrypt(gs_DBpwd)
             End If
@@ -160,9 +160,10 @@ Partial Public Class frmReports
         End If
 
         ls_SQLVersion = db.VersionMajor
-        ' A major version of zero is taken as a failed login, so the guest account is tried next.
+        ' A major version of zero is taken as a failed login, so the ID and password typed into
+        ' the form are tried next.
         If ls_SQLVersion = 0 Then
-            db.Connect(ls_SQLServerName, "BillQuickGuest", "GUEST_SQL_PASSWORD")
+            db.Connect(ls_SQLServerName, txtSQLUserID.Text.Trim, txtSQLUserPwd.Text.Trim)
             ls_SQLVersion = db.VersionMajor
         End If
 
@@ -187,6 +188,8 @@ Partial Public Class frmReports
             End If
             Exit Sub
         End If
+        db.Close()
+        db = Nothing
 
         Dim ado_Conn As New System.Data.OleDb.OleDbConnection
 
@@ -199,6 +202,12 @@ Partial Public Class frmReports
             End If
             .Open()
         End With
+        If ado_Conn.State <> ConnectionState.Open Then
+            Cursor.Current = Cursors.Default
+            MessageBox.Show("Unable to access SQL Server." & vbCrLf & Err.Description, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            cmbSQLDB.Items.Clear()
+            Exit Sub
+        End If
 
         ' A null restriction returns every catalog on the server.
         dtTable = ado_Conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Catalogs, New Object() {Nothing})
