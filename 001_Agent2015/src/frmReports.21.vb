@@ -24,8 +24,8 @@ Partial Public Class frmReports
 	End Structure
 	''' <summary>
 	''' e.Result is read by position: 0 is the report document, 1 the query ID, 2 "memorize" or
-	''' "print", and 3 whether date shortcuts replaced a date parameter. Any exception is swallowed,
-	''' so a failed save shows no message.
+	''' "print", and 3 whether date shortcuts replaced a date parameter. Any exception is shown in a
+	''' message and marks the prompt flow as finished.
 	''' </summary>
 	Private Sub BG_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 		Try
@@ -50,9 +50,8 @@ Partial Public Class frmReports
 			Dim oDiscVal As New CrystalDecisions.Shared.ParameterDiscreteValue
 			' Old rows for this query ID are deleted before any new row is written, and before the
 			' Custom and separator re-prompts below, so a re-prompt starts with nothing saved.
-			' INSTR matches anywhere in ParamName, so rows of any ID that contains this one as a
-			' substring are removed too.
-			sSql = "DELETE FROM AGSTable WHERE INSTR(ParamName,'" & Replace(CStr(e.Result(1)), "'", "''") & "') > 0;"
+			' Only rows whose ParamName starts with this ID followed by "_" are removed.
+			sSql = "DELETE FROM AGSTable WHERE INSTR(ParamName,'" & Replace(CStr(e.Result(1)), "'", "''") & "_') = 1;"
 			gf_ExecuteQuery(sSql, ConAG)
 			
 			Dim I As Integer
@@ -65,7 +64,7 @@ Partial Public Class frmReports
 				End If
 				MessageBox.Show(msg, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
 				' This flag is set on both outcomes, so it marks the prompt flow as finished, not
-				' that values were saved. An exception leaves it unchanged.
+				' that values were saved. An exception sets it too.
 				fb_ParmComplete = True
 				Exit Sub
 			Else
@@ -93,8 +92,9 @@ Partial Public Class frmReports
 						ClsCrParamField = clsReportClientDocument.DataDefController.DataDefinition.ParameterFields.Item(J)
 						clsCrParamDiscreteCurVal = ClsCrParamField.CurrentValues.Item(0)
 						
+						Cnt = 0
 						For K = 0 To clsReportClientDocument.DataDefController.DataDefinition.ParameterFields.Count - 1
-							If ClsCrParamField.Attributes.Count > 0 AndAlso ClsCrParamField.Attributes("_Overridden").ToString = "TRUE" Then
+							If clsReportClientDocument.DataDefController.DataDefinition.ParameterFields.Item(K).Attributes.Count > 0 AndAlso clsReportClientDocument.DataDefController.DataDefinition.ParameterFields.Item(K).Attributes("_Overridden").ToString = "TRUE" Then
 								Cnt = Cnt + 1
 							End If
 						Next K
@@ -151,14 +151,17 @@ Partial Public Class frmReports
 			End If
 			Exit Sub
 		Catch ex As Exception
-			'do nothing
+			MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+			fb_ParmComplete = True
 			Exit Sub
 		Finally
 			' Finally also runs after each Exit Sub, so the hidden viewer is always disposed and
 			' removed. This leaves the name "OrptViewCtrl" free for the next prompt's lookup by
 			' name.
-			CType(Me.Controls.Item("OrptViewCtrl"), CrystalDecisions.Windows.Forms.CrystalReportViewer).ReportSource.dispose()
-			Me.Controls.Remove(CType(Me.Controls.Item("OrptViewCtrl"), CrystalDecisions.Windows.Forms.CrystalReportViewer))
+			Dim oViewer As CrystalDecisions.Windows.Forms.CrystalReportViewer = CType(Me.Controls.Item("OrptViewCtrl"), CrystalDecisions.Windows.Forms.CrystalReportViewer)
+			oViewer.ReportSource.dispose()
+			Me.Controls.Remove(oViewer)
+			oViewer.Dispose()
 		End Try
 	End Sub
 	
@@ -171,8 +174,8 @@ Partial Public Class frmReports
 	End Sub
 	
 	Public Sub fp_GenerateCrystalParameterPrompt(ByVal pQueryID As String, Optional ByVal pIsPrint As Boolean = False, Optional ByVal pIsRepeatPrompt As Boolean = False)
+		Dim CRRep As ReportDocument = Nothing
 		Try
-			Dim CRRep As ReportDocument
 			Dim sTypeMsg, sPromptText As String
 			Dim COrptViewCtrl As CrystalDecisions.Windows.Forms.CrystalReportViewer
 			Dim bDate As Boolean
@@ -182,7 +185,7 @@ Partial Public Class frmReports
 			fp_VerifyCrystalDB(CRRep, "")
 			
 			' Index 0 requires at least one parameter. A report without any raises here, and the
-			' catch ends the call silently.
+			' catch shows the error and ends the call.
 			sPromptText = CRRep.ParameterFields(0).PromptText
 			' Prompt text equal to the parameter name counts as no custom text, so only the banner
 			' is shown.
@@ -240,6 +243,11 @@ Partial Public Class frmReports
 			BG.RunWorkerAsync(ArgArray)
 			
 		Catch ex As Exception
+			If CRRep IsNot Nothing Then
+				CRRep.Close()
+				CRRep.Dispose()
+			End If
+			MessageBox.Show(ex.Message, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Exit Sub
 		End Try
 	End Sub
