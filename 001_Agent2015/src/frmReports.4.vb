@@ -392,7 +392,7 @@ Partial Public Class frmReports
             Dim ls_AppendedQuery As String
             If chkAppend.Checked Then
                 lb_NoRecartUserPrinter = True
-                ls_AppendedQuery = txtQuery.Text & "".Trim
+                ls_AppendedQuery = txtQuery.Text.Trim & ""
             End If
             ' The typed query is wrapped in parentheses and joined with AND when optQSa is
             ' checked, or with OR otherwise. For example, "{A}=1" and "{B}=2" give "{A}=1 AND
