@@ -274,8 +274,8 @@ NumandStringSearch:
                 If ff_CheckFilterStringNET = "" Then
                     ff_CheckFilterStringNET = ff_CheckFilterStringNET & "("
                 End If
-                ff_CheckFilterStringNET = ff_CheckFilterStringNET & Status & " >= " & SearchFrom & " "
-                ff_CheckFilterStringNET = ff_CheckFilterStringNET & "AND " & Status & " <= " & SearchTo & ""
+                ff_CheckFilterStringNET = ff_CheckFilterStringNET & Status & " >= " & CStr(CLng(SearchFrom)) & " "
+                ff_CheckFilterStringNET = ff_CheckFilterStringNET & "AND " & Status & " <= " & CStr(CLng(SearchTo)) & ""
                 ff_CheckFilterStringNET = ff_CheckFilterStringNET & ")"
             End If
         Else
@@ -355,7 +355,7 @@ PassBack:
                         rowsRep = dSet.Tables("Qry").Select("QueryName='" & ff_QuoteLiteral(SearchStr) & "' AND QueryReportName='" & ff_QuoteLiteral(lstRepName.SelectedItem) & "'")
 
                         If rowsRep.Length > 0 Then
-                            fp_DeleteSavedParams(False, SearchStr)
+                            fp_DeleteSavedParams(False, CStr(rowsRep(0)("QueryID")))
                             rowsRep(0).Delete()
                             If dSet.HasChanges(DataRowState.Deleted) Then
                                 OleDbDataAdapter1.Update(dSet.Tables("Qry"))
@@ -384,6 +384,7 @@ PassBack:
         Try
 
             I = 0
+            If pIsGroup Then
             SqlStr = "Select GroupID FROM ReportGroup WHERE GroupName='" & gf_CleanString(pGroupName) & "'"
             fieldVar = gf_ExecuteQueryScalar(SqlStr, ConAG)
             If fieldVar = "" Then Exit Sub
@@ -397,7 +398,11 @@ PassBack:
                 I = I + 1
             Loop
             reader.Close()
-
+            Else
+                ReDim str_Array(0)
+                str_Array(0) = pGroupName
+            End If
+            If str_Array Is Nothing Then Exit Sub
 
             For Each qryVar In str_Array
 
@@ -407,6 +412,7 @@ PassBack:
             Next
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub fp_Clear()
