@@ -96,7 +96,7 @@ Partial Public Class frmReports
             End If
         End If
 
-        If Me.lstRepName.SelectedItem.Trim = "" Then
+        If Me.lstRepName.SelectedItem Is Nothing OrElse Me.lstRepName.SelectedItem.Trim = "" Then
             MessageBox.Show("Report name cannot be left blank." & vbNewLine & "Please select it from the list.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Cursor.Current = Cursors.Default
             Exit Sub
@@ -266,6 +266,7 @@ Partial Public Class frmReports
 
         gridFileList.DataSource = Nothing
         dtReportFiles.Clear()
+        dtReportFiles = dtReportFiles.Clone
 
         For Each f In Directory.GetFiles(lsPATH, "*.rpt")
             ReDim Preserve lsFileList(lnIndex)
