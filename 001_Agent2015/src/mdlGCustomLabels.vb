@@ -508,9 +508,9 @@ Module mdlGCustomLabels
             gs_TimeEntry_CusLabels(5) = "Custom 1"
             gs_TimeEntry_CusLabels(6) = "Custom 2"
             gs_TimeEntry_CusLabels(7) = "Custom 3"
-            gs_TimeEntry_CusLabels(9) = "Custom 1"
-            gs_TimeEntry_CusLabels(10) = "Custom 2"
-            gs_TimeEntry_CusLabels(11) = "Custom 3"
+            gs_TimeEntry_CusLabels(9) = "Custom 4"
+            gs_TimeEntry_CusLabels(10) = "Custom 5"
+            gs_TimeEntry_CusLabels(11) = "Custom 6"
 
             Do While Rs.Read
 
