@@ -418,8 +418,9 @@ Module mdlMain
                         bStatus = False
                     Else
                         gs_DBpwd = gf_GetPwd(gs_DBDir)
-                        ff_CheckPassword(ls_TempDBDir)
+                        ls_TempDBDir = MyTrim(gs_DBDir)
                         gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_DBDir & ";Jet OLEDB:Database Password=" & gs_DBpwd
+                        ff_CheckPassword(ls_TempDBDir)
                         gp_WritetoReg("Database", gs_DBDir & "")
                         bStatus = gf_checkversion4(gs_DBDir, gs_ConnectString, ForReportOnly, gs_DBpwd) <> 0
                     End If
@@ -560,6 +561,7 @@ CheckVer4Error:
                 'open file
                 On Error Resume Next
                 Dim objfr As New StreamReader(freadme, System.Text.Encoding.Default)
+                objfr.Close()
                 Dim Instream As New StreamWriter(freadme, False, System.Text.Encoding.Default)
                 Instream.WriteLine(OpenPwd)
                 Instream.Close()
@@ -572,6 +574,8 @@ CheckVer4Error:
                     gs_DBpwd = Password
                     gs_ConnectString = ls_ConnectStringForReports
                 End If
+                gf_checkversion4 = gf_checkversion4(filetocheck, ls_ConnectStringForReports, ForReportOnly, ls_DBPwd)
+                Exit Function
             Else
                 Resume CheckVer4Exit
             End If
@@ -737,6 +741,7 @@ checkversionerror:
             End With
             tempUsrCmdRdr.Dispose()
             tempUsrCmdRdr = Nothing
+            conn.Close()
             If tempPwd <> "" Then
                 gs_DBPassword = Trim(tempPwd)
                 gs_DBPassword = DoDecrypt(gs_DBPassword)
@@ -1206,7 +1211,7 @@ CloseOff:
             local_BQMinor = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileMinorPart
             local_BQBuild = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileBuildPart
 
-            If (CInt(web_BQMajor) >= CInt(local_BQMajor)) And (CInt(web_BQMinor) >= CInt(local_BQMinor)) And (CInt(web_BQBuild) > CInt(local_BQBuild)) Then
+            If (CInt(web_BQMajor) > CInt(local_BQMajor)) Or (CInt(web_BQMajor) = CInt(local_BQMajor) And (CInt(web_BQMinor) > CInt(local_BQMinor) Or (CInt(web_BQMinor) = CInt(local_BQMinor) And CInt(web_BQBuild) > CInt(local_BQBuild)))) Then
                 If web_Download = "1" Then Exit Sub
                 doc = ""
 
@@ -1268,6 +1273,9 @@ CloseOff:
     Public Function gf_GetWebDoc(ByVal URL As String, Optional ByVal UseProxy As Boolean = False, Optional ByVal ProxyAddress As String = "", Optional ByVal ProxyPort As Integer = 0, Optional ByVal UserName As String = "", Optional ByVal PassWord As String = "", Optional ByVal Domain As String = "", Optional ByVal ShowProgress As Boolean = False) As String
         Dim read As Integer
         Dim buffer(999) As Byte
+        Dim resp As System.Net.WebResponse = Nothing
+        Dim wStream As System.IO.FileStream = Nothing
+        Dim dStream As System.IO.Stream = Nothing
 
         Try
             Dim req As WebRequest = WebRequest.Create(URL)
@@ -1282,9 +1290,7 @@ CloseOff:
             End If
             req.Method = "GET"
             req.Timeout = 5000
-            Dim resp As System.Net.WebResponse = req.GetResponse()
-            Dim wStream As System.IO.FileStream
-            Dim dStream As System.IO.Stream
+            resp = req.GetResponse()
             Dim sr As System.IO.StreamReader
             Dim newDoc As String
             Dim value As Long
@@ -1328,6 +1334,7 @@ CloseOff:
                 Loop While read > 0
 
                 Progress.pbProg.Value = Progress.pbProg.Maximum
+                wStream.Close()
 
                 If gs_AutoUpdateFolder <> "" Then
                     If System.IO.File.Exists(gs_AutoUpdateFolder + "\AgentUpdate.exe") Then
@@ -1348,7 +1355,7 @@ Here:
                 Progress = Nothing
                 newDoc = "Done"
             Else
-                sr = New System.IO.StreamReader(resp.GetResponseStream(), System.Text.Encoding.UTF7)
+                sr = New System.IO.StreamReader(resp.GetResponseStream(), System.Text.Encoding.UTF8)
                 newDoc = sr.ReadToEnd()
                 sr.Close()
             End If
@@ -1356,6 +1363,10 @@ Here:
 
             gf_GetWebDoc = newDoc
         Catch ex As Exception
+        Finally
+            If wStream IsNot Nothing Then wStream.Close()
+            If dStream IsNot Nothing Then dStream.Close()
+            If resp IsNot Nothing Then resp.Close()
         End Try
     End Function
 
@@ -1687,8 +1698,8 @@ DoCheck:
             End With
 
             Dim dtbl As DataTable = gf_GetDataTable("SELECT * FROM AlertDetails", connectPrevBq)
+            cnPreviousBQ.Close()
             If dtbl Is Nothing Then
-                gs_AgentDir = NewPath
                 Return False
             End If
 
@@ -1757,9 +1768,11 @@ DoCheck:
                 Try
                     olead.Update(ds.Tables("AlertDetails"))
                 Catch ex As System.Exception
+                    ds.Tables("AlertDetails").Rows.Remove(drw)
                     drw = Nothing
                 End Try
             Next x
+            cnNewBQ.Close()
         Catch ex As System.Exception
             gp_ExceptionHandler(ex, False, "Error importing Alert data!", True)
             Return False
