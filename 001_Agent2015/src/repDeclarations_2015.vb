@@ -32,7 +32,7 @@ Partial Module Repdeclarations
         Dim info As System.IO.FileInfo
 
         info = New System.IO.FileInfo(ls_ReportFile)
-        If Not info.Exists Then
+        If Not info.Exists AndAlso gf_GetCorrectPath(gs_ReportDir, ls_ReportFile.Substring(ls_ReportFile.LastIndexOf("\"))) = "" Then
             gp_CheckUserInteractive()
             MsgBox("The report file or path is not correct.", MsgBoxStyle.Critical, "Message")
             Exit Sub
@@ -105,6 +105,7 @@ Partial Module Repdeclarations
                     '    You do not have permission
                     gp_CheckUserInteractive()
                     MsgBox("You do not have permission to run this report.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Security Message")
+                    If cnReportTables.State <> ConnectionState.Closed Then cnReportTables.Close()
                     Exit Sub
                 End If
             End If
@@ -141,6 +142,7 @@ Partial Module Repdeclarations
 
                 gp_CheckUserInteractive()
                 MsgBox(ls_Msg, MsgBoxStyle.Information, "File not found")
+                If cnReportTables.State <> ConnectionState.Closed Then cnReportTables.Close()
                 Exit Sub
             End If
         End If
@@ -170,6 +172,7 @@ Partial Module Repdeclarations
                     strErr2 = strErr2 & ".Please ask your system administrator to contact technical support immediately."
                     gp_CheckUserInteractive()
                     System.Windows.Forms.MessageBox.Show(strErr2, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    If cnReportTables.State <> ConnectionState.Closed Then cnReportTables.Close()
                     Exit Sub
                 End If
             Next
@@ -188,9 +191,9 @@ Partial Module Repdeclarations
                     .Password = vbLf & conPwd
                 Else
                     ' Archive runs read the .ar8 file with the same base name, e.g. "Data.mdb"
-                    ' becomes "Data.ar8". Replace is case-sensitive, so "Data.MDB" is left
-                    ' unchanged.
-                    .ServerName = dbName.Replace(".mdb", ".ar8")
+                    ' becomes "Data.ar8". The match ignores case, so "Data.MDB" also becomes
+                    ' "Data.ar8".
+                    .ServerName = Replace(dbName, ".mdb", ".ar8", Compare:=CompareMethod.Text)
                     .Password = vbLf & conPwd
                 End If
             End With
@@ -250,10 +253,9 @@ Partial Module Repdeclarations
         'Add the string 'New Formula Fields' to the Emailstring
 
         On Error Resume Next
-        ' The Resume Next above stays in force until the output branches reset it to L1. Errors
-        ' while filling formulas, building selection formulas, setting parameters and counting
-        ' ReportList rows are skipped rather than reported. This also overwrites the caller's
-        ' ByRef count with the report's own formula count.
+        ' The Resume Next above stays in force while formulas are filled. Errors while filling
+        ' formulas and counting ReportList rows are skipped rather than reported. This also
+        ' overwrites the caller's ByRef count with the report's own formula count.
         li_FormulaCount = Report.DataDefinition.FormulaFields.Count
 
         For i = 0 To li_FormulaCount - 1
@@ -383,8 +385,10 @@ Partial Module Repdeclarations
                         ls_FilterString = ""
                     End If
                     ' Tabs become spaces because emailString is split on tabs for MAPI mail.
-                    emailString = emailString & "Selection Formula:" & vbNewLine & ls_FilterString.Replace(vbTab, " ") & vbNewLine & vbNewLine
-                    emailString = emailString & "******************************************" & vbNewLine & vbNewLine
+                    If UCase(Trim(PRorPV)) <> "PDF" Then
+                        emailString = emailString & "Selection Formula:" & vbNewLine & ls_FilterString.Replace(vbTab, " ") & vbNewLine & vbNewLine
+                        emailString = emailString & "******************************************" & vbNewLine & vbNewLine
+                    End If
                     Report.DataDefinition.FormulaFields(i).Text = """" & ls_FilterString & """"
                 Case "BRINOMEX_SHOW_BT_LABEL"
                     On Error Resume Next
@@ -407,6 +411,7 @@ Partial Module Repdeclarations
                     End If
             End Select
         Next i
+        On Error GoTo L1
 
         If ls_SelectionFormula <> "" Then
             ' Any non-empty selection forces this flag, so the caller's value is never honoured
@@ -464,13 +469,14 @@ Partial Module Repdeclarations
                 s1 = s1 & "To view this report, either decrease the number of filters selected or upsize to a MS SQL Server database." & vbNewLine & vbNewLine
                 s1 = s1 & "For further information on how to upsize to a MS SQL Server database, please call " & My.Resources.PhoneSupport & " or send an email to " & My.Resources.EmailSupport & vbNewLine & vbNewLine
                 s1 = s1 & "Thanks."
-                ' Resume Next is in force here: in a service the refused box is skipped (gb_UserInteractive).
+                ' In a service the box would be refused, so it is skipped (gb_UserInteractive).
                 If gb_UserInteractive Then
                     System.Windows.Forms.MessageBox.Show(s1, My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 DsFilters.Dispose()
                 Report.Dispose()
                 Report.Close()
+                If cnReportTables.State <> ConnectionState.Closed Then cnReportTables.Close()
                 Exit Sub
             End If
         End If
@@ -488,6 +494,7 @@ Partial Module Repdeclarations
         'Check if this report exists in the Report List.
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        On Error Resume Next
         Dim ls_SQL As String
         ls_SQL = "SELECT Count(*) FROM ReportList WHERE ReportFileName='" & ls_FullPath.Trim.Replace("'", "''") & "' AND ReportName='" & ls_Report_Name.Trim.Replace("'", "''") & "';"
         Dim li_ReportListCount As Integer
@@ -545,8 +552,11 @@ Partial Module Repdeclarations
                     i5 = 1
                 End If
 
+                ps.Copies = i5
+                ps.Collate = fb_OldCOLLATE
                 psd = frmAgent.PrtDialog.PrinterSettings.DefaultPageSettings
                 Report.PrintToPrinter(ps, psd, False)
+                Report.Dispose()
 
             Case "PV"
                 ' Errors while building the preview window are ignored.
@@ -636,9 +646,9 @@ Partial Module Repdeclarations
                 Else
                     'Export report to a PDF file.
                     Dim ls_pdfReportFile As String = ls_ReportFile
-                    ' Example: "C:\R\Inv.rpt" becomes "C:\R\Inv.pdf". Replace is case-sensitive,
-                    ' so ".RPT" is not replaced.
-                    ls_pdfReportFile = ls_pdfReportFile.Replace(".rpt", ".pdf")
+                    ' Example: "C:\R\Inv.rpt" becomes "C:\R\Inv.pdf". Any extension, such as
+                    ' ".rpc" or ".RPT", is replaced.
+                    ls_pdfReportFile = System.IO.Path.ChangeExtension(ls_pdfReportFile, ".pdf")
 
                     Dim oDiskDestOptions As CrystalDecisions.Shared.DiskFileDestinationOptions
                     oDiskDestOptions = New CrystalDecisions.Shared.DiskFileDestinationOptions()
@@ -685,6 +695,7 @@ Partial Module Repdeclarations
         ls_reportName = ls_reportName.Replace(".rpc", "")
         ls_reportName = ls_reportName.Replace(".rpl", "")
         ls_reportName = ls_reportName.Replace("(SQL)", "")
+        If cnReportTables.State <> ConnectionState.Closed Then cnReportTables.Close()
         Exit Sub
 
 L1:
