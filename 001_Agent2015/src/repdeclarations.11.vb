@@ -97,11 +97,11 @@ Partial Module Repdeclarations
                                               ",AccountList.AccountTypeID=14,15" & _
                                               ",AccountList.AccountTypeID=10,16))" 'Order of the accounts when accounts
                 Else
-                    ' This CASE form ranks type 2 first (1) and type 10 last (16), with type 8 at
-                    ' 11 and type 15 at 14.
-                    gf_SetAccountOrderBy = "CASE AccountList.AccountTypeID WHEN 2 THEN 1 WHEN 1 THEN 2 WHEN 11 THEN 3 " & _
+                    ' This CASE form ranks type 8 first (-1) and type 10 last (16), with type 15 at
+                    ' 0, the same ranks as the JET form above.
+                    gf_SetAccountOrderBy = "CASE AccountList.AccountTypeID WHEN 8 THEN -1 WHEN 15 THEN 0 WHEN 2 THEN 1 WHEN 1 THEN 2 WHEN 11 THEN 3 " & _
                                           "WHEN 12 THEN 4 WHEN 7 THEN 5 WHEN 0 THEN 6 WHEN 4 THEN 7 WHEN 13 THEN 8 WHEN 9 THEN 9 " & _
-                                          "WHEN 5 THEN 10 WHEN 8 THEN 11 WHEN 3 THEN 12 WHEN 6 THEN 13 WHEN 15 THEN 14 WHEN 14 THEN 15 " & _
+                                          "WHEN 5 THEN 10 WHEN 3 THEN 12 WHEN 6 THEN 13 WHEN 14 THEN 15 " & _
                                           "WHEN 10 THEN 16 END"
                 End If
                 Exit Function
