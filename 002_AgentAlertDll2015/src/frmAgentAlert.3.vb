@@ -69,9 +69,9 @@ Partial Public Class frmAgentAlert
         Dim KeyName As String
         Dim SubKeyName As String
         Dim SubKeyValue As String
-        ' A minimized window saves only State "2" and keeps the last saved bounds. Load opens that
-        ' state maximized, not minimized.
-        If Me.WindowState = FormWindowState.Minimized Then
+        ' A minimized or maximized window saves only State "2" and keeps the last saved bounds.
+        ' Load opens that state maximized, not minimized.
+        If Me.WindowState = FormWindowState.Minimized OrElse Me.WindowState = FormWindowState.Maximized Then
             ModuleName = "AL2015"
             KeyName = Me.Name
             SubKeyName = "State"
