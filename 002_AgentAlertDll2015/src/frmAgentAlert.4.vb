@@ -212,7 +212,7 @@ Partial Public Class frmAgentAlert
                 dtAlertWise = gf_GetDataTable(sSQL, cnAGGlobal)
                 ' When the query returns no rows, the date and filter groups and the operator
                 ' controls keep their previous state.
-                If Not dtAlertWise Is Nothing And dtAlertWise.Rows.Count > 0 Then
+                If Not dtAlertWise Is Nothing AndAlso dtAlertWise.Rows.Count > 0 Then
                     ' A DBNull field joined with "" gives an empty string, so a null field name
                     ' counts as absent and disables its group.
                     If dtAlertWise.Rows(0)("DateFieldName") & "" <> "" Then
@@ -336,7 +336,7 @@ Partial Public Class frmAgentAlert
                     sSQL = "SELECT DISTINCT (Employee.EmployeeID) as ID, Employee.EmpFName as First_Name, EmpLName as Last_Name"
                     sSQL = sSQL & " FROM Employee INNER JOIN Project ON Employee.EmployeeID = Project.EmployeeID WHERE Employee.Status='Active';"
                 Else
-                    sSQL = "SELECT DISTINCT (Employee.EmpManager) as ID, Employee.EmpFName as First_Name, Employee.EmpLName as Last_Name"
+                    sSQL = "SELECT DISTINCT (Employee.EmpManager) as ID, Employee1.EmpFName as First_Name, Employee1.EmpLName as Last_Name"
                     sSQL = sSQL & " FROM Employee INNER JOIN Employee As Employee1 ON Employee.EmpManager = Employee1.EmployeeID WHERE Employee.Status='Active';"
                 End If
 
@@ -496,6 +496,7 @@ Partial Public Class frmAgentAlert
             End If
 
             If ValidateData() = False Then
+                bNotSaved = True
                 txtAlertName.Enabled = True
                 Exit Sub
             End If
