@@ -114,7 +114,10 @@ Partial Public Class frmAgentAlert
             End If
 
         Catch ex As Exception
-            ' Any error ends the delete without a message. The grid is still unfrozen in Finally.
+            ' Any error ends the delete with a message, and rows marked Deleted are restored. The
+            ' grid is still unfrozen in Finally.
+            dsAlertDetail.Tables("AlertDetails").RejectChanges()
+            MessageBox.Show("The selected Alert could not be deleted." & vbCrLf & ex.Message, "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
 
         Finally
@@ -234,16 +237,12 @@ Partial Public Class frmAgentAlert
         If chkFilter3.CheckState = CheckState.Checked And (cmbFilterFrom3.Text = "" Or cmbFilterTo3.Text = "") Then
 
             MessageBox.Show("Please select a value range for the Filter selected.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' For filters 3 and 4, a failed check also discards the pending edit through
-            ' cmdCancel_Click before returning False.
-            cmdCancel_Click()
             Return False
         End If
 
         If chkFilter4.CheckState = CheckState.Checked And (cmbFilterFrom4.Text = "" Or cmbFilterTo4.Text = "") Then
 
             MessageBox.Show("Please select a value range for the Filter selected.", "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cmdCancel_Click()
             Return False
         End If
 
@@ -402,22 +401,29 @@ Partial Public Class frmAgentAlert
                     Dim ds As New DataSet
                     da.Fill(ds, "AlertBaseTable")
 
-                    'Delete the Records first
-                    For Each row As DataRow In ds.Tables("AlertBaseTable").Rows
-                        ' Delete only marks rows as Deleted, so the collection is not changed
-                        ' while it is being enumerated.
-                        row.Delete()
-                    Next
-                    ' Deletions go to the database before the inserts, so imported rows do not
-                    ' collide with old rows that have the same keys.
-                    da.Update(ds, "AlertBaseTable")
+                    ' A failed delete or insert is reported; the stamp below is then not saved, so
+                    ' the next open loads the table again.
+                    Try
+                        'Delete the Records first
+                        For Each row As DataRow In ds.Tables("AlertBaseTable").Rows
+                            ' Delete only marks rows as Deleted, so the collection is not changed
+                            ' while it is being enumerated.
+                            row.Delete()
+                        Next
+                        ' Deletions go to the database before the inserts, so imported rows do not
+                        ' collide with old rows that have the same keys.
+                        da.Update(ds, "AlertBaseTable")
 
-                    For Each row As DataRow In vDSAlert.Tables(1).Rows
-                        'Insert the record from the XML file
-                        ds.Tables("AlertBaseTable").ImportRow(row)
-                    Next
+                        For Each row As DataRow In vDSAlert.Tables(1).Rows
+                            'Insert the record from the XML file
+                            ds.Tables("AlertBaseTable").ImportRow(row)
+                        Next
 
-                    da.Update(ds, "AlertBaseTable")
+                        da.Update(ds, "AlertBaseTable")
+                    Catch exUpd As Exception
+                        MessageBox.Show("The Alert base table could not be updated." & vbCrLf & exUpd.Message, "BillQuick Agent", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
+                    End Try
 
                 End If
 
