@@ -77,7 +77,7 @@ Partial Public Class clsAgentService
                     li_WeekDayNo = 6
                 Case "SATURDAY", "LAUANTAI"
                     li_WeekDayNo = 7
-                Case 0, ""
+                Case Else
                     li_WeekDayNo = 2
             End Select
             cmd = New OleDbCommand("SELECT * FROM Agent", mdlGenDeclarations.conAG)
@@ -91,6 +91,7 @@ Partial Public Class clsAgentService
                 ls_EmployeeID = mdlGenDeclarations.gf_CleanString(Trim(dr("EmployeeID")))
                 Try
                     If mdlGenDeclarations.cnGlobal.State <> ConnectionState.Open Then mdlGenDeclarations.cnGlobal.Open()
+                    cmd = New OleDbCommand()
                     With cmd
                         .CommandText = ("SELECT COUNT(*) From Employee WHERE EmployeeID='" & mdlGenDeclarations.gf_CleanString(ls_EmployeeID) & "' AND Status = 'Active'")
                         .Connection = mdlGenDeclarations.cnGlobal
@@ -136,6 +137,7 @@ Partial Public Class clsAgentService
                             ' work day and takes that day's expected hours. Weekday with vbSunday
                             ' numbers Sunday as 1 and Saturday as 7, the same scale as
                             ' li_WeekDayNo.
+                            li_NoOfHrs = 0
                             For i = 1 To 7
                                 ld_EndDate = fp_CheckDailyDay(CStr(countDailyTE), dr, ld_EndDate)
                                 countDailyTE = Weekday(ld_EndDate, vbSunday)
