@@ -44,6 +44,7 @@ Partial Public Class clsAgentService
         Dim i As Integer
         Dim l_SuitNo As String
         Dim tempOpObj As Object
+        Dim lb_OwnsPass As Boolean
 
         Try
             ' fi_InProcess of -1 marks a pass in progress; a call that finds it set does no report
@@ -53,6 +54,7 @@ Partial Public Class clsAgentService
                 ' tick.
                 TmrTC.Enabled = False
                 fi_InProcess = -1
+                lb_OwnsPass = True
                 Dim ls_SQLLoad As String
 
                 'Extract and Exclude the INACTIVE Report....
@@ -88,9 +90,9 @@ Partial Public Class clsAgentService
                         If Not IsDBNull(.Rows(i).Item("EndDate")) Then
                             ldt_ReportDate = .Rows(i).Item("EndDate")
                         Else
-                            ' A missing EndDate gets a fixed date; once today is later than it,
-                            ' the check below skips the row.
-                            ldt_ReportDate = DateValue("1/1/2020")
+                            ' A missing EndDate gets the latest possible date, so the check below
+                            ' never skips the row.
+                            ldt_ReportDate = Date.MaxValue.Date
                         End If
                         ' An EndDate equal to today still runs; only an EndDate before today stops
                         ' the report.
@@ -249,7 +251,7 @@ Procensitem:
                         End If
 
                         'EMAILING
-                        If (.Rows(i).Item("ActionEmail") = -1) And (.Rows(i).Item("Emailto") <> "") Then
+                        If (.Rows(i).Item("ActionEmail") = -1) And (.Rows(i).Item("Emailto") & "" <> "") Then
                             ' Recipients from each enabled source are joined into one
                             ' comma-separated list.
                             ls_EmailAddress = Trim(.Rows(i).Item("Emailto"))
@@ -332,17 +334,19 @@ CntLblTm1:
             End If
 PopUpDone:
             dSet.Dispose()
-            fi_InProcess = 0
+            If lb_OwnsPass Then fi_InProcess = 0
             ' The time of the last pass is kept in the registry in UTC, as a decimal date.
             gs_LastTmrProcCall = TimeZone.CurrentTimeZone.ToUniversalTime(Now)
             gp_WritetoReg("LastTmrProcCall", gf_GetDecimalDate(CDate(gs_LastTmrProcCall)))
         Catch ex As Exception
             WriteToEventLog("fp_AutoReport - " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "VelroVio")
         Finally
-            ' Runs on every exit, including after an error, so the timer always restarts and the
-            ' flag is cleared.
-            fi_InProcess = 0
-            TmrTC.Enabled = True
+            ' Runs on every exit of the pass that set the flag, including after an error, so the
+            ' timer always restarts and the flag is cleared.
+            If lb_OwnsPass Then
+                fi_InProcess = 0
+                TmrTC.Enabled = True
+            End If
         End Try
 
     End Sub
@@ -352,10 +356,10 @@ PopUpDone:
         Dim ls_ActionsDir As String
         Try
             ' Replaces the last segment of gs_AgentDir with AlertDB.mdb. Example: ...\Agent
-            ' becomes ...\AlertDB.mdb. Replace swaps every occurrence of that segment's text in
-            ' the path.
+            ' becomes ...\AlertDB.mdb. Only that last segment is swapped; the rest of the path
+            ' is kept.
             ls_ActionsDir = gs_AgentDir.Substring(gs_AgentDir.LastIndexOf("\") + 1)
-            ls_ActionsDBPath = gs_AgentDir.Replace(ls_ActionsDir, "AlertDB.mdb")
+            ls_ActionsDBPath = gs_AgentDir.Substring(0, gs_AgentDir.Length - ls_ActionsDir.Length) & "AlertDB.mdb"
 
             'If AlertDB.mdb-file is NOT available, get from Reg path...
             If Not File.Exists(ls_ActionsDBPath) Then
@@ -454,7 +458,7 @@ PopUpDone:
                 ls_Body = ff_NotificationMessage(True)
             End If
             If ExpMonitor_Msg.Rows.Count > 0 Then
-                ls_Body = ff_NotificationMessage(True)
+                If ls_Body.Trim = "" Then ls_Body = ff_NotificationMessage(True)
                 For li_cnt = 0 To ExpMonitor_Msg.Rows.Count - 1
                     ' Rows with a null or blank EmpEmail are left out, so li_Count can be smaller
                     ' than the row count and the arrays stay packed from index 0.
