@@ -32,8 +32,10 @@ Partial Public Class clsAgentService
 
             Dim ls_EventMessage As String
             Dim li_DailyEmailCount As Integer
-            Dim li_MaxTCEmails As Integer = CInt(gf_GetRegSetting("MAXTCEMAILS", "5"))
-            Dim li_NoOfTCEmailsSent As Integer = CInt(gf_GetRegSetting("NOOFTCEMAILSSENT", "0"))
+            Dim ls_MaxTCEmails As String = gf_GetRegSetting("MAXTCEMAILS", "5")
+            Dim ls_NoOfTCEmailsSent As String = gf_GetRegSetting("NOOFTCEMAILSSENT", "0")
+            Dim li_MaxTCEmails As Integer = If(IsNumeric(ls_MaxTCEmails), CInt(ls_MaxTCEmails), 100)
+            Dim li_NoOfTCEmailsSent As Integer = If(IsNumeric(ls_NoOfTCEmailsSent), CInt(ls_NoOfTCEmailsSent), 0)
 
             If Not IsNumeric(li_MaxTCEmails) And Not IsNumeric(li_NoOfTCEmailsSent) Then
                 li_MaxTCEmails = 100
@@ -94,7 +96,7 @@ Partial Public Class clsAgentService
 
             Dim empIDList As String
             Dim empIDValues As New List(Of String)
-            ' Any failure in this block is swallowed. dtDailyEMPs and dtWeeklyEMPs then stay
+            ' Any failure in this block is logged and the run goes on. dtDailyEMPs and dtWeeklyEMPs then stay
             ' Nothing, each weekly breakdown fails inside its own Try, and weekly emails go out
             ' without day details.
             Try
@@ -162,7 +164,7 @@ Partial Public Class clsAgentService
                     drDailyEMPs = Nothing
                 End If
             Catch ex As Exception
-
+                WriteToEventLog("fp_EmailClick - " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
             End Try
 
             Dim ls_EmpAgentStatus As String
@@ -175,6 +177,7 @@ Partial Public Class clsAgentService
             Dim arrAgentCCEmail() As String
             Dim ld_tempo As Date
             Dim ls_DateSeparator As String
+            Dim lb_WeeklyPass As Boolean = False
             ' Each pass clears its own flag, daily before weekly, so there are at most two passes,
             ' each with its own send.
             Do While lb_bDaily = True Or lb_bWeekly = True
@@ -237,6 +240,7 @@ Partial Public Class clsAgentService
                     Next cnt
                 ElseIf lb_bWeekly = True Then
                     lb_bWeekly = False
+                    lb_WeeklyPass = True
 
                     ' The weekly slots must start at 0 even though the daily pass already advanced
                     ' the index.
@@ -263,7 +267,7 @@ Partial Public Class clsAgentService
                         Try
                             ' A failure here only drops this employee's breakdown. Their email
                             ' text stays as built above.
-                            If Weekly_AgentMsg.Rows(cnt).Item("EmpEmail") <> "" Then
+                            If Trim(Weekly_AgentMsg.Rows(cnt).Item("EmpEmail") & "") <> "" Then
 
                                 ' This gives eight slots, and only 0 to 6 are filled. Slot 7 stays
                                 ' Nothing, and the join below skips it because Nothing equals ""
@@ -549,9 +553,8 @@ Partial Public Class clsAgentService
                         Dim lstrTrackingDateUS As String = MakeUSDATE(Now.Date)
                         Dim lstrEmailType As String
 
-                        ' Tracking covers both tables on every pass that sends successfully, for
-                        ' as long as they still hold rows.
-                        If Not Weekly_AgentMsg Is Nothing And Weekly_AgentMsg.Rows.Count > 0 Then
+                        ' Each pass that sends successfully tracks only its own table.
+                        If lb_WeeklyPass And Not Weekly_AgentMsg Is Nothing And Weekly_AgentMsg.Rows.Count > 0 Then
                             For intEmpCount = 0 To Weekly_AgentMsg.Rows.Count - 1
                                 ls_CleanedEmployeeID = Weekly_AgentMsg.Rows(intEmpCount).Item("EmployeeID") & ""
                                 ' A row with no EmployeeID gets no tracking record.
@@ -602,7 +605,7 @@ NxtEmpIDInTable:
                             Next
                         End If
 
-                        If Not Daily_AgentMsg Is Nothing And Daily_AgentMsg.Rows.Count > 0 Then
+                        If Not lb_WeeklyPass And Not Daily_AgentMsg Is Nothing And Daily_AgentMsg.Rows.Count > 0 Then
                             For intEmpCount = 0 To Daily_AgentMsg.Rows.Count - 1
                                 ls_CleanedEmployeeID = Daily_AgentMsg.Rows(intEmpCount).Item("EmployeeID") & ""
                                 If ls_CleanedEmployeeID = "" Then GoTo NxtEmpIDInDailyTable
