@@ -61,7 +61,7 @@ Partial Public Class clsAgentService
             ' Settings are read again for every recipient, so a change in the stored settings can
             ' take effect partway through a batch.
             For i = 0 To recCount - 1
-                Dim msg As New System.Net.Mail.MailMessage(frm, recAddress(i), Subject, Body(i))
+                Using msg As New System.Net.Mail.MailMessage(frm, recAddress(i), Subject, Body(i))
                 ' An empty cc entry means no CC for that recipient.
                 If cc(i) <> "" Then msg.CC.Add(cc(i))
                 sock.UseDefaultCredentials = False
@@ -134,7 +134,7 @@ Partial Public Class clsAgentService
                                 If svr <> "" Then
                                     netCred.Password = DoDecrypt(svr)
                                 End If
-                                sock.Credentials.GetCredential(smServer, CInt(smPort), "NTLM")
+                                If netCred.UserName <> "" Then sock.Credentials = netCred
 
                         End Select
                     End If
@@ -144,6 +144,7 @@ Partial Public Class clsAgentService
                 ' the conversion throws and the catch below logs it.
                 sock.EnableSsl = CBool(svr)
                 sock.Send(msg)
+                End Using
             Next
             If Subject.Contains(gs_ExpenseLog_CusLabels(0)) Then
                 WriteToEventLog(gs_ExpenseLog_CusLabels(0) & " notification email sent successfully.", "Agent Service 2015", EventLogEntryType.Information, "BillQuick")
@@ -168,6 +169,7 @@ Partial Public Class clsAgentService
                 WriteToEventLog("sendBRINOMEXMessagesViaSMTP - Time card notification email could not be sent - " & ex.GetBaseException.Message, "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
             End If
         Finally
+            sock.Dispose()
         End Try
     End Function
 #End Region
