@@ -166,8 +166,8 @@ Partial Public Class clsAgentService
                         Dim ConnectXyz As New OleDb.OleDbConnection
                         Try
                             ConnectXyz.ConnectionString = mdlRepDeclarations.ls_ConnectStringForReports
-                            ' The cache is updated before Open, so the string counts as seen even
-                            ' if the open below throws.
+                            ' The cache is updated before Open and is cleared again in the Catch
+                            ' below if anything here throws.
                             lsTempConnectionString = mdlRepDeclarations.ls_ConnectStringForReports
                             If ConnectXyz.State <> ConnectionState.Open Then
                                 ConnectXyz.Open()
@@ -178,12 +178,17 @@ Partial Public Class clsAgentService
                             gp_GetActivityDefaults(ConnectXyz)
 
                         Catch ex As Exception
-                            ' Only "Server does not exist" is logged. Any other error here is
-                            ' swallowed, and the report still goes on to build filters and print.
+                            ' Any error here is logged and the cached string is cleared so the next
+                            ' run loads the database again. The report still goes on to build
+                            ' filters and print.
+                            mdlRepDeclarations.lsTempConnectionString = ""
                             If (ex.Message.Contains("Server does not exist")) Then
                                 mdlGenDeclarations.WriteToEventLog("The scheduled report [" + ls_ReportName + "] is not able to connect to the [ " & lrow_ReportPath.Rows(li_Cnt).Item("DBName") & " ] database.", "Agent Service 2015", EventLogEntryType.Information, "BillQuick")
+                            Else
+                                mdlGenDeclarations.WriteToEventLog("The scheduled report [" + ls_ReportName + "] could not load data from the [ " & lrow_ReportPath.Rows(li_Cnt).Item("DBName") & " ] database: " & ex.Message, "Agent Service 2015", EventLogEntryType.Error, "BillQuick")
                             End If
                         Finally
+                            ConnectXyz.Dispose()
                             ConnectXyz = Nothing
                         End Try
                     End If
@@ -454,7 +459,7 @@ Partial Public Class clsAgentService
                     Else
                         l_aryTempReport = cs_TempQReport.Split(New [Char]() {"^"c})
                         sFieldName = gf_GetReportFieldEasyName(lrow_ReportPath.Rows(li_Cnt).Item("Q8Field"), "") & ""
-                        Call fp_SetDiscreteFiltersTimer(l_aryTempReport, cs_TempQReport, "_SelectItem6", sFieldName, "7", ls_IsBQDS)
+                        Call fp_SetDiscreteFiltersTimer(l_aryTempReport, cs_TempQReport, "_SelectItem6", sFieldName, "8", ls_IsBQDS)
                         Call fp_MakeGroupDiscreteDataTableTimer(lrow_ReportPath.Rows(li_Cnt), "Discrete", 8)
                         ls_Where2 = ff_CheckFilterStringTimer_GROUP(lrow_ReportPath.Rows(li_Cnt), 8, li_ShowSelectionFormulas, "Discrete", ls_MsgBoxStr)
                         If ls_Where2 <> "" Then
