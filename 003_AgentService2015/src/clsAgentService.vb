@@ -117,9 +117,12 @@ Partial Public Class clsAgentService
         Dim mintDD As Object
 
         'Lock the critical zone of function
-        If gi_TimerinProgress Then
-            Exit Sub
-        End If
+        SyncLock Me
+            If gi_TimerinProgress Then
+                Exit Sub
+            End If
+            gi_TimerinProgress = True
+        End SyncLock
 
         Try
 
@@ -181,10 +184,10 @@ Partial Public Class clsAgentService
 
                         gi_TimerinProgress = True
 
-                        ' VB And does not short-circuit, so gs_RunAtTime is parsed even when
-                        ' gb_RunAt is False; an unparsable value throws to the outer handler and
+                        ' AndAlso short-circuits, so gs_RunAtTime is parsed only when
+                        ' gb_RunAt is True; an unparsable value then throws to the outer handler and
                         ' alerts are skipped for that run.
-                        If Not (gb_RunAt And CDate(gs_RunAtTime).TimeOfDay > Now.TimeOfDay) Then
+                        If Not (gb_RunAt AndAlso CDate(gs_RunAtTime).TimeOfDay > Now.TimeOfDay) Then
                             Try
                                 fp_AutoReport()
                             Catch e As Exception
@@ -195,7 +198,7 @@ Partial Public Class clsAgentService
                     End If
                 End If
                 gi_TimerinProgress = True
-                If Not (gb_RunAlertsAt And CDate(gs_RunAlertsAtTime).TimeOfDay > Now.TimeOfDay) Then
+                If Not (gb_RunAlertsAt AndAlso CDate(gs_RunAlertsAtTime).TimeOfDay > Now.TimeOfDay) Then
                     Try
                         fp_SendAlterts()
 
