@@ -53,9 +53,8 @@ Partial Public Class frmAgent
                         lb_NeedtoRun = ldtADO.Rows(iRow).Item("IncludeRemb")
                         ldMinamt = ldtADO.Rows(iRow).Item("MinimumAmt")
                         ldGraceTime = ldtADO.Rows(iRow).Item("Gracetime")
-                        ' Weekday names are matched in English or Finnish, and a blank name maps
-                        ' to Monday. Any other name leaves iWeekdayNum as it was set for the
-                        ' previous row.
+                        ' Weekday names are matched in English or Finnish, and a blank or
+                        ' unknown name maps to Monday.
                         Select Case UCase(gs_WeekDay)
 
                             Case "SUNDAY", "SUNNUNTAI"
@@ -79,7 +78,7 @@ Partial Public Class frmAgent
                             Case "SATURDAY", "LAUANTAI"
                                 iWeekdayNum = 7
 
-                            Case 0, ""
+                            Case Else
                                 iWeekdayNum = 2
                         End Select
 

@@ -50,8 +50,8 @@ Partial Public Class clsAgentService
                         ld_MinAmt = ldt_Temp.Rows(ll_Cnt)("MinimumAmt")
                         ld_Gracetime = ldt_Temp.Rows(ll_Cnt)("Gracetime")
                         ' Maps English or Finnish day names to 1..7 with Sunday=1, matching
-                        ' DateAndTime.Weekday with FirstDayOfWeek.Sunday. Empty defaults to
-                        ' Monday.
+                        ' DateAndTime.Weekday with FirstDayOfWeek.Sunday. Empty or unknown
+                        ' defaults to Monday.
                         Select Case UCase(gs_WeekDay)
                             Case "SUNDAY", "SUNNUNTAI"
                                 ll_WeekDay = 1
@@ -67,7 +67,7 @@ Partial Public Class clsAgentService
                                 ll_WeekDay = 6
                             Case "SATURDAY", "LAUANTAI"
                                 ll_WeekDay = 7
-                            Case 0, ""
+                            Case Else
                                 ll_WeekDay = 2
                         End Select
                         Select Case ls_Frequency.Trim
