@@ -166,7 +166,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs2.Close()
+            If iRs2 IsNot Nothing Then iRs2.Close()
             iRs2 = Nothing
         End Try
 
@@ -222,7 +222,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs3.Close()
+            If iRs3 IsNot Nothing Then iRs3.Close()
             iRs3 = Nothing
         End Try
 
@@ -277,7 +277,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs4.Close()
+            If iRs4 IsNot Nothing Then iRs4.Close()
             iRs4 = Nothing
         End Try
 
@@ -331,7 +331,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs5.Close()
+            If iRs5 IsNot Nothing Then iRs5.Close()
             iRs5 = Nothing
         End Try
 
@@ -388,7 +388,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs6.Close()
+            If iRs6 IsNot Nothing Then iRs6.Close()
             iRs6 = Nothing
         End Try
 
@@ -440,7 +440,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs7.Close()
+            If iRs7 IsNot Nothing Then iRs7.Close()
             iRs7 = Nothing
         End Try
 
@@ -493,7 +493,7 @@ Partial Public Class frmAgent
             cmd = Nothing
         Catch ex As Exception
         Finally
-            iRs8.Close()
+            If iRs8 IsNot Nothing Then iRs8.Close()
             iRs8 = Nothing
         End Try
 
