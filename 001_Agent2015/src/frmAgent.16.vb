@@ -167,8 +167,7 @@ Partial Public Class frmAgent
 	Private Sub txtTCMaxEmail_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTCMaxEmail.Leave
 		
 		If txtTCMaxEmail.Text.Trim <> "" Then
-			' Val returns a number for any text, so this branch always writes the raw text.
-			If IsNumeric(Val(txtTCMaxEmail.Text)) Then
+			If IsNumeric(txtTCMaxEmail.Text.Trim) Then
 				Call regDeclarations.gp_WritetoReg("MAXTCEMAILS", txtTCMaxEmail.Text)
 			Else
 				MessageBox.Show("Please enter a valid number in the maximum email limit field.", My.Resources.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -180,8 +179,7 @@ Partial Public Class frmAgent
 			' An empty field falls back to 100.
 			txtTCMaxEmail.Text = CStr(100)
 		End If
-		' This overwrites the earlier write with the trimmed text. For "12abc", Val gives 12
-		' above, but here the text is not numeric, so "5" is stored.
+		' This overwrites the earlier write with the trimmed text.
 		If IsNumeric(txtTCMaxEmail.Text.Trim) Then
 			Call regDeclarations.gp_WritetoReg("MAXTCEMAILS", txtTCMaxEmail.Text.Trim)
 		Else
