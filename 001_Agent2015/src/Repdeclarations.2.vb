@@ -16,7 +16,7 @@ Partial Module Repdeclarations
             Dim xCmd As New OleDbCommand
             xCmd.Connection = ConAG
             Dim xSQLString As String
-            xSQLString = "SELECT ParamName,ParamValue FROM AGSTable WHERE INSTR(ParamName,'" & Replace(pQueryID, "'", "''") & "') > 0 ;"
+            xSQLString = "SELECT ParamName,ParamValue FROM AGSTable WHERE INSTR(ParamName,'" & Replace(pQueryID, "'", "''") & "_') = 1 ;"
             xCmd.CommandText = xSQLString
 
             xRd = xCmd.ExecuteReader
@@ -51,8 +51,8 @@ Partial Module Repdeclarations
             xRd.Close()
             If pIsPrint Then
                 ' This uses the same INSTR filter as the select, so it removes exactly the rows
-                ' just read, including any other ParamName that merely contains pQueryID.
-                xSQLString = "DELETE FROM AGSTable WHERE INSTR(ParamName,'" & Replace(pQueryID, "'", "''") & "') > 0 ;"
+                ' just read.
+                xSQLString = "DELETE FROM AGSTable WHERE INSTR(ParamName,'" & Replace(pQueryID, "'", "''") & "_') = 1 ;"
                 gf_ExecuteQuery(xSQLString, ConAG)
             End If
         Catch ex As Exception

@@ -406,7 +406,7 @@ PassBack:
 
             For Each qryVar In str_Array
 
-                SqlStr = "DELETE FROM AGSTable WHERE (INSTR(ParamName,'" & qryVar & "') > 0 AND INSTR(ParamValue,'" & Chr(254) & "') > 0);"
+                SqlStr = "DELETE FROM AGSTable WHERE (INSTR(ParamName,'" & qryVar & "_') = 1 AND INSTR(ParamValue,'" & Chr(254) & "') > 0);"
                 gf_ExecuteQuery(SqlStr, ConAG)
 
             Next
