@@ -317,7 +317,7 @@ Partial Public Class frmReports
     End Sub
 
     ''' <summary>
-    ''' pComboOrder is a field combo number "3" to "7" or "ALL". Combo N clears table
+    ''' pComboOrder is a field combo number "3" to "8" or "ALL". Combo N clears table
     ''' "_SelectItem(N-2)". Other values match no case and change nothing.
     ''' </summary>
     Private Sub fp_ResetComboandButtonOptions(ByVal pComboOrder As String)
@@ -387,6 +387,18 @@ Partial Public Class frmReports
                     If Not ds_Filters Is Nothing Then
                         If Not ds_Filters.Tables("_SelectItem5") Is Nothing Then
                             ds_Filters.Tables.Remove("_SelectItem5")
+                        End If
+                    End If
+                Case "8"
+                    txtDiscrete6.Text = "Select Items"
+
+                    If optDiscrete6.Checked Then
+                        cmbFrom8.Enabled = False
+                        cmbTo8.Enabled = False
+                    End If
+                    If Not ds_Filters Is Nothing Then
+                        If Not ds_Filters.Tables("_SelectItem6") Is Nothing Then
+                            ds_Filters.Tables.Remove("_SelectItem6")
                         End If
                     End If
                 Case "ALL"
