@@ -213,7 +213,7 @@ Partial Public Class frmReports
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             Dim fi_Count As Integer
-            Dim drRow() As DataRow = dSet.Tables("Qry").Select("QueryName='" & cmbQueryName.Text.Trim() & "'")
+            Dim drRow() As DataRow = dSet.Tables("Qry").Select("QueryName='" & cmbQueryName.Text.Trim().Replace("'", "''") & "'")
             lstRepName.Items.Clear()
 
             For fi_Count = 0 To drRow.Length - 1
@@ -243,7 +243,7 @@ Partial Public Class frmReports
         Dim dCmd As New OleDb.OleDbCommand("", ConAG)
         Try
             ls_query = Trim(cmbQueryName.Text) & ""
-            Dim drRow() As DataRow = dSet.Tables("Qry").Select("QueryName='" & ls_query & "' AND QueryReportName='" & lstRepName.SelectedItem & "'")
+            Dim drRow() As DataRow = dSet.Tables("Qry").Select("QueryName='" & ls_query.Replace("'", "''") & "' AND QueryReportName='" & CStr(lstRepName.SelectedItem & "").Replace("'", "''") & "'")
 
             ls_GroupID = drRow(0).Item("QueryID") & ""
             If drRow.Length > 0 Then
