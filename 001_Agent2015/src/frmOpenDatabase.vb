@@ -261,7 +261,7 @@ Partial Public Class frmOpenDataBase
 
                 ' A catalog is listed only if it holds a table named BQSTable; other user
                 ' databases on the server never appear.
-                If dt2.Rows.Count > 0 Then
+                If dt2 IsNot Nothing AndAlso dt2.Rows.Count > 0 Then
                     ' The name is added as the server returned it, not the upper-cased copy used
                     ' for filtering.
                     cmbDatabase.Items.Add(dt.Rows(i).Item("CATALOG_NAME").ToString)

@@ -223,7 +223,7 @@ Partial Public Class frmReports
                 ' The restrictions are catalog, schema, table and type, so only catalogs that hold
                 ' a BQSTable table are listed.
                 dtTableTable = ado_Conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {ls_SQLDBName, Nothing, "BQSTable", Nothing})
-                If dtTableTable.Rows.Count > 0 Then
+                If dtTableTable IsNot Nothing AndAlso dtTableTable.Rows.Count > 0 Then
                     ' The name is re-read from the row so the list shows its original case, not
                     ' the upper-cased copy.
                     cmbSQLDB.Items.Add(dtTable.Rows(lc_Row).Item("CATALOG_NAME").ToString)
