@@ -150,7 +150,7 @@ Partial Module Repdeclarations
                     End Select
                 Case "PRINTSTATUS"
                     Select Case Value
-                        Case "-1" : Return "YES"
+                        Case "-1", "1" : Return "YES"
                         Case Else : Return "NO"
                     End Select
                 Case "PAYEETYPE", "DEPOSITORTYPE"
