@@ -684,8 +684,8 @@ CHK2:
                         l_sSQLsub = l_sSQLsub & "("
                     End If
                     ' Integer bounds are written unquoted, so they must already be numeric text.
-                    l_sSQLsub = l_sSQLsub & FieldName & " >= " & Q1From & " "
-                    l_sSQLsub = l_sSQLsub & "AND " & FieldName & " <= " & Q1To & ""
+                    l_sSQLsub = l_sSQLsub & FieldName & " >= " & CStr(CLng(Q1From)) & " "
+                    l_sSQLsub = l_sSQLsub & "AND " & FieldName & " <= " & CStr(CLng(Q1To)) & ""
                     l_sSQLsub = l_sSQLsub & ")"
                 End If
             Else
