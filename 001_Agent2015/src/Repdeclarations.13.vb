@@ -280,7 +280,7 @@ Partial Module Repdeclarations
                     Else
                         ls_ParamaterArray = lsTemp.Split("^")
                         ls_ReportField = (Repdeclarations.gf_GetReportFieldEasyName((rdoFilterRow.Rows(iCounter)("Q8Field")), "") & "")
-                        fp_SetDiscreteFiltersTimer(ls_ParamaterArray, lsTemp, "_SelectItem6", ls_ReportField, "7", ls_FilterDbType)
+                        fp_SetDiscreteFiltersTimer(ls_ParamaterArray, lsTemp, "_SelectItem6", ls_ReportField, "8", ls_FilterDbType)
 
                         Call fp_MakeGroupDiscreteDataTableTimer(rdoFilterRow.Rows(iCounter), "Discrete", 8)
                         ls_FilterString = ff_CheckFilterStringTimer_GROUP(rdoFilterRow.Rows(iCounter), 8, i, "Discrete", ls_ReportFile)

@@ -536,7 +536,7 @@ Partial Public Class frmAgent
                                 lsFieldName = gf_GetReportFieldEasyName(.Rows(ll_Index).Item("Q8Field"), "") & ""
                                 ' Criterion 8 fills _SelectItem6, which the pruning below may
                                 ' replace with _SelectItem11.
-                                fp_SetDiscreteFiltersTimer(larrSelection1, lsMappingStr, "_SelectItem6", lsFieldName, "7", lsDBType)
+                                fp_SetDiscreteFiltersTimer(larrSelection1, lsMappingStr, "_SelectItem6", lsFieldName, "8", lsDBType)
 
                                 'Remember, now only Group Query have choice of Discrete filter
                                 Call fp_MakeGroupDiscreteDataTableTimer(.Rows(ll_Index), "Discrete", 8)
