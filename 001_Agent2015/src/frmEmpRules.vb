@@ -205,6 +205,7 @@ Public Class frmEmpRules
                     End While
                 End With
             Catch ex As Exception
+                Throw
             Finally
                 ldrDisplayRules.Close()
                 ldrDisplayRules = Nothing
@@ -432,9 +433,9 @@ Public Class frmEmpRules
 
                 Dim cmdEmpGrp As OleDb.OleDbCommand
                 cmdEmpGrp = New OleDb.OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
-                cmdAgent.ExecuteScalar()
-                intGrpNum = CType(CType(cmdAgent.ExecuteScalar, Object), Integer)
                 If cnGlobal.State = ConnectionState.Closed Then cnGlobal.Open()
+                cmdEmpGrp.ExecuteScalar()
+                intGrpNum = CType(CType(cmdEmpGrp.ExecuteScalar, Object), Integer)
                 If intGrpNum > 0 Then
                     With cmdReader
                         .Connection = cnGlobal
