@@ -309,7 +309,6 @@ Public Class frmLogin
                     gs_UserID = gs_TempUserID
                 End If
             End If
-            lCmd = Nothing
             myconnection.Close()
             myconnection = Nothing
             Return 0
