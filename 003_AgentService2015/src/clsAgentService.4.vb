@@ -259,7 +259,7 @@ Procensitem:
                         End If
 
                         'EMAIL EMPLOYEE GROUP
-                        If (.Rows(i).Item("ActionEmpGps") = -1) And (.Rows(i).Item("EmailEmpGps") <> "") Then
+                        If (.Rows(i).Item("ActionEmpGps") = -1) And (.Rows(i).Item("EmailEmpGps") & "" <> "") Then
                             ls_EmGpsEmails = Trim(.Rows(i).Item("EmailEmpGps"))
                             ls_GroupEmails = ff_groupEmailAddresses(ls_EmGpsEmails)
                             l_QueryID = .Rows(i).Item("QueryID")
@@ -271,7 +271,7 @@ Procensitem:
                         End If
 
                         'EMAIL CLIENT GROUPS
-                        If (.Rows(i).Item("ActionclientGps") = -1) And (.Rows(i).Item("EmailclientGps") <> "") Then
+                        If (.Rows(i).Item("ActionclientGps") = -1) And (.Rows(i).Item("EmailclientGps") & "" <> "") Then
                             ls_EmGpsEmails = Trim(.Rows(i).Item("EmailclientGps"))
                             ls_GroupEmails = ff_groupClientAddresses(ls_EmGpsEmails)
                             l_QueryID = .Rows(i).Item("QueryID")
@@ -283,7 +283,7 @@ Procensitem:
                         End If
 
                         'EMAIL EMPLOYEE TITLE
-                        If (.Rows(i).Item("ActionEmailEmplTitle") = -1) And (.Rows(i).Item("EmailEmplTitles") <> "") Then
+                        If (.Rows(i).Item("ActionEmailEmplTitle") = -1) And (.Rows(i).Item("EmailEmplTitles") & "" <> "") Then
                             ls_EmGpsEmails = Trim(.Rows(i).Item("EmailEmplTitles"))
                             ls_GroupEmails = ff_titleEmpAddresses(ls_EmGpsEmails)
                             l_QueryID = .Rows(i).Item("QueryID")
