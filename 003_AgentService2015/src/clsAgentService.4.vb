@@ -414,9 +414,11 @@ PopUpDone:
                 gp_WritetoReg("LASTELEMAILDATE", gf_GetDecimalDate(Now.Date))
                 gp_WritetoReg("NOOFELEMAILSSENT", "0")
             End If
-            li_Temp = gf_GetRegSetting("NOOFELEMAILSSENT", "0")
+            Dim ls_NoOfELEmailsSent As String = gf_GetRegSetting("NOOFELEMAILSSENT", "0")
+            Dim ls_MaxELEmails As String = gf_GetRegSetting("MAXELEMAILS", "5")
+            li_Temp = If(IsNumeric(ls_NoOfELEmailsSent), CInt(ls_NoOfELEmailsSent), 0)
             ' Defaults: nothing sent yet and five runs allowed.
-            li_EndCount = gf_GetRegSetting("MAXELEMAILS", "5")
+            li_EndCount = If(IsNumeric(ls_MaxELEmails), CInt(ls_MaxELEmails), 100)
             If Not IsNumeric(li_EndCount) And Not IsNumeric(li_Temp) Then
                 li_EndCount = 100
             End If
