@@ -281,12 +281,16 @@ Public Class MonitoringTests
     End Sub
 
     ' Weekly grace: last week is judged only once the grace hours after its end have passed; a week
-    ' with a missing day and a short day falls short.
+    ' with a missing day and a short day falls short. One checked daily and weekly (EMP02) whose
+    ' day falls short is listed daily only while the week waits.
     <Fact>
     Public Sub WeeklyGraceDelaysTheWeeklyCheck()
         Assert.True(SaveRules("EMP03", False, True, "0", "200"))
+        Assert.True(SaveRules("EMP02", True, True, "0", "200"))
         RunCheck()
         Assert.False(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
+        Assert.True(Listed(GenDeclerations.Daily_AgentMsg, "EMP02"))
+        Assert.False(Listed(GenDeclerations.Weekly_AgentMsg, "EMP02"))
         Assert.True(SaveRules("EMP03", False, True, "0", "0"))
         RunCheck()
         Assert.True(Listed(GenDeclerations.Weekly_AgentMsg, "EMP03"))
@@ -362,6 +366,23 @@ Public Class MonitoringTests
         Assert.Contains("brian.baker@example.com", ls_Text)
         Assert.Contains("Cc: alice.adams@example.com", ls_Text)
         Assert.True(CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP02'")) >= 1)
+    End Sub
+
+    ' Daily and weekly reminders sent together by the automatic sending are each counted once in
+    ' EmailTracking (EMP02 short on the last working day, EMP03 short last week).
+    <Fact>
+    Public Sub DailyAndWeeklyRemindersAreTrackedOnce()
+        Dim ls_Mail As String = Path.Combine(_folder, "mail")
+        StartSmtp(ls_Mail)
+        Assert.True(SaveRules("EMP02", True, False, "0", "24"))
+        Assert.True(SaveRules("EMP03", False, True, "0", "0"))
+        regDeclarations.gp_WritetoReg("MAXTCEMAILS", "5")
+        _form.chkSendAutoEmail.Checked = True
+        RunCheck()
+        Pump(Function() MailCount(ls_Mail) >= 2)
+        Assert.Equal(2, MailCount(ls_Mail))
+        Assert.Equal(1, CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP02'")))
+        Assert.Equal(1, CInt(Scalar("SELECT SUM(CountofEmailsSent) FROM EmailTracking WHERE EmployeeID = 'EMP03'")))
     End Sub
 
     ' The weekly reminder lists the week's time card day by day; time never submitted counts for
