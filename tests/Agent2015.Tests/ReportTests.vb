@@ -154,7 +154,8 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ' A scheduled e-mail sends the exported report by SMTP to each recipient.
+    ' A scheduled e-mail sends the exported report by SMTP to each recipient, as a PDF beside the
+    ' report file; a report saved as .rpc (the group's second report here) keeps its file too.
     <Fact>
     Public Sub AScheduledReportIsEmailedWithTheReportAttached()
         Dim ls_Mailbox As String = Path.Combine(_folder, "mail")
@@ -172,12 +173,17 @@ Public Class ReportTests
                 Dim lds As New DataSet
                 Dim ldt As DataTable = mdlMain.gf_GetDataTable("SELECT * FROM Report WHERE GroupID=" & ls_Group, GenDeclerations.gs_ConnectAgent)
                 ldt.TableName = "Tab_Report"
+                File.Copy(Path.Combine(_folder, "Reports", "Hours.rpt"), Path.Combine(_folder, "Reports", "Hours.rpc"))
+                ldt.ImportRow(ldt.Rows(0))
+                ldt.Rows(1)("QueryReportName") = "Hours.rpc"
                 lds.Tables.Add(ldt)
                 Repdeclarations.gp_EmailInvoices(lds, "boss@example.com", True, "The weekly hours.")
             End Using
+            Assert.True(File.Exists(Path.Combine(_folder, "Reports", "Hours.rpc")))
             Dim ls_Mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ls_Mailbox, "new"))(0))
             Assert.Contains("To: boss@example.com", ls_Mail)
             Assert.Contains("Hours.pdf", ls_Mail)
+            Assert.Equal(2, Directory.GetFiles(Path.Combine(ls_Mailbox, "new")).Count(Function(f) File.ReadAllText(f).Contains("Hours.pdf")))
         Finally
             If Not lsmtp.HasExited Then lsmtp.Kill()
             lsmtp.WaitForExit()
@@ -222,7 +228,8 @@ Public Class ReportTests
     End Sub
 
     ' Database Options: another billing database (Access) applied to the chosen group's report is
-    ' saved in its Report row (DBName, IsBQDB 1) and the report's saved filter values are cleared.
+    ' saved in its Report row (DBName, IsBQDB 1) and the report's saved filter values are cleared;
+    ' then the same file applied as a plain Access database.
     <Fact>
     Public Sub AnAccessDatabaseAppliedToAGroupIsSavedForItsReport()
         Using New DialogCloser()
@@ -236,7 +243,54 @@ Public Class ReportTests
             Assert.Equal(ls_Other, CStr(ldt.Rows(0)("DBName")))
             Assert.Equal(1, CInt(ldt.Rows(0)("IsBQDB")))
             Assert.Equal("", CStr(ldt.Rows(0)("Q3From")))
+
+            ' The plain Access option (a database not of the billing application) is saved as
+            ' Access too, IsBQDB 0.
+            lfrm.rbUseAccessDB.Checked = True
+            lfrm.ApplyAccess.PerformClick()
+            ldt = mdlMain.gf_GetDataTable("SELECT DBName, IsBQDB FROM Report", GenDeclerations.gs_ConnectAgent)
+            Assert.Equal(ls_Other, CStr(ldt.Rows(0)("DBName")))
+            Assert.Equal(0, CInt(ldt.Rows(0)("IsBQDB")))
         End Using
+    End Sub
+
+    ' Remove Report takes one report out of a group with its saved parameter values; the group's
+    ' other report keeps its own. Message boxes are answered Yes or closed.
+    <Fact>
+    Public Sub RemovingAReportKeepsTheOtherReportsSavedParameters()
+        Dim lanswer As New Timer With {.Interval = 200}
+        AddHandler lanswer.Tick, Sub()
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                         Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Yes"))
+                                         If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
+                                     Next
+                                 End Sub
+        lanswer.Start()
+        Try
+            Dim ls_Group As String = ""
+            Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)
+            File.WriteAllText(Path.Combine(_folder, "Reports", "Invoice.rpt"), "")
+            GenDeclerations.fs_ReportWanted = "Invoice.rpt"
+            lfrm.fp_AddReportToGroup("Weekly hours")
+            ' A saved parameter value for each report of the group.
+            Dim ls_Kept As String = ""
+            Using lcn As New OleDb.OleDbConnection(GenDeclerations.gs_ConnectAgent)
+                lcn.Open()
+                For Each lrow As DataRow In mdlMain.gf_GetDataTable("SELECT QueryID, QueryReportName FROM Report", GenDeclerations.gs_ConnectAgent).Rows
+                    Dim lCmd As New OleDb.OleDbCommand("INSERT INTO AGSTable (ParamName, ParamValue) VALUES (?, ?)", lcn)
+                    lCmd.Parameters.AddWithValue("@ParamName", lrow("QueryID") & "_0")
+                    lCmd.Parameters.AddWithValue("@ParamValue", "Week" & Chr(254) & "12")
+                    lCmd.ExecuteNonQuery()
+                    If CStr(lrow("QueryReportName")) = "Invoice.rpt" Then ls_Kept = lrow("QueryID") & "_0"
+                Next
+            End Using
+            lfrm.lstRepName.SelectedItem = "Hours.rpt"
+            ClickTool(lfrm, "kRemoveReport")
+            Assert.Equal({"Invoice.rpt"}, lfrm.lstRepName.Items.Cast(Of String)())
+            Assert.Equal(ls_Kept, GenDeclerations.gf_ExecuteQueryScalar("SELECT ParamName FROM AGSTable", GenDeclerations.ConAG))
+        Finally
+            lanswer.Dispose()
+        End Try
     End Sub
 
     ' The search box of the scheduler's toolbar finds a report file in the file list.
