@@ -74,16 +74,19 @@ Public Class StartTests
 
     ' Upgrading an older (2010) Agent database: the program copies it to Agent2015.mdb and adds
     ' what is missing, so the copy is current and becomes the Agent database; the old file stays.
+    ' The start hands the upgrade the global Agent database path; an old AlertDB.mdb beside it
+    ' without AlertDetails brings no alerts and leaves that path naming the copy.
     <Fact>
     Public Sub OlderAgentDatabaseIsUpgraded()
         Dim ls_Agent As String = MakeAgentDB()
         GenDeclerations.gf_ExecuteQuery("DROP TABLE ExpenseMonitor", GenDeclerations.ConAG)
         If GenDeclerations.ConAG.State <> ConnectionState.Closed Then GenDeclerations.ConAG.Close()
+        File.WriteAllBytes(Path.Combine(_folder, "AlertDB.mdb"), New Byte() {})
 
-        Dim ls_Path As String = ls_Agent
         Using New DialogCloser()
-            Assert.True(mdlMain.ConvertAgentDBTo2010(ls_Path, 2010))
+            Assert.True(mdlMain.ConvertAgentDBTo2010(GenDeclerations.gs_AgentDir, 2010))
         End Using
+        Dim ls_Path As String = GenDeclerations.gs_AgentDir
         Assert.Equal(_folder & "\Agent2015.mdb", ls_Path)
         Assert.Equal("2015", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Path)))
         Assert.Equal("2010", mdlMain.gf_CheckAgentVersion(AgentConnect(ls_Agent)))
@@ -112,7 +115,8 @@ Public Class StartTests
     End Sub
 
     ' Switching the billing database to a SQL Server catalog in frmOpenDataBase (its OK tool): the
-    ' billing catalog is taken and stored; a catalog that is no billing database is refused.
+    ' billing catalog is taken and stored; a catalog that is no billing database is refused and
+    ' leaves the logged-in user as it was.
     <Fact>
     Public Sub BillingDatabaseIsSwitchedToASqlCatalog()
         MakeBillingDB(_folder)
@@ -132,6 +136,7 @@ Public Class StartTests
         Assert.Equal("1", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("CHKSQLSERVER", ""))
 
         GenDeclerations.gi_ReturnStatus = False
+        GenDeclerations.gs_UserID = "EMP01"
         lForm = frmOpenDataBase.DefInstance
         lForm.cmbDatabase.Text = "Other"
         Using New DialogCloser()
@@ -139,6 +144,7 @@ Public Class StartTests
         End Using
         Assert.False(GenDeclerations.gi_ReturnStatus)
         Assert.Equal("Sample", AgentAlertDll2015.regDeclarations.gf_GetRegSetting("Database", ""))
+        Assert.Equal("EMP01", GenDeclerations.gs_UserID)
         lForm.Dispose()
     End Sub
 
@@ -193,6 +199,21 @@ Public Class StartTests
     Private Shared Sub ClickWizard(ByVal pForm As FrmStartUp, ByVal pKey As String)
         Dim lHandler As Reflection.MethodInfo = GetType(FrmStartUp).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         lHandler.Invoke(pForm, New Object() {pForm.TB, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(pForm.TB.Tools(pKey))})
+    End Sub
+
+    ' The wizard's automatic updates step: the user opens the update folder picker (cmdAutoUpdate)
+    ' and cancels it, so the update folder stored before stays.
+    <Fact>
+    Public Sub StartupWizardKeepsTheUpdateFolderOnCancel()
+        AgentAlertDll2015.regDeclarations.gf_SaveRegSetting("AG2015", "GENERAL", "UPDATE_FOLDER", _folder)
+        Dim lForm As New FrmStartUp
+        Using New DialogCloser()
+            lForm.Show()
+            lForm.UltraTabControl1.SelectedTab = lForm.UltraTabControl1.Tabs("AutoUpdates")
+            lForm.cmdAutoUpdate.PerformClick()
+        End Using
+        Assert.Equal(_folder, AgentAlertDll2015.regDeclarations.gf_GetRegSetting("AG2015", "GENERAL", "UPDATE_FOLDER", ""))
+        lForm.Dispose()
     End Sub
 
     ' "Agent database not found" > Yes at the start, right after the wizard stored the billing
