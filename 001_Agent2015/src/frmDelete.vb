@@ -102,7 +102,6 @@ Public Class frmDelete
             End If
             da1.Fill(ds1, "EmpAP")
             Dim cmReg As New OleDbCommand("SELECT Count(*) FROM Agent", ConAG)
-            cmReg.ExecuteScalar()
             iFound = cmReg.ExecuteScalar()
 
             If iFound > 0 Then
@@ -169,7 +168,6 @@ Public Class frmDelete
                 If cnGlobal.State = ConnectionState.Closed Then
                     cnGlobal.Open()
                 End If
-                cmReg2.ExecuteScalar()
                 GrpCount = cmReg2.ExecuteScalar()
                 If GrpCount > 0 Then
                     With cm1
@@ -485,7 +483,6 @@ Public Class frmDelete
 
                 Dim GrpCount As Integer
                 Dim cmReg2 As New OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
-                cmReg2.ExecuteScalar()
                 GrpCount = cmReg2.ExecuteScalar()
 
                 If GrpCount > 0 Then

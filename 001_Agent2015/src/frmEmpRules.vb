@@ -387,8 +387,7 @@ Public Class frmEmpRules
             ' The count guards the Rows(0) access below, since with no Agent rows the source list
             ' has no row 0.
             cmdAgent = New OleDb.OleDbCommand("SELECT Count(*) FROM Agent", ConAG)
-            cmdAgent.ExecuteScalar()
-            intNum = CType(CType(cmdAgent.ExecuteScalar, Object), Integer)
+            intNum = CInt(cmdAgent.ExecuteScalar)
             'if EmployeeID table is not empty...
             If intNum > 0 Then
                 With cmdReader
@@ -434,8 +433,7 @@ Public Class frmEmpRules
                 Dim cmdEmpGrp As OleDb.OleDbCommand
                 cmdEmpGrp = New OleDb.OleDbCommand("SELECT Count(*) FROM EmployeeGroupDetail", cnGlobal)
                 If cnGlobal.State = ConnectionState.Closed Then cnGlobal.Open()
-                cmdEmpGrp.ExecuteScalar()
-                intGrpNum = CType(CType(cmdEmpGrp.ExecuteScalar, Object), Integer)
+                intGrpNum = CInt(cmdEmpGrp.ExecuteScalar)
                 If intGrpNum > 0 Then
                     With cmdReader
                         .Connection = cnGlobal
