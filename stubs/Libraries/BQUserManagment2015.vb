@@ -1,6 +1,6 @@
 ' Stands in for the vendor's user and licence management window (BQUserManagment2015): a plain
-' window that keeps the values the code sets (see ShowLicensingConsole in frmAgent.3.vb and
-' FrmStartUp.4.vb) and says that user management is not part of this build. It changes nothing.
+' window that keeps the values the code sets (see ShowLicensingConsole in frmAgent.OpenDatabase.vb and
+' FrmStartUp.FinishAndSave.vb) and says that user management is not part of this build. It changes nothing.
 
 Imports System.Drawing
 Imports System.Windows.Forms

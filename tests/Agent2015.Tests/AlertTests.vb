@@ -1,4 +1,4 @@
-' The alert library's jobs, driven as Agent2015 drives them (frmAgent.14.vb cmdAlertUI_Click and
+' The alert library's jobs, driven as Agent2015 drives them (frmAgent.AppSettings.vb cmdAlertUI_Click and
 ' fp_SendAlterts): the shared settings on clsBQAlert, then ShowUI or SendAlerts. The billing
 ' database is a small SQLite file made here; mail goes to a local SMTP server (python3-aiosmtpd).
 Imports System.Data.OleDb
@@ -45,7 +45,7 @@ Public Class AlertTests
                 Call New OleDbCommand(sql, cn).ExecuteNonQuery()
             Next
         End Using
-        ' As frmAgent.14.vb sets them; the port comes from the registry value SMTPPort.
+        ' As frmAgent.AppSettings.vb sets them; the port comes from the registry value SMTPPort.
         clsBQAlert.pDataProvider = "JET"
         clsBQAlert.pConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & billing & ";Jet OLEDB:Database Password="
         clsBQAlert.pConnectStringAG = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _alertDB & ";Jet OLEDB:Database Password='<ALERT_DB_PASSWORD>'"
