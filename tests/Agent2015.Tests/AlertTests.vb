@@ -116,7 +116,7 @@ Public Class AlertTests
     ' the Agent program's output folder, so the alert window opens at once, without asking for a file.
     <Fact>
     Public Sub SetAlertsOfAFreshBuildOpensTheAlertWindowWithoutAPrompt()
-        regDeclarations.AppPath = Path.Combine(RepoRoot(), "001_Agent2015", "src", "bin", Path.GetFileName(AppContext.BaseDirectory.TrimEnd("/"c)))
+        regDeclarations.AppPath = Path.Combine(RepoRoot(), "Agent2015", "bin", Path.GetFileName(AppContext.BaseDirectory.TrimEnd("/"c)))
         Agent2015.GenDeclerations.gs_ConnectString = clsBQAlert.pConnectString
         Using lCloser As New DialogCloser(), lAgent As New Agent2015.frmAgent()
             GetType(Agent2015.frmAgent).GetMethod("TB_ToolClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lAgent,

@@ -423,7 +423,7 @@ Public Class MonitoringTests
         Dim ls_AppPath As String = regDeclarations.AppPath
         regDeclarations.AppPath = _folder
         Try
-            File.Copy(Path.Combine(RepoRoot(), "001_Agent2015", "src", "bin", "Debug", "Email Tracking.rpt"), Path.Combine(_folder, "Email Tracking.rpt"))
+            File.Copy(Path.Combine(RepoRoot(), "Agent2015", "bin", "Debug", "Email Tracking.rpt"), Path.Combine(_folder, "Email Tracking.rpt"))
             ToolItem("kPET", frmAgentMsg.DefInstance).PerformClick()
             Pump(Function() Application.OpenForms.OfType(Of Child)().Any(Function(f) f.CrystalReportViewer1.Controls(0).Text <> ""))
             Assert.Contains("Email Tracking.rpt", Application.OpenForms.OfType(Of Child)().First().CrystalReportViewer1.Controls(0).Text)
