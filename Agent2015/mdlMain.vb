@@ -469,7 +469,6 @@ FPWD5:
                 instream.WriteLine(encryptedPwd)
                 instream.Close()
 
-                'CR6306
                 gf_SaveRegSetting("AG2015", "GENERAL", "PWD", encryptedPwd)
                 gp_WritetoReg("PWD", encryptedPwd)
                 gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_TempDBDir & ";Jet OLEDB:Database Password=" & gs_DBpwd
@@ -569,7 +568,6 @@ CheckVer4Error:
                 ls_DBPwd = Password
                 gs_ConnectString = ls_ConnectStringForReports
 
-                'CR6257
                 If ForReportOnly = False Then
                     gs_DBpwd = Password
                     gs_ConnectString = ls_ConnectStringForReports
@@ -606,7 +604,6 @@ CheckVer4Error:
             If ForReportOnly = False Then
 
                 Code = "BillQuick Agent found your BillQuick database has missing table."
-                'CR6663 2/3/01
                 Code = Code & vbCrLf & "It seems you have selected incorrect BillQuick "
                 Code = Code & vbCrLf & "database or it is corrupted." & vbLf
 
@@ -638,7 +635,7 @@ CheckVer4Exit:
         Dim conn As OleDbConnection
         Dim objtempPwdDlg As New frmPwdinputDlg
 
-        'CR4222 procedure to avoid the password complain every time, in CR 2044
+        'procedure to avoid the password complain every time
         Dim UsrCmdRdr As OleDbCommand
         Dim code As String
         Dim VersionNum As String, datareader As OleDbDataReader
@@ -1105,7 +1102,6 @@ CloseOff:
                     While objreader.Read
                         gs_CoName = objreader.Item("CoName") & ""
                     End While
-                    'Created for CR6993 And 6803  on 19 Jan 2004
                 Catch generalException As System.Exception
                     gp_ExceptionHandler(generalException, False, "BillQuick Agent", True)
                     gs_CoName = ""
