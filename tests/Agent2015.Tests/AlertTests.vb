@@ -194,14 +194,7 @@ Public Class AlertTests
         OpenAlertWindow()
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        Dim answer As New Timer With {.Interval = 200}
-        AddHandler answer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
-                                        Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Yes"))
-                                        If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
-                                    Next
-                                End Sub
-        answer.Start()
+        Dim answer As Timer = TestSupport.AnswerYes()
         Try
             Using window As New frmAgentAlert
                 window.Show()

@@ -258,14 +258,7 @@ Public Class ReportTests
     ' other report keeps its own. Message boxes are answered Yes or closed.
     <Fact>
     Public Sub RemovingAReportKeepsTheOtherReportsSavedParameters()
-        Dim lanswer As New Timer With {.Interval = 200}
-        AddHandler lanswer.Tick, Sub()
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
-                                         Dim yes As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Yes"))
-                                         If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
-                                     Next
-                                 End Sub
-        lanswer.Start()
+        Dim lanswer As Timer = TestSupport.AnswerYes()
         Try
             Dim ls_Group As String = ""
             Dim lfrm As frmReports = SaveWeeklyHours(ls_Group)

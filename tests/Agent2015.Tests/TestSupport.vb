@@ -43,6 +43,19 @@ Friend Module TestSupport
         Return li_Port
     End Function
 
+    ''' <summary>A running timer that answers the modal windows the code opens: Yes where they have it, else closed.</summary>
+    Friend Function AnswerYes() As Timer
+        Dim lTimer As New Timer With {.Interval = 200}
+        AddHandler lTimer.Tick, Sub()
+                                    For Each lForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                        Dim lYes As Button = lForm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Yes"))
+                                        If lYes IsNot Nothing Then lYes.PerformClick() Else lForm.Close()
+                                    Next
+                                End Sub
+        lTimer.Start()
+        Return lTimer
+    End Function
+
     ''' <summary>
     ''' Closes the modal windows (message boxes, dialogs) the code opens while it is in use and keeps
     ''' their text and type.
