@@ -45,12 +45,6 @@ Partial Public Class frmAgent
 
             'UPDATE THE LAST PROCESSED DATE
 
-            If fi_InProcess = 0 Then
-
-            Else
-                GoTo lblExit2
-            End If
-
             tmrTC.Enabled = False
             fi_InProcess = True
 

@@ -133,8 +133,6 @@ Public Class frmEmpRules
                     chkDaySat.CheckState = CType(ldrDisplayRules("wdSaturday"), Integer)
                     txtSatHrs.Text = ldrDisplayRules("HrsOnSat")
                 End While
-            Catch ex As Exception
-                Throw
             Finally
                 ldrDisplayRules.Close()
                 ldrDisplayRules = Nothing
@@ -204,8 +202,6 @@ Public Class frmEmpRules
                         Next
                     End While
                 End With
-            Catch ex As Exception
-                Throw
             Finally
                 ldrDisplayRules.Close()
                 ldrDisplayRules = Nothing
@@ -264,8 +260,6 @@ Public Class frmEmpRules
                     txtSatHrs.Text = ldrBQEmp("HrsOnSat")
 
                 End While
-            Catch ex As Exception
-                Throw
             Finally
                 ldrBQEmp.Close()
                 ldrBQEmp = Nothing
