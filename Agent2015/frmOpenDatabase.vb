@@ -149,9 +149,10 @@ Partial Public Class frmOpenDataBase
     End Sub
 
     Private Sub cmbDatabase_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbDatabase.DropDown
-        ' With Resume Next, a failing statement is skipped and execution goes on, so a failed
-        ' connect only shows up through the VersionMajor checks below.
-        On Error Resume Next
+        ' A failing statement goes to ErrorLabel, which names the error; only error -2147220588
+        ' resumes at the next statement, so such a failed connect shows up through the
+        ' VersionMajor checks below.
+        On Error GoTo ErrorLabel
         Dim ls_ServerName As String
         Dim adoDB As System.Data.OleDb.OleDbConnection
         Dim li_versionMajor As Integer
@@ -194,8 +195,8 @@ Partial Public Class frmOpenDataBase
             oSQLServer.Connect(ls_ServerName, txtSQLUserID.Text.Trim, txtSQLUserPwd.Text.Trim)
         End If
 
-        ' VersionMajor stays 0 when the connect above did not succeed; that is the only signal
-        ' used to try the second login.
+        ' VersionMajor stays 0 when the connect above failed with error -2147220588; that is the
+        ' only signal used to try the second login.
         li_versionMajor = oSQLServer.VersionMajor
         If li_versionMajor = 0 Then
             'Call SQL Server connect Guest User 
@@ -299,6 +300,8 @@ ErrorLabel:
             GoTo 11
         End If
 11:
+        ' As after the checks above, no names from an earlier server are left to pick.
+        If cmbDatabase.Items.Count > 0 Then cmbDatabase.Items.Clear() : cmbDatabase.Text = ""
     End Sub
 #End Region
 
