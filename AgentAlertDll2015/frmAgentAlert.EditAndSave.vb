@@ -558,8 +558,9 @@ Partial Public Class frmAgentAlert
 
         Catch ex As Exception
             ' Any failure while saving discards every pending change in the table, including a row
-            ' just made by AddNew, and shows no message. Finally still runs afterwards.
+            ' just made by AddNew, and says so. Finally still runs afterwards.
             dsAlertDetail.Tables("AlertDetails").RejectChanges()
+            MessageBox.Show("The Alert could not be saved." & vbCrLf & ex.Message, "BillQuick Agent 2015", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Finally
             ' Exit Sub inside the Try still runs this block. When bNotSaved is False, the grid,

@@ -230,6 +230,15 @@ Public Class AlertTests
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
         Assert.Equal("Second", AlertRows("SELECT AlertName FROM AlertDetails").Rows.Cast(Of DataRow)().Single()(0))
+
+        ' A save that fails (the alert database was moved away) is reported, not dropped in silence.
+        Using window As New frmAgentAlert, closer As New DialogCloser()
+            window.Show()
+            File.Move(_alertDB, _alertDB & ".moved")
+            Enter(window, "txtAlertName", "Text", "Third")
+            ClickTool(window, "kSave")
+            Assert.Contains(closer.Texts, Function(text) text.Contains("could not be saved"))
+        End Using
     End Sub
 
 End Class
