@@ -1173,14 +1173,14 @@ CloseOff:
                 fr.Close()
                 bLocal = True
             Else
-                doc = gf_GetWebDoc("http://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
+                doc = gf_GetWebDoc("https://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
                 Dim fw As New StreamWriter(gs_AutoUpdateFolder + "\" & My.Resources.CompactProductCode & "Updates.txt")
                 fw.Write(doc)
                 fw.Close()
 
             End If
         Else
-            doc = gf_GetWebDoc("http://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
+            doc = gf_GetWebDoc("https://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
             bLocal = False
         End If
         Do While (True)
@@ -1221,7 +1221,7 @@ CloseOff:
                             gf_SaveRegSetting("AG2015", "GENERAL", "RunUpdate", "1")
                             MessageBox.Show("Download from Network completed successfully!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
-                    Else
+                    ElseIf web_URL.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
                         doc = gf_GetWebDoc(web_URL, False, "", 0, "", "", "", True)
                     End If
                 Else
@@ -1253,7 +1253,7 @@ CloseOff:
                 End If 'message only = False
                 Exit Sub
             ElseIf bLocal Then
-                doc = gf_GetWebDoc("http://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
+                doc = gf_GetWebDoc("https://updates.example/UserService/" & My.Resources.CompactProductCode & "Updates.txt", False, "", 0, "", "", "", False)
                 bLocal = False
             Else
                 Exit Do
