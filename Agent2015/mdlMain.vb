@@ -1260,7 +1260,9 @@ CloseOff:
             End If
         Loop
 
-        If MessageOnly = False Then
+        If MessageOnly = False And web_BQMajor = "" Then
+            MessageBox.Show("The update information could not be read.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        ElseIf MessageOnly = False Then
             MessageBox.Show("You are using the latest version of Agent 2015.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
