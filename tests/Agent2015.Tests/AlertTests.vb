@@ -232,11 +232,15 @@ Public Class AlertTests
         Assert.Equal("Second", AlertRows("SELECT AlertName FROM AlertDetails").Rows.Cast(Of DataRow)().Single()(0))
 
         ' A save that fails (the alert database was moved away) is reported, not dropped in silence.
-        Using window As New frmAgentAlert, closer As New DialogCloser()
-            window.Show()
-            File.Move(_alertDB, _alertDB & ".moved")
-            Enter(window, "txtAlertName", "Text", "Third")
-            ClickTool(window, "kSave")
+        ' Closing the window closes the alert library's shared connection to the moved file.
+        Using closer As New DialogCloser()
+            Using window As New frmAgentAlert
+                window.Show()
+                File.Move(_alertDB, _alertDB & ".moved")
+                Enter(window, "txtAlertName", "Text", "Third")
+                ClickTool(window, "kSave")
+                ClickTool(window, "kClose")
+            End Using
             Assert.Contains(closer.Texts, Function(text) text.Contains("could not be saved"))
         End Using
     End Sub
